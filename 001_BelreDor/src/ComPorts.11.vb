@@ -760,9 +760,9 @@ Partial Public Class ComPorts
                                         ' other field is counted in k and otherwise ignored.
                                         If myPODelay = "LOCKED" Then
                                             If TotalAddress = 1 Then
-                                                RaiseEvent UserInterfaceDataEvent("DisplayStatus", "Can Not Reset! Totalizer #1 is LOCKED", Color.Red)
+                                                RaiseEvent UserInterfaceData("DisplayStatus", "Can Not Reset! Totalizer #1 is LOCKED", Color.Red)
                                             Else
-                                                RaiseEvent UserInterfaceDataEvent("DisplayStatus", "Can Not Reset! Totalizer #2 is LOCKED", Color.Red)
+                                                RaiseEvent UserInterfaceData("DisplayStatus", "Can Not Reset! Totalizer #2 is LOCKED", Color.Red)
                                             End If
                                         End If
                                         k = k + 1
@@ -809,9 +809,9 @@ Partial Public Class ComPorts
                                     If Len(myPODelay) > 0 Then
                                         If myPODelay = "LOCKED" Then
                                             If TotalAddress = 1 Then
-                                                RaiseEvent UserInterfaceDataEvent("DisplayStatus", "Can Not Restore! Totalizer #1 is LOCKED", Color.Red)
+                                                RaiseEvent UserInterfaceData("DisplayStatus", "Can Not Restore! Totalizer #1 is LOCKED", Color.Red)
                                             Else
-                                                RaiseEvent UserInterfaceDataEvent("DisplayStatus", "Can Not Restore! Totalizer #2 is LOCKED", Color.Red)
+                                                RaiseEvent UserInterfaceData("DisplayStatus", "Can Not Restore! Totalizer #2 is LOCKED", Color.Red)
                                             End If
                                         End If
                                         k = k + 1

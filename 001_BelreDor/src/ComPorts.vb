@@ -10,6 +10,15 @@ Partial Public Class ComPorts
 
     Private Const MaxTxQueueLen As Integer = 20
     Private Const MaxSteps As Integer = 16
+    ' Reply tags (upper case) and the two spellings of the sub-command argument, for the G, MW and Z replies.
+    Private Const CmdG As String = "G", CmdMW As String = "MW"
+    Private Const CmdZN As String = "ZN", CmdZN_Argum1 As String = "n", CmdZN_Argum2 As String = "N"
+    Private Const CmdZW As String = "ZW", CmdZW_Argum1 As String = "w", CmdZW_Argum2 As String = "W"
+    Private Const CmdZS As String = "ZS", CmdZS_Argum1 As String = "s", CmdZS_Argum2 As String = "S"
+    Private Const CmdZV As String = "ZV", CmdZV_Argum1 As String = "v", CmdZV_Argum2 As String = "V"
+    Private Const CmdZT As String = "ZT", CmdZT_Argum1 As String = "t", CmdZT_Argum2 As String = "T"
+    Private Const CmdZDM As String = "ZDM", CmdZDT As String = "ZDT", CmdZDC As String = "ZDC", CmdZDR As String = "ZDR"
+    Private Const CmdZD_Argum1 As String = "d", CmdZD_Argum2 As String = "D"
 
     ' Method: ComPorts Constructor() 
 

@@ -14,6 +14,22 @@ Partial Public Class DRC_Form
     ''' Outputs of DecreaseCurrentGain and IncreaseCurrentGain.
     ''' </summary>
     Friend strNewK0 As String, dbNewGain As Double
+    Private labels(6) As Label
+    Friend lblData(6) As Label
+    Private FormCompLoaded As Boolean
+    Friend ReadyToReadEE As Boolean, blDRC_Running As Boolean, blDRC_AUTO As Boolean, blDRConHold As Boolean
+    Friend blDRC_GotToTheEnd As Boolean, blAT_Success As Boolean
+    Private DRC_AT_Run_Counter As Integer
+    Friend AT_RunNumFailedPoints As Integer
+    Friend DifMax As Double, DifMin As Double
+    Friend Find As Integer
+    Friend MaxSpan As Integer
+    Friend Flow(181) As Double
+    Friend colorNormal As Color = Color.Black, colorOutRange As Color = Color.Red
+    Friend ibookmark As Integer
+    Friend K0_Hold As String, K1_Hold As String, G0_Hold As String, G1_Hold As String, K2_Hold As String, G2_Hold As String
+    Friend K0_Last As Double, G0_Last As Double
+    Friend MaxOverLimitPFS_Last As Double, MinOverLimitPFS_Last As Double, MaxOverLimitTime_Last As Integer, MinOverLimitTime_Last As Integer
 
     Friend WithEvents txtG1 As System.Windows.Forms.TextBox
     Friend WithEvents txtK1 As System.Windows.Forms.TextBox

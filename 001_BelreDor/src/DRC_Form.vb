@@ -40,7 +40,7 @@ Partial Public Class DRC_Form
     Friend WithEvents lblFlowRatePFS As System.Windows.Forms.Label
     Friend WithEvents Label35 As System.Windows.Forms.Label
 
-    Private Sub DRC_Form_Load(sender As System.Object, e As System.EventArgs)
+    Private Sub DRC_Form_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         RadioButton3.Checked = True
         GroupBox7.Enabled = True
         txtTarget.Enabled = True
@@ -301,5 +301,58 @@ Partial Public Class DRC_Form
 
 
         RunStopDRC()
+    End Sub
+
+    ''' <summary>
+    ''' Starts a run of MaxSpan seconds (RadioButton3/4/5: 60/120/180) from a clean table, chart and
+    ''' log, or stops the run in progress. Timer1 keeps polling either way.
+    ''' </summary>
+    Friend Sub RunStopDRC()
+        If blDRC_Running = False Then
+            If RadioButton5.Checked Then
+                MaxSpan = 180
+            ElseIf RadioButton4.Checked Then
+                MaxSpan = 120
+            Else
+                MaxSpan = 60
+            End If
+            Find = 0
+            DifMax = 0.0
+            DifMin = 1000
+            Array.Clear(Flow, 0, Flow.Length)
+            AT_RunNumFailedPoints = 0
+            MaxOverLimitPFS_Current = 0
+            MinOverLimitPFS_Current = 0
+            MaxOverLimitTime_Current = 0
+            MinOverLimitTime_Current = 0
+            blDRC_GotToTheEnd = False
+            For i As Integer = 0 To 5
+                lblData(i).Text = ""
+            Next
+            lblData(6).Text = txtTarget.Text
+            lblTimeMin.Text = ""
+            lblTimeMax.Text = ""
+            lbMaxOver.Text = ""
+            lbMinOver.Text = ""
+            lbNumberOverLimit.Text = ""
+            txtPI_Data.Text = ""
+            Chart1.Series(0).Points.Clear()
+            Chart1.Series(1).Points.Clear()
+            Chart1.Series(2).Points.Clear()
+            GroupBox7.Enabled = False
+            txtTarget.Enabled = False
+            btnPrint.Enabled = False
+            btnPrintForm.Enabled = False
+            cmdRunStopDRC.Text = "Stop DRC"
+            blDRC_Running = True
+            Timer1.Start()
+        Else
+            blDRC_Running = False
+            GroupBox7.Enabled = True
+            txtTarget.Enabled = True
+            btnPrint.Enabled = True
+            btnPrintForm.Enabled = True
+            cmdRunStopDRC.Text = "Run DRC"
+        End If
     End Sub
 End Class

@@ -148,13 +148,13 @@ Public Class DT_Panel
         If Index > 0 Then  ' DateMark was found
             ' The first field of MM/dd/yyyy is the month. It is read here but only the day field
             ' below is used.
-            LastNum = Left(DateStr, Index - 1)
+            LastNum = Strings.Left(DateStr, Index - 1)
             TempStr = Mid(DateStr, Index + 1)
             ' Check if we have another DateMark 
             If Len(TempStr) > 0 Then  '  there are characters to the right of the 1st DateMark
                 Index = InStr(TempStr, DateMark, CompareMethod.Binary)
                 If Index > 0 Then  ' we HAVE another DateMark and there are still non-extracted characters are in the TimeStr
-                    LastNum = Left(TempStr, Index - 1)
+                    LastNum = Strings.Left(TempStr, Index - 1)
                     ' The day of the month selects the key pair, so the valid pair changes daily
                     ' and repeats each month. For example, day 15 reads index 14.
                     TempInt = CInt(LastNum) - 1 'actual day of the month

@@ -73,23 +73,23 @@ Public Class GD_Panel
         End If
         ' Each setting below is sent only when it differs from the value held for the current
         ' device in allGiDevices, so unchanged settings produce no command.
-        If (ComPorts.allGiDevices.Item(MainForm.CurDevInd).PresAlarmMode <> strMode) Then
+        If (ComPorts.allGiDevices(MainForm.CurDevInd).PresAlarmMode <> strMode) Then
             ComPorts.SendComandToTxQueue("pa," & strMode)
         End If
 
         'Set Action Delay
-        If (NumericUpDown1.Value <> Val(ComPorts.allGiDevices.Item(MainForm.CurDevInd).PresAlarmDelay)) Then
+        If (NumericUpDown1.Value <> Val(ComPorts.allGiDevices(MainForm.CurDevInd).PresAlarmDelay)) Then
             ' The designer limits NumericUpDown1 to 0-3600, so the value sent stays in that range.
             ComPorts.SendComandToTxQueue("pa,a," & Me.NumericUpDown1.Value)
         End If
 
         'Set Power Up Delay
-        If (NumericUpDown2.Value <> Val(ComPorts.allGiDevices.Item(MainForm.CurDevInd).PresAlarmPowerUpDelay)) Then
+        If (NumericUpDown2.Value <> Val(ComPorts.allGiDevices(MainForm.CurDevInd).PresAlarmPowerUpDelay)) Then
             ComPorts.SendComandToTxQueue("pa,p," & Me.NumericUpDown2.Value)
         End If
 
         'Set Pressure Alarm Latch
-        If (Me.CheckBox3.Checked <> ComPorts.allGiDevices.Item(MainForm.CurDevInd).PresAlarmLatch) Then
+        If (Me.CheckBox3.Checked <> ComPorts.allGiDevices(MainForm.CurDevInd).PresAlarmLatch) Then
             ' The latch goes out as "1" or "0"; strMode is reused for it after the mode command.
             If Me.CheckBox3.Checked Then
                 strMode = "1"
@@ -145,10 +145,10 @@ Public Class GD_Panel
         AlarmHiLimit = Val(Me.txtAlarmHPL.Text)
         AlarmlowLimit = Val(Me.txtAlarmLPL.Text)
 
-        If (AlarmHiLimit <> Val(ComPorts.allGiDevices.Item(MainForm.CurDevInd).HighPresAlarmLimit)) Then
+        If (AlarmHiLimit <> Val(ComPorts.allGiDevices(MainForm.CurDevInd).HighPresAlarmLimit)) Then
             Flag = True
         End If
-        If (AlarmlowLimit <> Val(ComPorts.allGiDevices.Item(MainForm.CurDevInd).LowPresAlarmLimit)) Then
+        If (AlarmlowLimit <> Val(ComPorts.allGiDevices(MainForm.CurDevInd).LowPresAlarmLimit)) Then
             Flag = True
         End If
         Return Flag

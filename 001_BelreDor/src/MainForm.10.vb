@@ -51,10 +51,10 @@ Partial Public Class MainForm
     Friend EU_All_PI_Command As String
     Friend ADCRefCalActive As Boolean
 
-    Friend cboEngUnit() As ComboBox
-    Friend cboVolEngUnit() As ComboBox
-    Friend cboTempEngUnit() As ComboBox
-    Friend cboPresEngUnit() As ComboBox
+    Friend cboEngUnit(64) As ComboBox
+    Friend cboVolEngUnit(64) As ComboBox
+    Friend cboTempEngUnit(64) As ComboBox
+    Friend cboPresEngUnit(64) As ComboBox
     Friend MixtureActive As Boolean
 
     Friend DRCLogStream As System.IO.Stream

@@ -71,6 +71,37 @@ Partial Public Class MainForm
     ''' </summary>
     Friend Shared myDeviceAddresses(64) As String
     Friend Shared AllPIDevIndexes(64) As Integer
+    Private CommErrorCounter As Integer
+    Private blFlagCR As Boolean
+    Private strRxTerm As String = ""
+    Private myColor As Color
+    Friend FormLoaded As Boolean
+    Friend SyncCurrentActive As Boolean
+    Friend RunPIupdateActive As Boolean
+    Friend EEPROM_Protected As Boolean
+    Friend PITable As DataTable
+    Friend EventCodeHold As Integer
+    Friend DiagEventCodeHold As Integer
+    Friend FAlarmStatusHold As String
+    Friend TAlarmStatusHold As String
+    Friend PAlarmStatusHold As String
+    Friend RS485BusTable As DataTable
+    Friend TableExsist As Boolean
+    Public UtilCurDevInd As Integer
+    Friend strUtilCurrentAddress As String
+    Private AlarmLogStream As System.IO.Stream
+    Private AlarmLogFileName As String
+    Private AllPISPRequest As Boolean
+    Private AllPI_SP_Index As Integer
+    Private AllPI_SP_Value As String
+    Public strAllPI_SP_Address As String
+    Private SetPoint(64) As TextBox
+    Private toolTip1 As New ToolTip()
+    Private cboUnitsExist As Boolean
+    Private Tot1Panel(64) As Panel, Tot2Panel(64) As Panel, AlmPanel(64) As Panel, TAlmPanel(64) As Panel, PAlmPanel(64) As Panel
+    Private lblBits(12) As Label, lblDescription(12) As Label
+    Friend lblValue(12) As Label
+    Private MonitorEnterTyped As Boolean
 
 #Region "windows"
     Friend WithEvents grbTRmonitor As System.Windows.Forms.GroupBox

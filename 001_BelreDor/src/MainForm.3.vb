@@ -9,7 +9,7 @@ Partial Public Class MainForm
     ''' AccessFormMarshal then invokes "AccessForm" (MainForm.vb), passing along "method" (method to be invoked) and "param"
     ''' (parameters passed to "AccessForm"
     ''' </summary>
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         'Stop the formload timer
         FormLoadTimer.Stop()
@@ -84,6 +84,7 @@ Partial Public Class MainForm
 
         'Create instance of class ComPorts...
         UserPort1 = New ComPorts
+        UserPort2 = New UtilComPorts
         ' Both sync flags start False before any port traffic.
         SyncCurrentActive = False       'this is used to prevent erroneous tq corrections.
         SyncAllActive = False           'this is used to prevent erroneous tq corrections.
@@ -570,7 +571,7 @@ Partial Public Class MainForm
     ''' Writers are closed before their streams so buffered lines reach the file first. Each test
     ''' checks only the stream, so a writer must be set whenever its stream is.
     ''' </summary>
-    Private Sub MainForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub MainForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         'Close the PI data logging file if it is open
         If (PIlogStream Is Nothing) = False Then
@@ -621,6 +622,23 @@ Partial Public Class MainForm
 
         ProcessTextboxInput()       ' rtbMonitor responds when text is changed.
 
+    End Sub
+
+    ''' <summary>
+    ''' When the change is the Enter the user just typed (flagged by rtbMonitor_KeyPress), the
+    ''' text typed after the last line break or "&gt;" prompt is queued as one command.
+    ''' </summary>
+    Private Sub ProcessTextboxInput()
+        If Not MonitorEnterTyped Then Exit Sub
+        MonitorEnterTyped = False
+        Dim txt As String = rtbMonitor.Text
+        Dim lineEnd As Integer = rtbMonitor.SelectionStart - 1      ' the line break just typed
+        If lineEnd < 1 OrElse lineEnd > txt.Length Then Exit Sub
+        Dim lineStart As Integer = txt.LastIndexOfAny(New Char() {ChrW(10), ChrW(13), ">"c}, lineEnd - 1) + 1
+        Dim command As String = Trim(txt.Substring(lineStart, lineEnd - lineStart))
+        If command <> "" Then
+            SendComandToTxQueue(command)
+        End If
     End Sub
 
     ''' <summary>

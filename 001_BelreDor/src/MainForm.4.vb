@@ -701,6 +701,8 @@ Partial Public Class MainForm
         Select Case Asc(e.KeyChar)
             Case 8
                 UserPort1.WriteToComPort(Chr(8))
+            Case 13
+                MonitorEnterTyped = True        ' ProcessTextboxInput sends the typed line
             Case Else
         End Select
     End Sub

@@ -757,14 +757,14 @@ Partial Public Class MainForm
         If Mode = "V" Then
             tempIndex = InStr(allGiDevices(CurDevInd).VolFlowUnits, tempStr)
             If tempIndex > 0 Then     'do not read  from PI. reads only G.I parameter.
-                RetStr = Left(allGiDevices(CurDevInd).VolFlowUnits, tempIndex - 1)
+                RetStr = Strings.Left(allGiDevices(CurDevInd).VolFlowUnits, tempIndex - 1)
             Else
                 RetStr = "%*s"
             End If
         Else
             tempIndex = InStr(allGiDevices(CurDevInd).MassFlowUnits, tempStr)
             If tempIndex > 0 Then
-                RetStr = Left(allGiDevices(CurDevInd).MassFlowUnits, tempIndex - 1)
+                RetStr = Strings.Left(allGiDevices(CurDevInd).MassFlowUnits, tempIndex - 1)
             Else
                 RetStr = " "
             End If
@@ -785,7 +785,7 @@ Partial Public Class MainForm
         Else
             tempIndex = InStr(allGiDevices(PIindex).MassFlowUnits, tempStr)
             If tempIndex > 0 Then
-                RetStr = Left(allGiDevices(PIindex).MassFlowUnits, tempIndex - 1)
+                RetStr = Strings.Left(allGiDevices(PIindex).MassFlowUnits, tempIndex - 1)
             Else
                 ' Unlike GetTotalUnits, a mass unit without "/" gives "%*s" here.
                 RetStr = "%*s"

@@ -22,7 +22,7 @@ Partial Public Class MainForm
 
     Public strCurrentAddress As String
     Public CurDevInd As Integer
-    Public myDeviceName() As String
+    Public myDeviceName(64) As String
     Friend LastIndex As Integer
     Friend CurDevIndexTmp As Integer
     Friend LastPIIndex As Integer
@@ -31,7 +31,7 @@ Partial Public Class MainForm
     Friend AllDev As Integer
     Friend TotalRecPVNumber As Integer
     Friend AllDevSynchronized As Boolean
-    Friend Totalizer As Label()
+    Friend Totalizer(64) As Label
     Friend RunAllPIupdateActive As Boolean
     Friend SyncAllActive As Boolean
     Friend PIlogStream As System.IO.Stream

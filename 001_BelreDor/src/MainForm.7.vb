@@ -23,23 +23,23 @@ Partial Public Class MainForm
     Friend GlobalTotalizerRequest As String
     Friend GlobalTotalizer2Request As String
 
-    Friend DeviceNum() As Label
-    Friend TagName() As Label
-    Friend FlowRate() As Label
-    Friend VolFlowRate() As Label
-    Friend Totalizer2() As Label
-    Friend GasTemp() As Label
-    Friend GasPres() As Label
-    Friend FlowAlarm() As Label
-    Friend TempAlarm() As Label
-    Friend PresAlarm() As Label
-    Friend DiagEvents() As Label
-    Friend DiagSysEvents() As Label
-    Friend Tot1OnOff() As Button
-    Friend Tot2OnOff() As Button
-    Friend AlmOnOff() As Button
-    Friend TAlmOnOff() As Button
-    Friend PAlmOnOff() As Button
+    Friend DeviceNum(64) As Label
+    Friend TagName(64) As Label
+    Friend FlowRate(64) As Label
+    Friend VolFlowRate(64) As Label
+    Friend Totalizer2(64) As Label
+    Friend GasTemp(64) As Label
+    Friend GasPres(64) As Label
+    Friend FlowAlarm(64) As Label
+    Friend TempAlarm(64) As Label
+    Friend PresAlarm(64) As Label
+    Friend DiagEvents(64) As Label
+    Friend DiagSysEvents(64) As Label
+    Friend Tot1OnOff(64) As Button
+    Friend Tot2OnOff(64) As Button
+    Friend AlmOnOff(64) As Button
+    Friend TAlmOnOff(64) As Button
+    Friend PAlmOnOff(64) As Button
     Friend AlarmLogFileOpened As Boolean
     Friend ALsw As StreamWriter
     Friend Total1HitLimit As Boolean

@@ -18,6 +18,7 @@ Public Class UGT_Import
     Public Array_Loaded As Boolean = False
     Friend EEPROM_ImportActive As Boolean = False       'Active when first "mw,..." command is sent and changes to inactive when last "mw,..." command is replayed by Rx Thread
     Private StringToPrint As String
+    Private Const vbKeyTab As Integer = 9, vbKeyLineFeed As Integer = 10, vbKeyReturn As Integer = 13
     Public EE_AddressLimit As Integer
     Public EE_AddressMaximum As Integer
     ''' <summary>

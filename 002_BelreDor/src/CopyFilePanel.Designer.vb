@@ -38,6 +38,8 @@ Partial Class CopyFilePanel
         Me.Label10 = New System.Windows.Forms.Label()
         Me.lblAOut = New System.Windows.Forms.Label()
         Me.lblAnaloOutput = New System.Windows.Forms.Label()
+        Me.Label11 = New System.Windows.Forms.Label()
+        Me.lblModeBus = New System.Windows.Forms.Label()
         Me.GroupBox2.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -59,6 +61,8 @@ Partial Class CopyFilePanel
         '
         'GroupBox2
         '
+        Me.GroupBox2.Controls.Add(Me.lblModeBus)
+        Me.GroupBox2.Controls.Add(Me.Label11)
         Me.GroupBox2.Controls.Add(Me.lblAnaloOutput)
         Me.GroupBox2.Controls.Add(Me.lblAOut)
         Me.GroupBox2.Controls.Add(Me.Label10)
@@ -100,6 +104,8 @@ Partial Class CopyFilePanel
         Me.GroupBox2.Controls.SetChildIndex(Me.ResetValuesButton, 0)
         Me.GroupBox2.Controls.SetChildIndex(Me.lblAOut, 0)
         Me.GroupBox2.Controls.SetChildIndex(Me.lblAnaloOutput, 0)
+        Me.GroupBox2.Controls.SetChildIndex(Me.Label11, 0)
+        Me.GroupBox2.Controls.SetChildIndex(Me.lblModeBus, 0)
         '
         'Label1
         '
@@ -287,6 +293,26 @@ Partial Class CopyFilePanel
         Me.lblAnaloOutput.TabIndex = 23
         Me.lblAnaloOutput.Text = "**********"
         '
+        'Label11
+        '
+        Me.Label11.AutoSize = True
+        Me.Label11.Location = New System.Drawing.Point(9, 266)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Size = New System.Drawing.Size(64, 20)
+        Me.Label11.TabIndex = 24
+        Me.Label11.Text = "ModBus:"
+        '
+        'lblModeBus
+        '
+        Me.lblModeBus.AutoSize = True
+        Me.lblModeBus.BackColor = System.Drawing.Color.White
+        Me.lblModeBus.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lblModeBus.Location = New System.Drawing.Point(150, 266)
+        Me.lblModeBus.Name = "lblModeBus"
+        Me.lblModeBus.Size = New System.Drawing.Size(71, 22)
+        Me.lblModeBus.TabIndex = 25
+        Me.lblModeBus.Text = "**********"
+        '
         'CopyFilePanel
         '
         Me.Name = "CopyFilePanel"
@@ -316,5 +342,7 @@ Partial Class CopyFilePanel
     Friend WithEvents Label10 As System.Windows.Forms.Label
     Friend WithEvents lblAOut As System.Windows.Forms.Label
     Friend WithEvents lblAnaloOutput As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents lblModeBus As System.Windows.Forms.Label
 
 End Class

@@ -1,0 +1,67 @@
+''' <summary>
+''' Starts the program once for the whole test run, as its own entry point does (My.Application
+''' with MainForm's default instance), on a thread of its own that runs the message loop.
+''' Tests reach the program's objects through OnUi, which runs code on that thread.
+''' </summary>
+Public Class ProgramHost
+    Implements IDisposable
+
+    Private ReadOnly uiThread As Thread
+    Private failure As Exception
+
+    Public Sub New()
+        uiThread = New Thread(AddressOf RunProgram)
+        uiThread.SetApartmentState(ApartmentState.STA)
+        uiThread.IsBackground = True
+        uiThread.Start()
+        WaitFor(Function() Form IsNot Nothing AndAlso Form.IsHandleCreated AndAlso OnUi(Function() Form.FormLoaded), 60000)
+    End Sub
+
+    Private Sub RunProgram()
+        Try
+            GetType(BelreDor.MainForm).Assembly.EntryPoint.Invoke(Nothing, New Object() {New String() {}})
+        Catch ex As Exception
+            failure = ex
+        End Try
+    End Sub
+
+    ''' <summary>The main window: MainForm's default instance, which every class of the program uses.</summary>
+    Public ReadOnly Property Form As BelreDor.MainForm
+        Get
+            If failure IsNot Nothing Then Throw New Exception("The program stopped", failure)
+            ' My.Forms is kept per thread, so the window is looked up among the open forms.
+            Return Application.OpenForms.OfType(Of BelreDor.MainForm)().FirstOrDefault()
+        End Get
+    End Property
+
+    Public Function OnUi(Of T)(work As Func(Of T)) As T
+        Return CType(Form.Invoke(work), T)
+    End Function
+
+    Public Sub OnUi(work As Action)
+        Form.Invoke(work)
+    End Sub
+
+    ''' <summary>Waits until the condition holds, letting the program's timers and replies run.</summary>
+    Public Shared Sub WaitFor(condition As Func(Of Boolean), Optional timeoutMs As Integer = 10000)
+        Dim until As Date = Date.Now.AddMilliseconds(timeoutMs)
+        Do
+            Try
+                If condition() Then Return
+            Catch ex As NullReferenceException
+            End Try
+            If Date.Now > until Then Throw New TimeoutException("condition not met in " & timeoutMs & " ms")
+            Thread.Sleep(50)
+        Loop
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Form IsNot Nothing AndAlso Not Form.IsDisposed Then OnUi(Sub() Form.Close())
+        uiThread.Join(10000)
+    End Sub
+End Class
+
+<CollectionDefinition("Program")>
+Public Class ProgramCollection
+    Implements ICollectionFixture(Of ProgramHost)
+End Class
