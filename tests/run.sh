@@ -4,7 +4,9 @@ set -euo pipefail
 cd "$(dirname "$0")/.."
 dotnet build tests/BelreDor.Tests/BelreDor.Tests.vbproj -nologo -v q
 runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
-export MONO_IOMAP=all
+# The serial line with two simulated meters (addresses 11 and 12) that the job tests talk to.
+trap stubs/line/stop-line.sh EXIT
+eval "$(stubs/line/start-line.sh 11 12)"
 # The program saves its settings under HOME: give the tests a fresh one.
 export HOME="$(mktemp -d)"
 set +e

@@ -450,6 +450,7 @@ Partial Public Class ComPorts
                 ' InvalidOperationException, which the Catch below handles.
                 If Not SelectedPort.IsOpen Or PortChanged Then
                     SelectedPort.Open()
+                    SerialPump.Start(SelectedPort)
 
                     If SelectedPort.IsOpen Then
 

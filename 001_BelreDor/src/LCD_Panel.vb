@@ -9,7 +9,7 @@ Partial Public Class LCD_Panel
     Friend FormCompLoaded As Boolean = False
 
     ' The screen mode ("l,m") and screen time ("l,t") are not kept in allGiDevices, so the panel
-    ' keeps the values the device last reported (the designer defaults until a reply changes them).
+    ' keeps the values last read from or written to the device (the designer defaults until then).
     Private DeviceScreenMode As Integer = -1
     Private DeviceScreenTime As Decimal = 0
 
@@ -111,12 +111,14 @@ Partial Public Class LCD_Panel
                 strValue = "R"
             End If
             ComPorts.SendComandToTxQueue("l,m," & strValue)
+            DeviceScreenMode = ComboBox1.SelectedIndex
             CountCharToSend += 1
         End If
 
         If NumericUpDown1.Value <> DeviceScreenTime Then
             If NumericUpDown1.Value >= 1 And NumericUpDown1.Value <= 3600 Then
                 ComPorts.SendComandToTxQueue("l,t," & CInt(NumericUpDown1.Value))
+                DeviceScreenTime = NumericUpDown1.Value
                 CountCharToSend += 1
             Else
                 MessageBox.Show("OLED Screen Time must be within the range of [1-3600] Sec.!" & vbCrLf & "Please correct settings and try again!")

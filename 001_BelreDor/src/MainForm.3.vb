@@ -148,6 +148,7 @@ Partial Public Class MainForm
 
         'Identify which COM ports are available and load into array "myPortNames()"..
         UtilComPorts.FindComPorts()
+        ComPorts.FindComPorts()
 
         ' InitializeDisplayElements puts data into the display controls.
         ' SetInitialPortParameters reads from comprots.vb

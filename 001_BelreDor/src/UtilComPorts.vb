@@ -490,6 +490,7 @@ Public Class UtilComPorts
 
                 If (Me.SelectedPort.IsOpen = False Or PortChanged) Then
                     Me.SelectedPort.Open()
+                    SerialPump.Start(SelectedPort)
                     If (Me.SelectedPort.IsOpen) Then
 
                         ' 5000 ms is the limit for each Write. Past it, WriteToComPort catches a

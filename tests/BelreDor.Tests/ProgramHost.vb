@@ -10,6 +10,9 @@ Public Class ProgramHost
     Private failure As Exception
 
     Public Sub New()
+        ' The port saved by an earlier session: the line to the simulated meters (tests/run.sh).
+        Dim linePort As String = Environment.GetEnvironmentVariable("BELREDOR_LINE_PORT")
+        If linePort IsNot Nothing Then BelreDor.Settings.Default.ComPort = linePort
         uiThread = New Thread(AddressOf RunProgram)
         uiThread.SetApartmentState(ApartmentState.STA)
         uiThread.IsBackground = True

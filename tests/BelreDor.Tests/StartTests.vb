@@ -13,7 +13,8 @@ Public Class StartTests
         Assert.True(host.OnUi(Function() form.FormLoaded))
         ' Form1_Load reached its end: the tool tip is set and the motor status grid is built.
         Assert.NotNull(host.OnUi(Function() form.lblValue(12)))
-        ' The status line names the port state (OPEN or CLOSED) or says that no port was found.
-        ProgramHost.WaitFor(Function() host.OnUi(Function() form.rtbStatus.Text & form.ToolStripStatusLabel1.Text).Length > 0)
+        ' The status line names the saved port and its state, or the program says that no port was found.
+        Dim status As String = host.OnUi(Function() form.ToolStripStatusLabel4.Text & form.rtbStatus.Text)
+        Assert.Matches("Handshake: .*(OPEN|CLOSED)|No COM ports found", status)
     End Sub
 End Class
