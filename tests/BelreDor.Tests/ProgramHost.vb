@@ -37,6 +37,35 @@ Public Class ProgramHost
         End Get
     End Property
 
+    ''' <summary>Starts work on the program's thread without waiting for it: for a click that opens a modal dialog.</summary>
+    Public Sub Post(work As Action)
+        Form.BeginInvoke(work)
+    End Sub
+
+    ''' <summary>Waits for an open form of the given type (a dialog the program showed) and returns it.</summary>
+    Public Function WaitForForm(Of T As Form)(Optional timeoutMs As Integer = 10000) As T
+        Dim found As T = Nothing
+        WaitFor(Function()
+                    found = OnUi(Function() Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible))
+                    Return found IsNot Nothing
+                End Function, timeoutMs)
+        Return found
+    End Function
+
+    ''' <summary>Waits for a message box the program showed, closes it and returns its text.</summary>
+    Public Function CloseMessageBox(Optional timeoutMs As Integer = 10000) As String
+        Dim box As Form = Nothing
+        WaitFor(Function()
+                    box = OnUi(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible))
+                    Return box IsNot Nothing
+                End Function, timeoutMs)
+        ' Mono's message box draws its text itself and keeps it in a field of its own.
+        Dim textField = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim text As String = box.Text & ": " & If(textField Is Nothing, "", CStr(textField.GetValue(box)))
+        OnUi(Sub() box.Close())
+        Return text
+    End Function
+
     Public Function OnUi(Of T)(work As Func(Of T)) As T
         Return CType(Form.Invoke(work), T)
     End Function
