@@ -9,11 +9,12 @@ trap stubs/line/stop-line.sh EXIT
 eval "$(stubs/line/start-line.sh 11 12)"
 # The program saves its settings under HOME: give the tests a fresh one.
 export HOME="$(mktemp -d)"
+log="$HOME/tests.log"
 set +e
-xvfb-run -a mono "$runner" tests/BelreDor.Tests/bin/Debug/net48/BelreDor.Tests.dll -noshadow -parallel none "$@" | tee /tmp/belredor-tests.log
+xvfb-run -a mono "$runner" tests/BelreDor.Tests/bin/Debug/net48/BelreDor.Tests.dll -noshadow -parallel none "$@" | tee "$log"
 status=${PIPESTATUS[0]}
 set -e
-line=$(grep -E "^ *=== TEST EXECUTION SUMMARY|Total: [0-9]+" /tmp/belredor-tests.log | tail -1)
+line=$(grep -E "^ *=== TEST EXECUTION SUMMARY|Total: [0-9]+" "$log" | tail -1)
 total=$(sed -E 's/.*Total: ([0-9]+).*/\1/' <<<"$line"); failed=$(sed -E 's/.*Failed: ([0-9]+).*/\1/' <<<"$line"); errors=$(sed -E 's/.*Errors: ([0-9]+).*/\1/' <<<"$line"); skipped=$(sed -E 's/.*Skipped: ([0-9]+).*/\1/' <<<"$line")
 echo "$((total - failed - skipped)) passed, $((failed + errors)) failed, $skipped skipped"
 exit $status
