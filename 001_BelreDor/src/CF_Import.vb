@@ -2,7 +2,6 @@
 ''' Reads a configuration file written by CF_Export ("Product:MITEVIO", serial number, model
 ''' number, then "index[TAB]value" lines for addresses 0 to 119) and writes the values back with
 ''' one "mw,index,value" command per Timer1 tick, between "write,9,19870707" and "write,9,0".
-''' The meter's own serial number (1), model number (2) and RS-485 bus address (43) are kept.
 ''' </summary>
 Public Class CF_Import
     ''' <summary>
@@ -64,7 +63,6 @@ Public Class CF_Import
         Dim Lines() As String = System.IO.File.ReadAllLines(FileName)
         Dim TabInd, Index As Integer
         Dim Value As String
-        Dim Kept As String = ""
 
         Array_Loaded = False
         Button1.Enabled = False
@@ -98,8 +96,6 @@ Public Class CF_Import
                 Value = Mid(Lines(i), TabInd + 1)
                 If Index < 0 Or Index > 119 Or ValueCount > 119 Then
                     FileReadError += 1
-                ElseIf Index = 1 Or Index = 2 Or Index = 43 Then
-                    Kept = Kept & " " & Index
                 ElseIf Len(Value) > 0 Then
                     myIndex(ValueCount) = CStr(Index)
                     myValue(ValueCount) = Value
@@ -115,7 +111,6 @@ Public Class CF_Import
             lblError.Text = "Read Error Counter:" & FileReadError.ToString
             lblError.Visible = True
         End If
-        If Len(Kept) > 0 Then TextBox1.AppendText(vbCrLf & "Kept from this meter, not imported:" & Kept & vbCrLf)
         Array_Loaded = True
         Button1.Enabled = True
         Return ""
@@ -133,7 +128,7 @@ Public Class CF_Import
         End If
         If IDConfErrorCounter > 0 Then
             msg = "WARNING: Imported Configuration File was exported from a different meter (S/N: " & FileSN & ", Model: " & FileModel & ")!" & vbCrLf & _
-                  "Parameters highlighted in red differ from this meter. Its serial number, model number and RS-485 address are kept." & vbCrLf & _
+                  "Parameters highlighted in red differ from this meter." & vbCrLf & _
                   "Do You Want upload Calibration and Configuration Parameters to EEPROM?"
             If MsgBox(msg, style, title) = MsgBoxResult.Cancel Then Exit Sub
         End If

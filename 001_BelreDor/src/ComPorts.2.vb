@@ -120,16 +120,21 @@ Partial Public Class ComPorts
                 GetTxCommandInfo(TxQueue(0))
                 ' check if command should have SDI-12 address
                 If MainForm.RS232 = False Then
-                    ' During an all-device update, only the command that matches the active
-                    ' request goes to that request's own address: t,D or t,E for TM1, u with
-                    ' arguments for EU, and a,D or a,E for alarm. Every other command uses the
-                    ' current device address.
-                    If MainForm.RunAllPIupdateActive And MainForm.AllPI_TM1_Request Then
-                        If myCommandInfo.Command = "t" And myCommandInfo.NumOfArg = 1 And (myCommandInfo.Arguments(0) = "D" Or myCommandInfo.Arguments(0) = "E") Then
-                            txCommand = "!" & MainForm.strAllPI_TM1_Address & ","
-                        Else
-                            txCommand = "!" & MainForm.strCurrentAddress & ","
-                        End If
+                    ' A Commands > Global command goes to the broadcast address 00. During an
+                    ' all-device update, only the command that matches the active request goes
+                    ' to that request's own address: t,1,D or t,1,E for TM1, t,2,D or t,2,E for
+                    ' TM2, u with arguments for EU, and fa, ta or pa with D or E for the alarms.
+                    ' Every other command uses the current device address.
+                    If MainForm.AllPI_Glob_Request And TxQueue(0) = MainForm.AllPI_Glob_Command Then
+                        txCommand = "!00,"
+                    ElseIf MainForm.RunAllPIupdateActive And MainForm.AllPI_TM1_Request And TxQueue(0) = "t,1," & MainForm.AllPI_TM1_Value Then
+                        txCommand = "!" & MainForm.strAllPI_TM1_Address & ","
+                    ElseIf MainForm.RunAllPIupdateActive And MainForm.AllPI_TM2_Request And TxQueue(0) = "t,2," & MainForm.AllPI_TM2_Value Then
+                        txCommand = "!" & MainForm.strAllPI_TM2_Address & ","
+                    ElseIf MainForm.RunAllPIupdateActive And MainForm.AllPI_TAlm_Request And TxQueue(0) = "ta," & MainForm.AllPI_TAlm_Value Then
+                        txCommand = "!" & MainForm.strAllPI_TAlm_Address & ","
+                    ElseIf MainForm.RunAllPIupdateActive And MainForm.AllPI_PAlm_Request And TxQueue(0) = "pa," & MainForm.AllPI_PAlm_Value Then
+                        txCommand = "!" & MainForm.strAllPI_PAlm_Address & ","
                     ElseIf MainForm.RunAllPIupdateActive And MainForm.AllPI_EU_Request Then
                         If myCommandInfo.Command = "u" And myCommandInfo.NumOfArg > 0 Then
                             txCommand = "!" & MainForm.strAllPI_EU_Address & ","
@@ -137,7 +142,7 @@ Partial Public Class ComPorts
                             txCommand = "!" & MainForm.strCurrentAddress & ","
                         End If
                     ElseIf MainForm.RunAllPIupdateActive And MainForm.AllPI_Alm_Request Then
-                        If myCommandInfo.Command = "a" And myCommandInfo.NumOfArg = 1 And (myCommandInfo.Arguments(0) = "D" Or myCommandInfo.Arguments(0) = "E") Then
+                        If myCommandInfo.Command = "fa" And myCommandInfo.NumOfArg = 1 And (myCommandInfo.Arguments(0) = "D" Or myCommandInfo.Arguments(0) = "E") Then
                             txCommand = "!" & MainForm.strAllPI_Alm_Address & ","
                         Else
                             txCommand = "!" & MainForm.strCurrentAddress & ","

@@ -31,6 +31,18 @@ Partial Public Class ComPorts
 			If statusText = "CM" Then
 				argument = Mid(Reply, delimPos + 1)
 				If Len(argument) > 0 Then
+					' H/W RS485 Address (HW_RS485Find) probes an address with "cm": a CM reply
+					' means a meter answers there, during a search or after an address change.
+					If HW_RS485Find.SearchAddress_Active Then
+						HW_RS485Find.AddressFound = True
+						HW_RS485Find.lblReply.Text = Reply
+					ElseIf HW_RS485Find.NewAddressCheck_Request Then
+						HW_RS485Find.AddressChanged_Success = True
+						HW_RS485Find.lblNotify1.ForeColor = Color.Green
+						HW_RS485Find.lblNotify1.Text = "Success: new address is " & HW_RS485Find.txtNewAddress.Text
+						HW_RS485Find.lblNotify1.Visible = True
+						HW_RS485Find.NewAddressCheck_Request = False
+					End If
 					' The raw argument is stored before the Select checks it. A mode outside 0..3
 					' still ends up in ControlMode; only the status bar text is skipped.
 					allGiDevices(My.Forms.MainForm.CurDevInd).ControlMode = argument

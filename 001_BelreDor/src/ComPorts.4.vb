@@ -145,6 +145,7 @@ Partial Public Class ComPorts
                                 If EE_Access.EE_Access_Active Then
                                     EE_Access.lblMR_Reply.Text = Reply
                                 End If
+                                If EditConfig.ReadyToReadEE AndAlso Val(myCommandInfo.Arguments(0)) >= 300 AndAlso Val(myCommandInfo.Arguments(0)) <= 312 Then EditConfig.txtBoxes(CInt(myCommandInfo.Arguments(0)) - 300).Text = Reply
 
                                 ' Each flag is True when that panel has no instance. The code
                                 ' below touches a panel only when its flag is False, so replies
@@ -385,6 +386,12 @@ Partial Public Class ComPorts
                                             Case Else
                                                 Console.WriteLine("Data not valid: " & Reply)
                                         End Select
+                                    Case "222", "223", "224", "225", "226", "227", "228", "229", "230", "231", "232", "233"
+                                        ' The DRC coefficients DRC_Tuning reads go to the DRC_Form boxes whose
+                                        ' labels carry these register numbers.
+                                        Dim drcBoxes() As System.Windows.Forms.TextBox = {DRC_Form.txtK0, DRC_Form.txtK1, DRC_Form.txtK2, DRC_Form.txtG0, DRC_Form.txtG1, DRC_Form.txtG2, _
+                                            DRC_Form.txtK0F, DRC_Form.txtK1F, DRC_Form.txtK2F, DRC_Form.txtG0F, DRC_Form.txtG1F, DRC_Form.txtG2F}
+                                        drcBoxes(CInt(myCommandInfo.Arguments(0)) - 222).Text = Reply
                                     Case "1000"   'backdoor
                                         Select Case (Len(Reply))
                                             Case Is > 0

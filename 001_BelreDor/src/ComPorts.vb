@@ -459,6 +459,9 @@ Partial Public Class ComPorts
                         SelectedPort.ReadTimeout = 5000
                         SelectedPort.WriteTimeout = 5000
 
+                        ' A reopened port still holds the handlers of its earlier opening: attach them once.
+                        RemoveHandler SelectedPort.DataReceived, SerialDataReceivedEventHandler1
+                        RemoveHandler SelectedPort.ErrorReceived, SerialErrorReceivedEventHandler1
                         AddHandler SelectedPort.DataReceived, SerialDataReceivedEventHandler1
                         AddHandler SelectedPort.ErrorReceived, SerialErrorReceivedEventHandler1
 

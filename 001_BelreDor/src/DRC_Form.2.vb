@@ -380,4 +380,142 @@ Partial Public Class DRC_Form
             e.Handled = True
         End If
     End Sub
+    Private Sub txtK0_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtK0.KeyPress
+        Dim KeyAscii As Integer = Asc(e.KeyChar)
+        'Accept numbers, backspace, period
+        If Not IsNumeric(Chr(KeyAscii)) And Not KeyAscii = 8 And Not KeyAscii = 46 Then
+            If KeyAscii = 13 Then
+                If Val(txtK0.Text) >= 0 And Val(txtK0.Text) <= 1.0 Then
+                    ComPorts.SendComandToTxQueue("mw,222," & txtK0.Text)
+                Else
+                    MessageBox.Show("DRC K0 Value is out of the range [0-1.0]: " & txtK0.Text & vbNewLine & "Please correct K0 settings and try again!")
+                End If
+            Else
+                'Cancel the non-number
+                KeyAscii = 0
+            End If
+        End If
+        If KeyAscii = 0 Then
+            e.Handled = True
+        End If
+    End Sub
+    Private Sub txtG0_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtG0.KeyPress
+        Dim KeyAscii As Integer = Asc(e.KeyChar)
+        'Accept numbers, backspace, period
+        If Not IsNumeric(Chr(KeyAscii)) And Not KeyAscii = 8 And Not KeyAscii = 46 Then
+            If KeyAscii = 13 Then
+                If Val(txtG0.Text) >= 0 And Val(txtG0.Text) <= 10.0 Then
+                    ComPorts.SendComandToTxQueue("mw,225," & txtG0.Text)
+                Else
+                    MessageBox.Show("DRC G0 Value is out of the range [0-10.0]: " & txtG0.Text & vbNewLine & "Please correct G0 settings and try again!")
+                End If
+            Else
+                'Cancel the non-number
+                KeyAscii = 0
+            End If
+        End If
+        If KeyAscii = 0 Then
+            e.Handled = True
+        End If
+    End Sub
+    Private Sub txtK2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtK2.KeyPress
+        Dim KeyAscii As Integer = Asc(e.KeyChar)
+        'Accept numbers, backspace, period
+        If Not IsNumeric(Chr(KeyAscii)) And Not KeyAscii = 8 And Not KeyAscii = 46 Then
+            If KeyAscii = 13 Then
+                If Val(txtK2.Text) >= 0 And Val(txtK2.Text) <= 1.0 Then
+                    ComPorts.SendComandToTxQueue("mw,224," & txtK2.Text)
+                Else
+                    MessageBox.Show("DRC K2 Value is out of the range [0-1.0]: " & txtK2.Text & vbNewLine & "Please correct K2 settings and try again!")
+                End If
+            Else
+                'Cancel the non-number
+                KeyAscii = 0
+            End If
+        End If
+        If KeyAscii = 0 Then
+            e.Handled = True
+        End If
+    End Sub
+    Private Sub txtG2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtG2.KeyPress
+        Dim KeyAscii As Integer = Asc(e.KeyChar)
+        'Accept numbers, backspace, period
+        If Not IsNumeric(Chr(KeyAscii)) And Not KeyAscii = 8 And Not KeyAscii = 46 Then
+            If KeyAscii = 13 Then
+                If Val(txtG2.Text) >= 0 And Val(txtG2.Text) <= 10.0 Then
+                    ComPorts.SendComandToTxQueue("mw,227," & txtG2.Text)
+                Else
+                    MessageBox.Show("DRC G2 Value is out of the range [0-10.0]: " & txtG2.Text & vbNewLine & "Please correct G2 settings and try again!")
+                End If
+            Else
+                'Cancel the non-number
+                KeyAscii = 0
+            End If
+        End If
+        If KeyAscii = 0 Then
+            e.Handled = True
+        End If
+    End Sub
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        txtK0.Text = "0.0"
+        txtG0.Text = "0.0"
+        ComPorts.SendComandToTxQueue("mw,222," & txtK0.Text)
+        ComPorts.SendComandToTxQueue("mw,225," & txtG0.Text)
+    End Sub
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        txtK0.Text = K0_Hold
+        txtG0.Text = G0_Hold
+        ComPorts.SendComandToTxQueue("mw,222," & txtK0.Text)
+        ComPorts.SendComandToTxQueue("mw,225," & txtG0.Text)
+    End Sub
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+        txtK1.Text = "0.0"
+        txtG1.Text = "0.0"
+        ComPorts.SendComandToTxQueue("mw,223," & txtK1.Text)
+        ComPorts.SendComandToTxQueue("mw,226," & txtG1.Text)
+    End Sub
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+        txtK1.Text = K1_Hold
+        txtG1.Text = G1_Hold
+        ComPorts.SendComandToTxQueue("mw,223," & txtK1.Text)
+        ComPorts.SendComandToTxQueue("mw,226," & txtG1.Text)
+    End Sub
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
+        txtK2.Text = "0.0"
+        txtG2.Text = "0.0"
+        ComPorts.SendComandToTxQueue("mw,224," & txtK2.Text)
+        ComPorts.SendComandToTxQueue("mw,227," & txtG2.Text)
+    End Sub
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
+        txtK2.Text = K2_Hold
+        txtG2.Text = G2_Hold
+        ComPorts.SendComandToTxQueue("mw,224," & txtK2.Text)
+        ComPorts.SendComandToTxQueue("mw,227," & txtG2.Text)
+    End Sub
+    ' Clear All and Restore All do what the Clear and Restore buttons of every group do.
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
+        Button1_Click(sender, e) : Button1F_Click(sender, e)
+        Button3_Click(sender, e) : Button3F_Click(sender, e)
+        Button5_Click(sender, e) : Button5F_Click(sender, e)
+    End Sub
+    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
+        Button2_Click(sender, e) : Button2F_Click(sender, e)
+        Button4_Click(sender, e) : Button4F_Click(sender, e)
+        Button6_Click(sender, e) : Button6F_Click(sender, e)
+    End Sub
+    Private Sub btnPrintForm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrintForm.Click
+        PrintForm1.Print(Me, Microsoft.VisualBasic.PowerPacks.Printing.PrintForm.PrintOption.ClientAreaOnly)
+    End Sub
+    ' Prints the chart alone: its picture on one page.
+    Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
+        Dim chartPicture As New Bitmap(Chart1.Width, Chart1.Height)
+        Chart1.DrawToBitmap(chartPicture, New Rectangle(0, 0, Chart1.Width, Chart1.Height))
+        Dim chartDocument As New System.Drawing.Printing.PrintDocument
+        AddHandler chartDocument.PrintPage, Sub(s As Object, pe As System.Drawing.Printing.PrintPageEventArgs) pe.Graphics.DrawImage(chartPicture, pe.MarginBounds.Location)
+        Try
+            chartDocument.Print()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+        End Try
+    End Sub
 End Class

@@ -385,8 +385,9 @@ Partial Public Class FindDirectoriesPanel
                     ' USER at index 43 included.
                     If (cmbMassUnits.SelectedIndex < 44) Then
                         ' Comparing against the stored device value keeps a selection that only
-                        ' echoes the device state from being sent back as a command.
-                        If (cmbMassUnits.SelectedItem.ToString() <> allGiDevices(MainForm.CurDevInd).MassFlowUnits) Then
+                        ' echoes the device state from being sent back as a command. The stored
+                        ' value keeps the device's padding spaces; the combo entries have none.
+                        If (cmbMassUnits.SelectedItem.ToString() <> Replace(allGiDevices(MainForm.CurDevInd).MassFlowUnits, " ", "")) Then
                             SendComandToTxQueue("u," & cmbMassUnits.SelectedItem.ToString())
                         End If
                     End If
@@ -405,7 +406,7 @@ Partial Public Class FindDirectoriesPanel
                 If (cmbVolumUnits.SelectedIndex >= 0) Then
                     ' The bound 16 equals the number of volume flow entries.
                     If (cmbVolumUnits.SelectedIndex < 16) Then
-                        If (cmbVolumUnits.SelectedItem.ToString() <> allGiDevices(MainForm.CurDevInd).VolFlowUnits) Then
+                        If (cmbVolumUnits.SelectedItem.ToString() <> Replace(allGiDevices(MainForm.CurDevInd).VolFlowUnits, " ", "")) Then
                             SendComandToTxQueue("vu," & cmbVolumUnits.SelectedItem.ToString())
                         End If
                     End If

@@ -130,7 +130,9 @@ Partial Public Class LCD_Panel
             CountCharToSend += 1
         End If
 
-        ' Box i is bit i; the mask goes out as "0x" and four hex digits, e.g. 0x0015.
+        ' Box i is bit i; the mask goes out as "0x" and four hex digits, e.g. 0x0015. The bits above
+        ' the six boxes keep the device's value.
+        iMask = CInt(Val("&H" & ComPorts.allGiDevices(MainForm.CurDevInd).LCD_Mask)) And Not &H3F
         For i As Integer = 0 To 5
             If chkMask(i) IsNot Nothing AndAlso chkMask(i).Checked Then iMask = iMask Or (1 << i)
         Next

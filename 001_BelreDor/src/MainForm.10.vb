@@ -340,6 +340,75 @@ Partial Public Class MainForm
 
     End Sub
 
+    ''' <summary>
+    ''' Commands > Global: the command goes to every meter on the bus at once, at the broadcast
+    ''' address 00 (ProcessTxQueue); no meter answers it. The Global*Request value repaints the
+    ''' matching buttons of the all-devices table on its next update.
+    ''' </summary>
+    Private Sub SendGlobalCommand(ByVal Command As String)
+        If UserPort1.PortOpen = False Then
+            UserPort1.PortOpen = UserPort1.OpenComPort()
+            UserPort1.ReadyToTransmit = True
+            AccessForm("DisplayCurrentSettings", "", Color.Black)
+            AccessForm("DisplayStatus", "", Color.Black)
+        End If
+        AllPI_Glob_Command = Command
+        AllPI_Glob_Request = True
+        ComPorts.SendComandToTxQueue(Command)
+    End Sub
+    ' Flow Alarm > Enable / Disable
+    Private Sub EnableToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles EnableToolStripMenuItem.Click
+        GlobalAlarmRequest = "E"
+        SendGlobalCommand("fa,E")
+    End Sub
+    Private Sub DisableToolStripMenuItem2_Click(sender As System.Object, e As System.EventArgs) Handles DisableToolStripMenuItem2.Click
+        GlobalAlarmRequest = "D"
+        SendGlobalCommand("fa,D")
+    End Sub
+    ' Temp. Alarm > Enable / Disable
+    Private Sub EnableToolStripMenuItem1_Click(sender As System.Object, e As System.EventArgs) Handles EnableToolStripMenuItem1.Click
+        GlobalTAlarmRequest = "E"
+        SendGlobalCommand("ta,E")
+    End Sub
+    Private Sub DisableToolStripMenuItem3_Click(sender As System.Object, e As System.EventArgs) Handles DisableToolStripMenuItem3.Click
+        GlobalTAlarmRequest = "D"
+        SendGlobalCommand("ta,D")
+    End Sub
+    ' Pres. Alarm > Enable / Disable
+    Private Sub EnableToolStripMenuItem2_Click(sender As System.Object, e As System.EventArgs) Handles EnableToolStripMenuItem2.Click
+        GlobalPAlarmRequest = "E"
+        SendGlobalCommand("pa,E")
+    End Sub
+    Private Sub DisableToolStripMenuItem4_Click(sender As System.Object, e As System.EventArgs) Handles DisableToolStripMenuItem4.Click
+        GlobalPAlarmRequest = "D"
+        SendGlobalCommand("pa,D")
+    End Sub
+    ' Totalizer #1 > Enable / Disable
+    Private Sub RunToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles RunToolStripMenuItem.Click
+        GlobalTotalizerRequest = "E"
+        SendGlobalCommand("t,1,E")
+    End Sub
+    Private Sub StopToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles StopToolStripMenuItem.Click
+        GlobalTotalizerRequest = "D"
+        SendGlobalCommand("t,1,D")
+    End Sub
+    ' Totalizer #2 > Enable (DisableToolStripMenuItem) / Disable (ManualOnToolStripMenuItem)
+    Private Sub DisableToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles DisableToolStripMenuItem.Click
+        GlobalTotalizer2Request = "E"
+        SendGlobalCommand("t,2,E")
+    End Sub
+    Private Sub ManualOnToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ManualOnToolStripMenuItem.Click
+        GlobalTotalizer2Request = "D"
+        SendGlobalCommand("t,2,D")
+    End Sub
+    ' SS Relay > Disable / Manual On (relay modes 0 and 15 of OptOutPanel)
+    Private Sub DisableToolStripMenuItem1_Click(sender As System.Object, e As System.EventArgs) Handles DisableToolStripMenuItem1.Click
+        SendGlobalCommand("r,D")
+    End Sub
+    Private Sub ManualOnToolStripMenuItem1_Click(sender As System.Object, e As System.EventArgs) Handles ManualOnToolStripMenuItem1.Click
+        SendGlobalCommand("r,M")
+    End Sub
+
     Private Sub GasMixtureToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
         Dim I As Integer
         ' MixtureActive is raised before the port is opened and before the index table is reset.
@@ -438,7 +507,7 @@ Partial Public Class MainForm
         ComPorts.SendComandToTxQueue("f")
     End Sub
 
-    Private Sub DRCTuningToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub DRCTuningToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles DRCTuningToolStripMenuItem.Click
         DRC_Tuning()
 
     End Sub
@@ -567,7 +636,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub ADCReferenceCalibrationToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ADCReferenceCalibrationToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ADCReferenceCalibrationToolStripMenuItem.Click
         Dim TmpStrg As String
         Dim answer As MsgBoxResult
         TmpStrg = "WARNING: Your ZFM’s ADC Reference was calibrated at the factory. There is no need" + vbNewLine + _
@@ -620,7 +689,7 @@ Partial Public Class MainForm
     End Sub
 
 
-    Private Sub ToolsMenuItemMGTRescaling_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ToolsMenuItemMGTRescaling_Click(sender As System.Object, e As System.EventArgs) Handles ToolsMenuItemMGTRescaling.Click
         Dim TmpStrg As String
         Dim answer As MsgBoxResult
         TmpStrg = "WARNING: Proceeding with this may cause change of the Instrument Main Gas Table Calibration and Configuration Parameters! Please be fully aware of the effect of the changes  you are going to make! " + vbNewLine + "Do You Want to Rescale Main Gas Table for different Gas or Flow Range?"
@@ -649,7 +718,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub UtilityPortSettingsToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub UtilityPortSettingsToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles UtilityPortSettingsToolStripMenuItem.Click
         UtilComPortSettings()
 
     End Sub
@@ -668,7 +737,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub mnu_Commands_OpenUtilTerminal_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub mnu_Commands_OpenUtilTerminal_Click(sender As System.Object, e As System.EventArgs) Handles mnu_Commands_OpenUtilTerminal.Click
         OpenUtilTerminalWindow()
 
     End Sub

@@ -125,7 +125,7 @@ Partial Public Class MainForm
         UserPort2.ReadyToTransmit = True
     End Sub
 
-    Private Sub mnuCommands_OpenOrClosePort2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuCommands_OpenOrClosePort2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCommands_OpenOrClosePort2.Click
         'Do Nothing
     End Sub
 
@@ -202,7 +202,7 @@ Partial Public Class MainForm
         ComPorts.SendComandToTxQueue("de,r")
     End Sub
 
-    Private Sub SetSpanToolStripMenuItem_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SetSpanToolStripMenuItem_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetSpanToolStripMenuItem.Click
         Dim str As String
         Dim Style As MsgBoxStyle
         Dim title As String
@@ -260,11 +260,11 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub EditPrimaryGTMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub EditPrimaryGTMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EditPrimaryGTMenuItem1.Click
         EditPrimaryGasTable()
     End Sub
 
-    Private Sub ExportToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ExportToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExportToolStripMenuItem1.Click
         ExportUGTConfigFile()
     End Sub
     Private Sub ExportUGTConfigFile()
@@ -317,7 +317,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub ImportToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ImportToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImportToolStripMenuItem1.Click
         ImportUGTConfigFile()
     End Sub
     Private Sub ImportUGTConfigFile()
@@ -367,7 +367,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub ReconfigurationUsingKFactorToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ReconfigurationUsingKFactorToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReconfigurationUsingKFactorToolStripMenuItem.Click
         Dim str As String
         Dim Style As MsgBoxStyle
         Dim title As String
@@ -428,7 +428,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub SetPGTSpanInitializeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SetPGTSpanInitializeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetPGTSpanInitializeToolStripMenuItem.Click
         Dim str As String
         Dim Style As MsgBoxStyle
         Dim title As String

@@ -80,6 +80,36 @@ Partial Public Class MainForm
         End If
     End Sub
 
+    ''' <summary>
+    ''' Asks for confirmation before the linearization table calibration dialog opens; the dialog
+    ''' reads the table itself when it loads.
+    ''' </summary>
+    Private Sub LinearizationTableToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinearizationTableToolStripMenuItem.Click
+
+        Dim MyMessage As String = "WARNING: Proceeding with this may cause loosing of the Instrument original Linearization Table!" & Chr(13) & Chr(10) & "Do You Want to Calibrate Gas Flow Linearization Table?"
+        Dim res As MsgBoxResult
+        Dim Mybuttons As MsgBoxStyle = MsgBoxStyle.OkCancel Or MsgBoxStyle.Information Or MsgBoxStyle.DefaultButton2
+        Dim Mytitle As String = "Click [OK] to Proceed, [Cancel] to Quit"
+
+        If UserPort1.PortOpen = False Then
+            UserPort1.PortOpen = UserPort1.OpenComPort()
+            UserPort1.ReadyToTransmit = True
+            AccessForm("DisplayCurrentSettings", "", Color.Black)
+            AccessForm("DisplayStatus", "", Color.Black)
+        End If
+
+        ComPorts.SendComandToTxQueue("mw,1000,1")
+        ComPorts.SendComandToTxQueue("di")
+        ComPorts.SendComandToTxQueue("u")
+        res = MsgBox(MyMessage, Mybuttons, Mytitle)
+
+        If res = vbOK Then
+            ' The dialog reads flow in %F.S.; the units in effect now are restored when it closes.
+            EU_Hold = ComPorts.allGiDevices(CurDevInd).VolFlowUnits
+            LTCalibration.ShowDialog()
+        End If
+    End Sub
+
     Private Sub GasMixtureCreatorToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GasMixtureCreatorToolStripMenuItem.Click
 
         If UserPort1.PortOpen = False Then

@@ -28,6 +28,8 @@ Partial Public Class MainForm
     ''' Cleared when a transmitted frame starts with "!00".
     ''' </summary>
     Friend AllPI_Glob_Request As Boolean
+    ''' <summary>The Commands > Global command that goes to the broadcast address 00 while AllPI_Glob_Request is set.</summary>
+    Friend AllPI_Glob_Command As String
 
     Private AccessFormMarshalDelegate1 As AccessFormMarshalDelegate
 
@@ -159,6 +161,9 @@ Partial Public Class MainForm
                     If byteCount <> "00" Then
                         tmrRxTimeOut.Start()
                     Else
+                        ' A Commands > Global command goes out once: no meter answers it, so it
+                        ' leaves the queue here.
+                        If AllPI_Glob_Request And ComPorts.TxQueueTailIndex > 0 Then UserPort1.RecupTxQueue()
                         AllPI_Glob_Request = False  '  == there are no remaining devices on the chain to update
                     End If
                 Else

@@ -227,7 +227,8 @@ Partial Public Class MainForm
         ' assigned from ButtonTextOpenPort or ButtonTextClosePort. Setting it from any other
         ' string with the same words would send every click to the close branch.
         If mnuCommands_OpenOrClosePort1.Text Is ButtonTextOpenPort Then
-            UserPort1.OpenComPort()
+            UserPort1.PortOpen = UserPort1.OpenComPort()
+            UserPort1.ReadyToTransmit = True
             ' The label flips only if the port really opened, so a failed open leaves "open" on
             ' the menu.
             If UserPort1.SelectedPort.IsOpen Then

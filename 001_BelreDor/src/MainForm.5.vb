@@ -448,6 +448,30 @@ Partial Public Class MainForm
         End If
 
     End Sub
+    ''' <summary>
+    ''' Run PI Update (All): each tick asks the meter at strCurrentAddress for its PI data. The PI
+    ''' reply's parser fills its row of the all-devices table, moves to the next meter and starts
+    ''' the timer again. An On/Off button clicked in the table is sent first; ProcessTxQueue sends
+    ''' it to that button's meter.
+    ''' </summary>
+    Private Sub tmrAllPIRead_Tick(sender As System.Object, e As System.EventArgs) Handles tmrAllPIRead.Tick
+
+        tmrAllPIRead.Stop()
+        If RunAllPIupdateActive = False Then Exit Sub
+
+        If TxQueueTailIndex > 17 Then
+            tmrAllPIRead.Start()
+            Exit Sub
+        End If
+
+        If AllPI_TM1_Request Then SendComandToTxQueue("t,1," & AllPI_TM1_Value)
+        If AllPI_TM2_Request Then SendComandToTxQueue("t,2," & AllPI_TM2_Value)
+        If AllPI_Alm_Request Then SendComandToTxQueue("fa," & AllPI_Alm_Value)
+        If AllPI_TAlm_Request Then SendComandToTxQueue("ta," & AllPI_TAlm_Value)
+        If AllPI_PAlm_Request Then SendComandToTxQueue("pa," & AllPI_PAlm_Value)
+        SendComandToTxQueue("pi")
+
+    End Sub
     Private Sub dataGridView1_CellBeginEdit(sender As Object, e As System.Windows.Forms.DataGridViewCellCancelEventArgs)
 
         ' Neither timer is restarted in this handler.

@@ -357,6 +357,16 @@ Partial Public Class MainForm
     Private Sub EventLogToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EventLogToolStripMenuItem.Click
         EL_FromFile.ShowDialog()
     End Sub
+
+    Private Sub DiagnosticToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DiagnosticToolStripMenuItem.Click
+        If UserPort1.PortOpen = False Then
+            UserPort1.PortOpen = UserPort1.OpenComPort()
+            UserPort1.ReadyToTransmit = True
+            AccessForm("DisplayCurrentSettings", "", Color.Black)
+            AccessForm("DisplayStatus", "", Color.Black)
+        End If
+        Diagnostic.ShowDialog()
+    End Sub
     Private Sub SynchroniseAllToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SynchroniseAllToolStripMenuItem.Click
         SyncAllActiveDev()
     End Sub

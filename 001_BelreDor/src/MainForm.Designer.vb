@@ -23,6 +23,9 @@ Partial Class MainForm
     Friend WithEvents DigitalOutput2ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PropertiesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuProperties_PortSettings1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UtilityPortSettingsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCommands_OpenOrClosePort2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Commands_OpenUtilTerminal As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MeterSettingsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolsToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ConfigurationFileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
@@ -112,6 +115,15 @@ Partial Class MainForm
     Friend WithEvents GasFlowSpanToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Label12 As System.Windows.Forms.Label
     Friend WithEvents LinearizationTableToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DRCTuningToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ADCReferenceCalibrationToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolsMenuItemMGTRescaling As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReconfigurationUsingKFactorToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EditPrimaryGTMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SetSpanToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SetPGTSpanInitializeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExportToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ImportToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents TempAlarmToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents EnableToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents DisableToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem

@@ -30,6 +30,8 @@ Partial Public Class MainForm
         Me.ReadFlowToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuCommands_OpenOrClosePort1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnu_Commands_OpenTerminal = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuCommands_OpenOrClosePort2 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnu_Commands_OpenUtilTerminal = New System.Windows.Forms.ToolStripMenuItem()
         Me.SynchroniseCurrentToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SynchroniseAllToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.RunPIUpdateCurrentToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -57,6 +59,7 @@ Partial Public Class MainForm
         Me.RS485BusConfigurationToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.HWRS485AddressToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuProperties_PortSettings1 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UtilityPortSettingsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MeterSettingsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolsToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.ZeroAdjustToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -67,9 +70,18 @@ Partial Public Class MainForm
         Me.TemperatureSensorToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.GasFlowSpanToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.LinearizationTableToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.DRCTuningToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ADCReferenceCalibrationToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolsMenuItemMGTRescaling = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ReconfigurationUsingKFactorToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.EditPrimaryGTMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SetSpanToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SetPGTSpanInitializeToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ConfigurationFileToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ExportToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ImportToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ExportToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ImportToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.EventLogToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.DiagnosticToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.GasMixtureCreatorToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -344,7 +356,7 @@ Partial Public Class MainForm
         '
         'CommandsToolStripMenuItem
         '
-        Me.CommandsToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ReadFlowToolStripMenuItem, Me.mnuCommands_OpenOrClosePort1, Me.mnu_Commands_OpenTerminal, Me.SynchroniseCurrentToolStripMenuItem, Me.SynchroniseAllToolStripMenuItem, Me.RunPIUpdateCurrentToolStripMenuItem, Me.RunPIUpdateAllToolStripMenuItem, Me.GlobalToolStripMenuItem})
+        Me.CommandsToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ReadFlowToolStripMenuItem, Me.mnuCommands_OpenOrClosePort1, Me.mnuCommands_OpenOrClosePort2, Me.mnu_Commands_OpenTerminal, Me.mnu_Commands_OpenUtilTerminal, Me.SynchroniseCurrentToolStripMenuItem, Me.SynchroniseAllToolStripMenuItem, Me.RunPIUpdateCurrentToolStripMenuItem, Me.RunPIUpdateAllToolStripMenuItem, Me.GlobalToolStripMenuItem})
         Me.CommandsToolStripMenuItem.Name = "CommandsToolStripMenuItem"
         Me.CommandsToolStripMenuItem.Size = New System.Drawing.Size(116, 29)
         Me.CommandsToolStripMenuItem.Text = "&Commands"
@@ -369,6 +381,18 @@ Partial Public Class MainForm
         Me.mnu_Commands_OpenTerminal.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.T), System.Windows.Forms.Keys)
         Me.mnu_Commands_OpenTerminal.Size = New System.Drawing.Size(302, 30)
         Me.mnu_Commands_OpenTerminal.Text = "Open Terminal"
+        '
+        'mnuCommands_OpenOrClosePort2
+        '
+        Me.mnuCommands_OpenOrClosePort2.Name = "mnuCommands_OpenOrClosePort2"
+        Me.mnuCommands_OpenOrClosePort2.Size = New System.Drawing.Size(302, 30)
+        Me.mnuCommands_OpenOrClosePort2.Text = "Open Utility Port"
+        '
+        'mnu_Commands_OpenUtilTerminal
+        '
+        Me.mnu_Commands_OpenUtilTerminal.Name = "mnu_Commands_OpenUtilTerminal"
+        Me.mnu_Commands_OpenUtilTerminal.Size = New System.Drawing.Size(302, 30)
+        Me.mnu_Commands_OpenUtilTerminal.Text = "Open Utility Terminal"
         '
         'SynchroniseCurrentToolStripMenuItem
         '
@@ -521,7 +545,7 @@ Partial Public Class MainForm
         '
         'PropertiesToolStripMenuItem
         '
-        Me.PropertiesToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.RS485BusConfigurationToolStripMenuItem, Me.HWRS485AddressToolStripMenuItem, Me.mnuProperties_PortSettings1, Me.MeterSettingsToolStripMenuItem})
+        Me.PropertiesToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.RS485BusConfigurationToolStripMenuItem, Me.HWRS485AddressToolStripMenuItem, Me.mnuProperties_PortSettings1, Me.UtilityPortSettingsToolStripMenuItem, Me.MeterSettingsToolStripMenuItem})
         Me.PropertiesToolStripMenuItem.Name = "PropertiesToolStripMenuItem"
         Me.PropertiesToolStripMenuItem.Size = New System.Drawing.Size(104, 29)
         Me.PropertiesToolStripMenuItem.Text = "&Properties"
@@ -543,6 +567,12 @@ Partial Public Class MainForm
         Me.mnuProperties_PortSettings1.Name = "mnuProperties_PortSettings1"
         Me.mnuProperties_PortSettings1.Size = New System.Drawing.Size(247, 30)
         Me.mnuProperties_PortSettings1.Text = "Port Settings"
+        '
+        'UtilityPortSettingsToolStripMenuItem
+        '
+        Me.UtilityPortSettingsToolStripMenuItem.Name = "UtilityPortSettingsToolStripMenuItem"
+        Me.UtilityPortSettingsToolStripMenuItem.Size = New System.Drawing.Size(247, 30)
+        Me.UtilityPortSettingsToolStripMenuItem.Text = "Utility Port Settings"
         '
         'MeterSettingsToolStripMenuItem
         '
@@ -579,7 +609,7 @@ Partial Public Class MainForm
         '
         'ToolStripMenuItem4
         '
-        Me.ToolStripMenuItem4.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AnalogOutputToolStripMenuItem, Me.TemperatureSensorToolStripMenuItem, Me.GasFlowSpanToolStripMenuItem, Me.LinearizationTableToolStripMenuItem})
+        Me.ToolStripMenuItem4.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AnalogOutputToolStripMenuItem, Me.TemperatureSensorToolStripMenuItem, Me.GasFlowSpanToolStripMenuItem, Me.LinearizationTableToolStripMenuItem, Me.DRCTuningToolStripMenuItem, Me.ADCReferenceCalibrationToolStripMenuItem, Me.ToolsMenuItemMGTRescaling, Me.ReconfigurationUsingKFactorToolStripMenuItem, Me.EditPrimaryGTMenuItem1, Me.SetSpanToolStripMenuItem, Me.SetPGTSpanInitializeToolStripMenuItem})
         Me.ToolStripMenuItem4.Name = "ToolStripMenuItem4"
         Me.ToolStripMenuItem4.Size = New System.Drawing.Size(315, 30)
         Me.ToolStripMenuItem4.Text = "Calibrate Instrument"
@@ -608,9 +638,51 @@ Partial Public Class MainForm
         Me.LinearizationTableToolStripMenuItem.Size = New System.Drawing.Size(241, 30)
         Me.LinearizationTableToolStripMenuItem.Text = "Linearization Table"
         '
+        'DRCTuningToolStripMenuItem
+        '
+        Me.DRCTuningToolStripMenuItem.Name = "DRCTuningToolStripMenuItem"
+        Me.DRCTuningToolStripMenuItem.Size = New System.Drawing.Size(241, 30)
+        Me.DRCTuningToolStripMenuItem.Text = "DRC Tuning"
+        '
+        'ADCReferenceCalibrationToolStripMenuItem
+        '
+        Me.ADCReferenceCalibrationToolStripMenuItem.Name = "ADCReferenceCalibrationToolStripMenuItem"
+        Me.ADCReferenceCalibrationToolStripMenuItem.Size = New System.Drawing.Size(241, 30)
+        Me.ADCReferenceCalibrationToolStripMenuItem.Text = "ADC Reference Calibration"
+        '
+        'ToolsMenuItemMGTRescaling
+        '
+        Me.ToolsMenuItemMGTRescaling.Name = "ToolsMenuItemMGTRescaling"
+        Me.ToolsMenuItemMGTRescaling.Size = New System.Drawing.Size(241, 30)
+        Me.ToolsMenuItemMGTRescaling.Text = "MGT Rescaling"
+        '
+        'ReconfigurationUsingKFactorToolStripMenuItem
+        '
+        Me.ReconfigurationUsingKFactorToolStripMenuItem.Name = "ReconfigurationUsingKFactorToolStripMenuItem"
+        Me.ReconfigurationUsingKFactorToolStripMenuItem.Size = New System.Drawing.Size(241, 30)
+        Me.ReconfigurationUsingKFactorToolStripMenuItem.Text = "Reconfiguration Using K-Factor"
+        '
+        'EditPrimaryGTMenuItem1
+        '
+        Me.EditPrimaryGTMenuItem1.Name = "EditPrimaryGTMenuItem1"
+        Me.EditPrimaryGTMenuItem1.Size = New System.Drawing.Size(241, 30)
+        Me.EditPrimaryGTMenuItem1.Text = "Edit Primary GT"
+        '
+        'SetSpanToolStripMenuItem
+        '
+        Me.SetSpanToolStripMenuItem.Name = "SetSpanToolStripMenuItem"
+        Me.SetSpanToolStripMenuItem.Size = New System.Drawing.Size(241, 30)
+        Me.SetSpanToolStripMenuItem.Text = "Set Span"
+        '
+        'SetPGTSpanInitializeToolStripMenuItem
+        '
+        Me.SetPGTSpanInitializeToolStripMenuItem.Name = "SetPGTSpanInitializeToolStripMenuItem"
+        Me.SetPGTSpanInitializeToolStripMenuItem.Size = New System.Drawing.Size(241, 30)
+        Me.SetPGTSpanInitializeToolStripMenuItem.Text = "Set PGT Span Initialize"
+        '
         'ConfigurationFileToolStripMenuItem
         '
-        Me.ConfigurationFileToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ExportToolStripMenuItem, Me.ImportToolStripMenuItem})
+        Me.ConfigurationFileToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ExportToolStripMenuItem, Me.ImportToolStripMenuItem, Me.ExportToolStripMenuItem1, Me.ImportToolStripMenuItem1})
         Me.ConfigurationFileToolStripMenuItem.Name = "ConfigurationFileToolStripMenuItem"
         Me.ConfigurationFileToolStripMenuItem.Size = New System.Drawing.Size(315, 30)
         Me.ConfigurationFileToolStripMenuItem.Text = "Instrument Configuration File"
@@ -628,6 +700,18 @@ Partial Public Class MainForm
         Me.ImportToolStripMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Alt Or System.Windows.Forms.Keys.I), System.Windows.Forms.Keys)
         Me.ImportToolStripMenuItem.Size = New System.Drawing.Size(190, 30)
         Me.ImportToolStripMenuItem.Text = "Import"
+        '
+        'ExportToolStripMenuItem1
+        '
+        Me.ExportToolStripMenuItem1.Name = "ExportToolStripMenuItem1"
+        Me.ExportToolStripMenuItem1.Size = New System.Drawing.Size(190, 30)
+        Me.ExportToolStripMenuItem1.Text = "Export User Gas Table"
+        '
+        'ImportToolStripMenuItem1
+        '
+        Me.ImportToolStripMenuItem1.Name = "ImportToolStripMenuItem1"
+        Me.ImportToolStripMenuItem1.Size = New System.Drawing.Size(190, 30)
+        Me.ImportToolStripMenuItem1.Text = "Import User Gas Table"
         '
         'EventLogToolStripMenuItem
         '

@@ -65,7 +65,7 @@ Public Class HW_RS485Find
         NewAddressCheck_Request = False
         AddressChanged_Success = False
         lblProg.Visible = False
-        Me.Hide()
+        Me.Close()
 
     End Sub
 

@@ -180,6 +180,8 @@ Friend Class Meter
         Update()
         Select Case key.ToLowerInvariant()
             Case "flow" : lineFlow = Val(value)
+            ' "setpoint -" ends control by setpoint: the line's flow passes again.
+            Case "setpoint" : controlling = (value <> "-") : setpoint = Val(value)
             Case "temp" : gasTempK = Val(value)
             Case "press" : ambientPsia = Val(value)
             Case "ai" : analogSignal = Val(value)

@@ -80,8 +80,9 @@ Module Program
                 Dim address As String = frame.Substring(1, comma - 1)
                 Dim command As String = frame.Substring(comma + 1)
                 If Meter.SameAddress(address, "00") Then
+                    ' A meter made absent is off the bus: it hears no broadcast either.
                     For Each m As Meter In meters
-                        m.Handle(command)
+                        If Not m.Absent Then m.Handle(command)
                     Next
                     Console.WriteLine("   (broadcast, no reply)")
                     Exit Sub

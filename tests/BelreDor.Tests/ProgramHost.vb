@@ -62,7 +62,10 @@ Public Class ProgramHost
         ' Mono's message box draws its text itself and keeps it in a field of its own.
         Dim textField = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Dim text As String = box.Text & ": " & If(textField Is Nothing, "", CStr(textField.GetValue(box)))
-        OnUi(Sub() box.Close())
+        OnUi(Sub()
+                 box.Close()
+                 box.Dispose()
+             End Sub)
         Return text
     End Function
 

@@ -1,0 +1,185 @@
+''' <summary>
+''' The screens whose menu items were missing (Tools > Calibrate Instrument and Tools > Instrument
+''' Configuration File): each opens from its item, through the program's own handler, against the
+''' simulated meter at address 11.
+''' </summary>
+<Collection("Program")>
+Public Class OrphanScreensTests
+    Private ReadOnly host As ProgramHost
+
+    Public Sub New(host As ProgramHost)
+        Me.host = host
+    End Sub
+
+    Private Shared ReadOnly Property LineDir As String
+        Get
+            Dim dir As String = Environment.GetEnvironmentVariable("LINE_DIR")
+            If String.IsNullOrEmpty(dir) Then dir = "/tmp/belredor-line-" & IO.Path.GetFileName(Environment.GetEnvironmentVariable("BELREDOR_LINE_PORT"))
+            Return dir
+        End Get
+    End Property
+
+    ''' <summary>The simulator's log: every frame the program sent and every reply.</summary>
+    Private Shared Function SimLog(Optional since As Integer = 0) As String
+        Using reader As New IO.StreamReader(New IO.FileStream(IO.Path.Combine(LineDir, "devicesim.log"), IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite))
+            Return reader.ReadToEnd().Substring(since)
+        End Using
+    End Function
+
+    ''' <summary>Tells the simulated meters something through the control FIFO (e.g. "11 gastable U").</summary>
+    Private Shared Sub SimControl(line As String)
+        Using fifo As New IO.StreamWriter(New IO.FileStream(IO.Path.Combine(LineDir, "control"), IO.FileMode.Open, IO.FileAccess.Write))
+            fifo.Write(line & vbLf)
+        End Using
+    End Sub
+
+    ''' <summary>Waits for the program's message box, presses the named button and returns its text.</summary>
+    Private Function AnswerMessageBox(buttonText As String) As String
+        Dim box As Form = Nothing
+        ProgramHost.WaitFor(Function()
+                                box = host.OnUi(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible))
+                                Return box IsNot Nothing
+                            End Function)
+        Dim textField = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim text As String = box.Text & ": " & If(textField Is Nothing, "", CStr(textField.GetValue(box)))
+        host.OnUi(Sub() box.Controls.OfType(Of Button)().First(Function(b) b.Text = buttonText).PerformClick())
+        Release(box)
+        Return text
+    End Function
+
+    ''' <summary>
+    ''' Clicks a menu item whose handler shows a modal box, and answers its warning with OK (once the
+    ''' reads the handler queued before it are in, when a condition is given).
+    ''' </summary>
+    Private Sub OpenFromMenu(item As Func(Of ToolStripMenuItem), Optional readsIn As Func(Of Boolean) = Nothing)
+        host.Post(Sub() item().PerformClick())
+        If readsIn IsNot Nothing Then ProgramHost.WaitFor(readsIn)
+        AnswerMessageBox("OK")
+    End Sub
+
+    ''' <summary>Types a value into a box and presses Enter, as the user does (posted: a refusal shows a message box).</summary>
+    Private Sub TypeAndEnter(box As TextBox, value As String)
+        host.Post(Sub()
+                      box.Text = value
+                      GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, New Object() {New KeyPressEventArgs(ChrW(13))})
+                  End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Disposes a dialog the program hid (its default instance is made anew when next used), so no
+    ''' hidden dialog owned by the main window is left for the finalizer at the end of the run.
+    ''' </summary>
+    Private Sub Release(dialog As Form)
+        ProgramHost.WaitFor(Function() Not host.OnUi(Function() dialog.Visible))
+        ' Mono leaves even a closed message box undisposed and owned by the main window.
+        host.OnUi(Sub() dialog.Dispose())
+    End Sub
+
+    <Fact>
+    Public Sub DrcTuningShowsTheMeterCoefficientsAndWritesAnEditedK0()
+        Dim form = host.Form
+        Dim mark As Integer = SimLog().Length
+        OpenFromMenu(Function() form.DRCTuningToolStripMenuItem)
+        Dim drc = host.WaitForForm(Of BelreDor.DRC_Form)()
+        ' The simulator's K0 (222) and G0 (225); G2F (233) is the last register read.
+        ProgramHost.WaitFor(Function() host.OnUi(Function() drc.txtK0.Text = "0.9975" AndAlso drc.txtG0.Text = "0.075" AndAlso drc.txtG2F.Text = "0"))
+        TypeAndEnter(drc.txtK0, "0.5")
+        ProgramHost.WaitFor(Function() SimLog(mark).Contains("!11,mw,222,0.5"))
+        host.OnUi(Sub() drc.cmdCancel.PerformClick())
+        Release(drc)
+        ProgramHost.WaitFor(Function() SimLog(mark).Contains("!11,r,D"))
+    End Sub
+
+    <Fact>
+    Public Sub DrcTuningRefusesAnOutOfRangeK0AndSendsNothing()
+        Dim form = host.Form
+        Dim mark As Integer = SimLog().Length
+        OpenFromMenu(Function() form.DRCTuningToolStripMenuItem)
+        Dim drc = host.WaitForForm(Of BelreDor.DRC_Form)()
+        TypeAndEnter(drc.txtK0, "1.5")
+        Assert.Contains("K0 Value is out of the range [0-1.0]", AnswerMessageBox("OK"))
+        host.OnUi(Sub() drc.cmdCancel.PerformClick())
+        Release(drc)
+        ProgramHost.WaitFor(Function() SimLog(mark).Contains("!11,r,D"))
+        Assert.DoesNotContain("mw,222,1.5", SimLog(mark))
+    End Sub
+
+    <Fact>
+    Public Sub AdcReferenceCalibrationSendsItsCommandsAndOpens()
+        Dim form = host.Form
+        Dim mark As Integer = SimLog().Length
+        OpenFromMenu(Function() form.ADCReferenceCalibrationToolStripMenuItem)
+        Dim dialog = host.WaitForForm(Of BelreDor.ADCReferenceCal)()
+        ProgramHost.WaitFor(Function() SimLog(mark).Contains("!11,write,4,Y"))
+        Assert.Contains("!11,write,9,10962", SimLog(mark))
+        host.OnUi(Sub() dialog.Button1.PerformClick())
+        Release(dialog)
+    End Sub
+
+    <Fact>
+    Public Sub MgtRescalingReadsTheMeterIntoItsScreen()
+        Dim form = host.Form
+        Dim mark As Integer = SimLog().Length
+        OpenFromMenu(Function() form.ToolsMenuItemMGTRescaling)
+        Dim dialog = host.WaitForForm(Of BelreDor.MGTReconfiguration)()
+        ' mr,2 (queued by the handler) names the model on the screen; its own load reads 111 and 71-78.
+        ProgramHost.WaitFor(Function() host.OnUi(Function() dialog.lblModel.Text) = "ZFM-100-N2-SLPM")
+        ProgramHost.WaitFor(Function() SimLog(mark).Contains("!11,mr,78"))
+        host.OnUi(Sub() dialog.btnCancel.PerformClick())
+        Release(dialog)
+    End Sub
+
+    <Fact>
+    Public Sub EditPrimaryGtReadsThePrimaryTableIntoItsBoxes()
+        Dim form = host.Form
+        Dim mark As Integer = SimLog().Length
+        OpenFromMenu(Function() form.EditPrimaryGTMenuItem1)
+        Dim dialog = host.WaitForForm(Of BelreDor.EditPGT)()
+        ' Register 20 (the simulator's primary table full scale) fills the first box, 31 the last.
+        ProgramHost.WaitFor(Function() host.OnUi(Function() dialog.txtBoxes(0).Text = "100.0" AndAlso dialog.txtBoxes(8).Text = "01-Jan-25"), 15000)
+        host.OnUi(Sub() dialog.Button1.PerformClick())
+        Release(dialog)
+    End Sub
+
+    <Fact>
+    Public Sub SetPgtSpanInitializeTrapsTheTableAndReadsThePressureSensor()
+        Dim form = host.Form
+        Dim mark As Integer = SimLog().Length
+        OpenFromMenu(Function() form.SetPGTSpanInitializeToolStripMenuItem)
+        Dim dialog = host.WaitForForm(Of BelreDor.SetSpanForm)()
+        ProgramHost.WaitFor(Function() host.OnUi(Function() Val(dialog.lblSamples.Text)) >= 1, 15000)
+        Assert.Contains("!11,tc,m", SimLog(mark))
+        host.OnUi(Sub() dialog.btnCancel.PerformClick())
+        Release(dialog)
+    End Sub
+
+    <Fact>
+    Public Sub UserGasTableScreensOpenOnAUserTable()
+        Dim form = host.Form
+        Dim mark As Integer = SimLog().Length
+        host.OnUi(Sub() BelreDor.ComPorts.allGiDevices(form.CurDevInd).ActiveGasTable = "")
+        SimControl("11 gastable U")
+        ' Each handler queues "di" before its warning and checks the active table after it.
+        Dim userTable As Func(Of Boolean) = Function() host.OnUi(Function() BelreDor.ComPorts.allGiDevices(form.CurDevInd).ActiveGasTable = "U" AndAlso BelreDor.ComPorts.TxQueueTailIndex = 0)
+        Try
+            OpenFromMenu(Function() form.ReconfigurationUsingKFactorToolStripMenuItem, userTable)
+            Dim reconfiguration = host.WaitForForm(Of BelreDor.UGTReconfiguration)()
+            ProgramHost.WaitFor(Function() SimLog(mark).Contains("!11,mr,308"))
+            host.OnUi(Sub() reconfiguration.btnCancel.PerformClick())
+            Release(reconfiguration)
+
+            OpenFromMenu(Function() form.SetSpanToolStripMenuItem, userTable)
+            Dim span = host.WaitForForm(Of BelreDor.USetSpan)()
+            ProgramHost.WaitFor(Function() SimLog(mark).Contains("!11,read,7"))
+            host.OnUi(Sub() span.btnCancel.PerformClick())
+            Release(span)
+
+            OpenFromMenu(Function() form.ImportToolStripMenuItem1, userTable)
+            Dim import = host.WaitForForm(Of BelreDor.UGT_Import)()
+            host.OnUi(Sub() import.Button2.PerformClick())
+            Release(import)
+        Finally
+            SimControl("11 gastable -")
+        End Try
+    End Sub
+End Class

@@ -1,0 +1,384 @@
+''' <summary>
+''' Tools, File and Help jobs (JOBS.md 18-26), each from its menu item or toolbar button against the
+''' simulated meters: tare, calibration, configuration export and import, alarm log, diagnostic,
+''' gas mixtures, EE memory access, edit configuration, help and about.
+''' </summary>
+<Collection("Program")>
+Public Class ToolsJobsTests
+    Implements IDisposable
+    Private ReadOnly host As ProgramHost
+
+    Public Sub New(host As ProgramHost)
+        Me.host = host
+        ' The jobs start from an open line, as the user has it (Commands > Open Port).
+        host.OnUi(Sub()
+                      If Not host.Form.UserPort1.PortOpen Then host.Form.mnuCommands_OpenOrClosePort1.PerformClick()
+                  End Sub)
+    End Sub
+
+    ''' <summary>A failed test must not leave its dialogs in the way of the next one.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        host.OnUi(Sub()
+                      For Each f As Form In Application.OpenForms.Cast(Of Form)().Reverse().ToList()
+                          If f.Visible AndAlso Not TypeOf f Is BelreDor.MainForm Then f.Close()
+                      Next
+                  End Sub)
+    End Sub
+
+    ' ----- helpers -----
+
+    ''' <summary>Waits for a message box, presses the named button and returns the box's text.</summary>
+    Private Function AnswerMessageBox(buttonText As String, Optional timeoutMs As Integer = 10000) As String
+        Dim box As Form = Nothing
+        ProgramHost.WaitFor(Function()
+                                box = host.OnUi(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible))
+                                Return box IsNot Nothing
+                            End Function, timeoutMs)
+        Dim textField = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim text As String = box.Text & ": " & If(textField Is Nothing, "", CStr(textField.GetValue(box)))
+        host.OnUi(Sub() box.Controls.OfType(Of Button)().First(Function(b) b.Text = buttonText).PerformClick())
+        Return text
+    End Function
+
+    ''' <summary>Fills the file name of the open or save dialog the program shows and accepts it.</summary>
+    Private Sub AcceptFileDialog(path As String)
+        Dim dialogForm As Form = Nothing
+        ProgramHost.WaitFor(Function()
+                                dialogForm = host.OnUi(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "DialogForm" AndAlso f.Visible))
+                                Return dialogForm IsNot Nothing
+                            End Function)
+        Const Hidden As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        host.OnUi(Sub()
+                      ' Mono: the dialog's form knows its FileDialog, which holds the name box and the Open/Save button.
+                      Dim fileDialog As Object = dialogForm.GetType().GetField("owner", Hidden).GetValue(dialogForm)
+                      CType(GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(fileDialog), ComboBox).Text = path
+                      CType(GetType(FileDialog).GetField("openSaveButton", Hidden).GetValue(fileDialog), Button).PerformClick()
+                  End Sub)
+    End Sub
+
+    Private Shared ReadOnly Property LineDir As String
+        Get
+            Dim dir As String = Environment.GetEnvironmentVariable("LINE_DIR")
+            If Not String.IsNullOrEmpty(dir) Then Return dir
+            Return "/tmp/belredor-line-" & IO.Path.GetFileName(Environment.GetEnvironmentVariable("BELREDOR_LINE_PORT"))
+        End Get
+    End Property
+
+    ''' <summary>What the simulator logged (every frame and reply) since the given length.</summary>
+    Private Shared Function SimLog(Optional fromLength As Long = 0) As String
+        Using s As New IO.FileStream(IO.Path.Combine(LineDir, "devicesim.log"), IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
+            s.Position = Math.Min(fromLength, s.Length)
+            Return New IO.StreamReader(s).ReadToEnd()
+        End Using
+    End Function
+
+    Private Shared Function SimLogLength() As Long
+        Return New IO.FileInfo(IO.Path.Combine(LineDir, "devicesim.log")).Length
+    End Function
+
+    ''' <summary>Changes what a simulated meter holds ("&lt;addr&gt; &lt;key&gt; &lt;value&gt;").</summary>
+    Private Shared Sub SimControl(line As String)
+        Using w As New IO.StreamWriter(New IO.FileStream(IO.Path.Combine(LineDir, "control"), IO.FileMode.Open, IO.FileAccess.Write))
+            w.WriteLine(line)
+        End Using
+    End Sub
+
+    Private Shared Function TempFile(extension As String) As String
+        Return IO.Path.Combine(IO.Path.GetTempPath(), "belredor-tools-" & Guid.NewGuid().ToString("N") & extension)
+    End Function
+
+    ''' <summary>Tools > Instrument Configuration File > Export (toolbar 8): reads 0..119 and saves them to the file.</summary>
+    Private Sub ExportTo(path As String)
+        Dim form = host.Form
+        host.Post(Sub() form.ToolStripButton8.PerformClick())
+        AnswerMessageBox("OK")
+        Dim export = host.WaitForForm(Of BelreDor.CF_Export)()
+        ProgramHost.WaitFor(Function() host.OnUi(Function() export.EE_Loaded AndAlso export.Button1.Enabled), 60000)
+        host.Post(Sub() export.Button1.PerformClick())
+        AcceptFileDialog(path)
+        Assert.Contains("Saved", AnswerMessageBox("OK"))
+        ProgramHost.WaitFor(Function() Not host.OnUi(Function() export.Visible))
+    End Sub
+
+    ''' <summary>The data lines of an exported file: "index[TAB]value".</summary>
+    Private Shared Function DataLines(path As String) As String()
+        Return IO.File.ReadAllLines(path).Skip(3).ToArray()
+    End Function
+
+    ' ----- 18. Tare -----
+
+    <Fact>
+    Public Sub TareGasFlowSensorZeroesTheMeter()
+        Dim form = host.Form
+        host.OnUi(Sub() BelreDor.ComPorts.allPiDevices(form.CurDevInd).AutoZeroStatus = "")
+        Dim mark As Long = SimLogLength()
+        host.Post(Sub() form.GasFlowSensorToolStripMenuItem.PerformClick())
+        Assert.Contains("Tare Gas Flow", AnswerMessageBox("OK"))
+        ProgramHost.WaitFor(Function() host.OnUi(Function() BelreDor.ComPorts.allPiDevices(form.CurDevInd).AutoZeroStatus) = "N")
+        Assert.Contains("<- !11,z,n", SimLog(mark))
+    End Sub
+
+    <Fact>
+    Public Sub TareAbsolutePressureSensorSavesTheAmbientPressure()
+        Dim form = host.Form
+        Dim mark As Long = SimLogLength()
+        host.Post(Sub() form.AbsolutePressureSensorToolStripMenuItem.PerformClick())
+        Assert.Contains("Tare Absolute Pressure", AnswerMessageBox("OK"))
+        Dim dialog = host.WaitForForm(Of BelreDor.SetSpanForm)()
+        ' The dialog averages the sensor counts it polls (read,6 and read,1).
+        ProgramHost.WaitFor(Function() Val(host.OnUi(Function() dialog.lblSamples.Text)) >= 2)
+        Assert.True(Val(host.OnUi(Function() dialog.lblSensReading.Text)) > 0)
+        host.OnUi(Sub()
+                      dialog.txtAmbientPressure.Text = "14.5"
+                      dialog.btnSave.PerformClick()
+                  End Sub)
+        ProgramHost.WaitFor(Function() SimLog(mark).Contains("-> !11,ZA:14.500"))
+        Assert.False(host.OnUi(Function() dialog.Visible))
+        SimControl("11 press 14.696")
+    End Sub
+    ' ----- 19. Calibration -----
+
+    <Fact>
+    Public Sub AnalogInputCalibrationSavesSpanAndOffset()
+        Dim form = host.Form
+        Dim mark As Long = SimLogLength()
+        host.Post(Sub() form.AnalogOutputToolStripMenuItem.PerformClick())
+        Assert.Contains("Analog Interface Calibration", AnswerMessageBox("OK"))
+        Dim dialog = host.WaitForForm(Of BelreDor.AnalogOutCalDialog)()
+        host.OnUi(Sub() dialog.RadioButton1.PerformClick())
+        host.Post(Sub() dialog.btnStartInput.PerformClick())
+        AnswerMessageBox("OK")
+        Assert.Contains("Apply 5.000 Vdc", AnswerMessageBox("OK"))
+        ' Ten read,0 at the high reference, then the low one.
+        Assert.Contains("Vdc", AnswerMessageBox("OK", 20000))
+        Assert.Contains("completed", AnswerMessageBox("OK", 20000))
+        Assert.Contains("have been saved", AnswerMessageBox("OK"))
+        Dim span As Double = Val(host.OnUi(Function() dialog.lblInputSpan.Text))
+        Assert.True(span > 0)
+        ProgramHost.WaitFor(Function() SimLog(mark).Contains("<- !11,mw,50," & host.OnUi(Function() dialog.lblInputOffset.Text)))
+        Assert.Contains("<- !11,mw,49," & host.OnUi(Function() dialog.lblInputSpan.Text), SimLog(mark))
+        host.OnUi(Sub() dialog.Button1.PerformClick())
+        ProgramHost.WaitFor(Function() Not host.OnUi(Function() dialog.Visible))
+        ' The meter's table points 49 and 50 as they were.
+        SimControl("11 49 16000")
+        SimControl("11 50 0.500")
+    End Sub
+
+    <Fact>
+    Public Sub CalibrationItemsBehindTheDateCheckStayDisabled()
+        Dim form = host.Form
+        Assert.False(host.OnUi(Function() form.TemperatureSensorToolStripMenuItem.Enabled))
+        Assert.False(host.OnUi(Function() form.GasFlowSpanToolStripMenuItem.Enabled))
+        Assert.False(host.OnUi(Function() form.LinearizationTableToolStripMenuItem.Enabled))
+        Assert.False(host.OnUi(Function() BelreDor.My.MyProject.Forms.EE_Access.CheckBox1.Enabled))
+        ' A disabled item does nothing when clicked: no prompt, no dialog.
+        host.OnUi(Sub() form.LinearizationTableToolStripMenuItem.PerformClick())
+        Thread.Sleep(500)
+        Assert.False(host.OnUi(Function() Application.OpenForms.Cast(Of Form)().Any(Function(f) f.Visible AndAlso (TypeOf f Is BelreDor.LTCalibration OrElse f.GetType().Name = "MessageBoxForm"))))
+    End Sub
+
+    ' ----- 20. Configuration file -----
+
+    <Fact>
+    Public Sub ExportThenImportRoundTripsEveryValue()
+        Dim form = host.Form
+        Dim fileA As String = TempFile(".mitevio"), fileB As String = TempFile(".mitevio")
+        ExportTo(fileA)
+        Dim exported() As String = DataLines(fileA)
+        Assert.Equal(120, exported.Length)
+        Assert.All(exported, Sub(l) Assert.Matches("^\d+\t.+$", l))
+
+        ' The meter changes; the import writes the file's values back.
+        SimControl("11 100 7.25")
+        Dim mark As Long = SimLogLength()
+        host.Post(Sub() form.ImportToolStripMenuItem.PerformClick())
+        AnswerMessageBox("OK")
+        Dim import = host.WaitForForm(Of BelreDor.CF_Import)()
+        host.Post(Sub() import.Button3.PerformClick())
+        AcceptFileDialog(fileA)
+        ProgramHost.WaitFor(Function() host.OnUi(Function() import.Button1.Enabled))
+        host.Post(Sub() import.Button1.PerformClick())
+        Assert.Contains("Up Loaded", AnswerMessageBox("OK", 90000))
+        ProgramHost.WaitFor(Function() Not host.OnUi(Function() import.Visible))
+        ProgramHost.WaitFor(Function() SimLog(mark).Contains("<- !11,write,9,0"))
+        Assert.Contains("<- !11,write,9,19870707", SimLog(mark))
+
+        ExportTo(fileB)
+        Assert.Equal(exported, DataLines(fileB))
+        IO.File.Delete(fileA)
+        IO.File.Delete(fileB)
+    End Sub
+
+    <Fact>
+    Public Sub ImportRefusesAForeignFileAndWarnsOfAnotherMeter()
+        Dim form = host.Form
+        Dim notConfig As String = TempFile(".dal"), otherMeter As String = TempFile(".mitevio")
+        IO.File.WriteAllLines(notConfig, {"01/02/2026 10:00:00" & vbTab & " Flow Alarm: " & vbTab & "H"})
+        IO.File.WriteAllLines(otherMeter, {"Product:MITEVIO", "Serial Number:ZFM100-009999", "Model Number:ZFM-200-AR-SLPM", "100" & vbTab & "0"})
+        host.Post(Sub() form.ToolStripButton9.PerformClick())
+        AnswerMessageBox("OK")
+        Dim import = host.WaitForForm(Of BelreDor.CF_Import)()
+
+        host.Post(Sub() import.Button3.PerformClick())
+        AcceptFileDialog(notConfig)
+        Assert.Contains("not a MITEVIO Configuration File", AnswerMessageBox("OK"))
+        Assert.False(host.OnUi(Function() import.Button1.Enabled))
+
+        host.Post(Sub() import.Button3.PerformClick())
+        AcceptFileDialog(otherMeter)
+        ProgramHost.WaitFor(Function() host.OnUi(Function() import.Button1.Enabled))
+        Assert.Equal(Drawing.Color.Red, host.OnUi(Function() import.lblSN.ForeColor))
+        Dim mark As Long = SimLogLength()
+        host.Post(Sub() import.Button1.PerformClick())
+        Assert.Contains("different meter", AnswerMessageBox("Cancel"))
+        host.OnUi(Sub() import.Button2.PerformClick())
+        ProgramHost.WaitFor(Function() Not host.OnUi(Function() import.Visible))
+        Assert.DoesNotContain(",mw,100,", SimLog(mark))
+        IO.File.Delete(notConfig)
+        IO.File.Delete(otherMeter)
+    End Sub
+
+    ' ----- 21. Alarm log -----
+
+    <Fact>
+    Public Sub LoadAlarmLogShowsTheLogTheProgramWrote()
+        Dim form = host.Form
+        Dim path As String = TempFile(".dal")
+        ' The records as MainForm writes them: one device (GetPITable) and all devices (GetAllPITable).
+        Dim stamp As String = Date.Now.ToString("MM/dd/yyyy HH:mm:ss")
+        IO.File.WriteAllLines(path, {stamp & vbTab & " Flow Alarm: " & vbTab & "H",
+                                     stamp & vbTab & " Total#1: " & vbTab & "L",
+                                     "Device: 2" & vbTab & stamp & vbTab & " Presp Alarm: " & vbTab & "D"})
+        Dim written As Integer = 3
+
+        host.Post(Sub() form.EventLogToolStripMenuItem.PerformClick())
+        Dim viewer = host.WaitForForm(Of BelreDor.EL_FromFile)()
+        host.Post(Sub() viewer.Button1.PerformClick())
+        AcceptFileDialog(path)
+        ProgramHost.WaitFor(Function() host.OnUi(Function() viewer.DataGridView1.Rows.Count) = written)
+        Assert.Contains("Alarm", host.OnUi(Function() CStr(viewer.DataGridView1.Rows(0).Cells(2).Value)))
+        host.OnUi(Sub() viewer.Button2.PerformClick())
+        ProgramHost.WaitFor(Function() Not host.OnUi(Function() viewer.Visible))
+        IO.File.Delete(path)
+    End Sub
+
+    ' ----- 22. Diagnostic -----
+
+    <Fact>
+    Public Sub DiagnosticShowsWhatItPolls()
+        Dim form = host.Form
+        host.Post(Sub() form.DiagnosticToolStripMenuItem.PerformClick())
+        Dim dialog = host.WaitForForm(Of BelreDor.Diagnostic)()
+        ' One full poll cycle: f, read,0..11, read,13 and read,14 (the valve mode).
+        ProgramHost.WaitFor(Function() host.OnUi(Function() dialog.lblDescr(13).Text <> "" AndAlso (dialog.RadioButton1.Checked OrElse dialog.RadioButton2.Checked OrElse dialog.RadioButton3.Checked OrElse dialog.RadioButton4.Checked OrElse dialog.RadioButton6.Checked)), 15000)
+        Assert.Contains(",", host.OnUi(Function() dialog.lblDescr(0).Text))
+        Assert.StartsWith("GST:", host.OnUi(Function() dialog.lblDescr(9).Text))
+        host.OnUi(Sub() dialog.Button1.PerformClick())
+        ProgramHost.WaitFor(Function() Not host.OnUi(Function() dialog.Visible))
+        Assert.False(host.OnUi(Function() dialog.FormCompLoaded))
+    End Sub
+
+    ' ----- 23. Gas mixtures -----
+
+    <Fact>
+    Public Sub GasMixtureEditorSendsANewMixture()
+        Dim form = host.Form
+        Dim mark As Long = SimLogLength()
+        host.Post(Sub() form.GasMixtureCreatorToolStripMenuItem.PerformClick())
+        Assert.Contains("Gas Mixture", AnswerMessageBox("OK"))
+        Dim mixer = host.WaitForForm(Of BelreDor.GasMixer)()
+        host.OnUi(Sub()
+                      mixer.btnAddMixture.PerformClick()
+                      mixer.cboGasName(0).SelectedIndex = 1
+                      mixer.txtRatio(0).Text = "25.00"
+                      mixer.cboGasName(1).SelectedIndex = 4
+                      mixer.txtRatio(1).Text = "75.00"
+                      mixer.txtMixName.Text = "MIX1"
+                      ' Enter in a ratio box validates the table and enables Save.
+                      mixer.txtRatio_KeyPress(mixer.txtRatio(1), New KeyPressEventArgs(ChrW(13)))
+                      mixer.btnEditMix.PerformClick()
+                  End Sub)
+        ' The meter stores the new mixture under index 200.
+        ProgramHost.WaitFor(Function() SimLog(mark).Contains("-> !11,CM200W:MIX1"))
+        Assert.Contains("<- !11,cm,200,1;4,25.00;75.00,MIX1", SimLog(mark))
+        Assert.Equal("Edit Mixture", host.OnUi(Function() mixer.btnEditMix.Text))
+        ' No parser lists the meter's mixtures (protocol notes 2.10), so the list offers nothing to
+        ' delete: the meter's mixture is removed with the command Delete Mixture sends.
+        host.OnUi(Sub() BelreDor.ComPorts.SendComandToTxQueue("cm,d"))
+        ProgramHost.WaitFor(Function() SimLog(mark).Contains("-> !11,CMD:0"))
+        host.OnUi(Sub() mixer.Button1.PerformClick())
+        ProgramHost.WaitFor(Function() Not host.OnUi(Function() mixer.Visible))
+    End Sub
+
+    ' ----- 24. EE memory -----
+
+    <Fact>
+    Public Sub EEMemoryAccessReadsARegisterAndKeepsWritesBehindTheDateCheck()
+        Dim form = host.Form
+        host.Post(Sub() form.EEMemoryAccessToolStripMenuItem.PerformClick())
+        Dim dialog = host.WaitForForm(Of BelreDor.EE_Access)()
+        host.OnUi(Sub()
+                      dialog.lblMR_Reply.Text = ""
+                      dialog.numAddress.Value = 2
+                      dialog.btnRead.PerformClick()
+                  End Sub)
+        ProgramHost.WaitFor(Function() host.OnUi(Function() dialog.lblMR_Reply.Text) = "ZFM-100-N2-SLPM")
+        ' Direct writes need the check box that the AFendDateTime check leaves disabled.
+        Assert.False(host.OnUi(Function() dialog.CheckBox1.Enabled))
+        Assert.False(host.OnUi(Function() dialog.GroupBox2.Enabled))
+        host.OnUi(Sub() dialog.btnCancel.PerformClick())
+        ProgramHost.WaitFor(Function() Not host.OnUi(Function() dialog.Visible))
+    End Sub
+
+    ' ----- 25. Edit configuration -----
+
+    <Fact>
+    Public Sub EditConfigurationNeedsAUserGasTableAndShowsItsParameters()
+        Dim form = host.Form
+        ' The meter's primary table is active: refused.
+        host.Post(Sub() form.ToolStripButton10.PerformClick())
+        AnswerMessageBox("OK")
+        Assert.Contains("Wrong Gas Table", AnswerMessageBox("OK"))
+
+        SimControl("11 gastable U")
+        Try
+            host.Post(Sub() form.ToolStripButton10.PerformClick())
+            ProgramHost.WaitFor(Function() host.OnUi(Function() BelreDor.ComPorts.allGiDevices(form.CurDevInd).ActiveGasTable) = "U")
+            AnswerMessageBox("OK")
+            Dim dialog = host.WaitForForm(Of BelreDor.EditConfig)()
+            ProgramHost.WaitFor(Function() host.OnUi(Function() dialog.txtBoxes(11).Text) = "23.0")
+            Assert.Equal("Nitrogen", host.OnUi(Function() dialog.txtBoxes(0).Text))
+            Assert.Equal("ZFM-100-N2-SLPM", host.OnUi(Function() dialog.txtBoxes2(1).Text))
+            host.OnUi(Sub() dialog.Button1.PerformClick())
+            ProgramHost.WaitFor(Function() Not host.OnUi(Function() dialog.Visible))
+        Finally
+            SimControl("11 gastable -")
+            host.OnUi(Sub() BelreDor.ComPorts.SendComandToTxQueue("di"))
+            ProgramHost.WaitFor(Function() host.OnUi(Function() BelreDor.ComPorts.allGiDevices(form.CurDevInd).ActiveGasTable) <> "U")
+        End Try
+    End Sub
+
+    ' ----- 26. Help -----
+
+    <Fact>
+    Public Sub ViewHelpSaysTheHelpFileIsMissing()
+        Dim form = host.Form
+        host.Post(Sub() form.ViewHelpToolStripMenuItem.PerformClick())
+        Assert.Contains("DPM-HELP.chm", AnswerMessageBox("OK"))
+        host.Post(Sub() form.HelpToolStripButton.PerformClick())
+        Assert.Contains("DPM-HELP.chm", AnswerMessageBox("OK"))
+    End Sub
+
+    <Fact>
+    Public Sub AboutShowsTheProgramNameAndVersion()
+        Dim form = host.Form
+        host.Post(Sub() form.AboutToolStripMenuItem.PerformClick())
+        Dim about = host.WaitForForm(Of BelreDor.AboutBox1)()
+        ' My.Application.Info describes the entry assembly: the program, or here the test runner.
+        Dim info = host.OnUi(Function() BelreDor.My.MyProject.Application.Info)
+        Assert.Equal("Version " & info.Version.ToString(), host.OnUi(Function() about.LabelVersion.Text))
+        Assert.Equal(info.ProductName, host.OnUi(Function() about.LabelProductName.Text))
+        host.OnUi(Sub() about.OKButton.PerformClick())
+        ProgramHost.WaitFor(Function() Not host.OnUi(Function() about.Visible))
+    End Sub
+End Class
