@@ -69,6 +69,13 @@ Partial Public Class ComPorts
 
             End If
         End If
+        If (j = 7) AndAlso MainForm.USetSpanActive Then
+            s = Colon
+            i = InStr(Reply, s)
+            If (i > 0) Then
+                USetSpan.lblSensReading.Text = Mid(Reply, (i + 1))
+            End If
+        End If
         If (j = 6) Then
             'Sensor Counts
             s = Colon

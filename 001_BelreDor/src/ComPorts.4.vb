@@ -146,6 +146,27 @@ Partial Public Class ComPorts
                                     EE_Access.lblMR_Reply.Text = Reply
                                 End If
                                 If EditConfig.ReadyToReadEE AndAlso Val(myCommandInfo.Arguments(0)) >= 300 AndAlso Val(myCommandInfo.Arguments(0)) <= 312 Then EditConfig.txtBoxes(CInt(myCommandInfo.Arguments(0)) - 300).Text = Reply
+                                ' K-factor reconfiguration shows 300 to 306 in rows 0 to 6 and 308 in row 7;
+                                ' 308, its last read, ends the load and lets the user choose the new range.
+                                If UGTReconfiguration.EELoadActive AndAlso Val(myCommandInfo.Arguments(0)) >= 300 AndAlso Val(myCommandInfo.Arguments(0)) <= 308 AndAlso Val(myCommandInfo.Arguments(0)) <> 307 Then
+                                    UGTReconfiguration.labels(Math.Min(CInt(myCommandInfo.Arguments(0)) - 300, 7)).Text = Reply
+                                    UGTReconfiguration.ProgressBar1.PerformStep()
+                                    If CInt(myCommandInfo.Arguments(0)) = 308 Then
+                                        UGTReconfiguration.EELoadActive = False
+                                        UGTReconfiguration.ProgressBar1.Visible = False
+                                        UGTReconfiguration.GroupBox2.Enabled = True
+                                    End If
+                                End If
+                                ' The user gas table export keeps entries 0 to 34 for 300 to 334, and 334, its
+                                ' last read, starts the timer that builds the listing.
+                                If UGT_Export.EE_Export_Active AndAlso Val(myCommandInfo.Arguments(0)) >= 300 AndAlso Val(myCommandInfo.Arguments(0)) <= 334 Then
+                                    UGT_Export.myIndex(CInt(myCommandInfo.Arguments(0)) - 300) = myCommandInfo.Arguments(0)
+                                    UGT_Export.myValue(CInt(myCommandInfo.Arguments(0)) - 300) = Reply
+                                    If CInt(myCommandInfo.Arguments(0)) = 334 Then
+                                        UGT_Export.Timer2.Enabled = True
+                                        UGT_Export.Timer2.Start()
+                                    End If
+                                End If
 
                                 ' Each flag is True when that panel has no instance. The code
                                 ' below touches a panel only when its flag is False, so replies

@@ -660,6 +660,8 @@ Partial Public Class MainForm
             ComPorts.SendComandToTxQueue("mw,1000,1")
             ComPorts.SendComandToTxQueue("write,9,10962")
             ComPorts.SendComandToTxQueue("write,4,Y")
+            ADCReferenceCal.Timer1.Interval = 1000
+            ADCReferenceCal.Timer1.Start()     'enables display timer
 
             ADCReferenceCal.ShowDialog()
 

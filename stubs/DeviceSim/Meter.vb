@@ -752,7 +752,7 @@ Friend Class Meter
             Case 6
                 Return "ADC6:" & Fmt(ambientPsia, "0.000") & "," & CInt(ambientPsia * 50000 + rnd.Next(-20, 21)).ToString(Inv)
             Case 7
-                Return "ADC7:" & Fmt(zeroOffset, "0.000")
+                Return "ADC7:" & CInt(ReportedPct() / 100.0 * Val(regs(59))).ToString(Inv)
             Case 8
                 Dim counts As Integer = CInt(Val(regs(147)) + (gasTempK - Val(regs(208))) / 0.01) + rnd.Next(-20, 21)
                 Dim kelvin As Double = Val(regs(208)) + (counts - Val(regs(147))) * 0.01

@@ -112,6 +112,8 @@ Public Class OrphanScreensTests
         Dim dialog = host.WaitForForm(Of BelreDor.ADCReferenceCal)()
         ProgramHost.WaitFor(Function() SimLog(mark).Contains("!11,write,4,Y"))
         Assert.Contains("!11,write,9,10962", SimLog(mark))
+        ' The dialog's timer reads the gas sensor (read,8) and shows its counts.
+        ProgramHost.WaitFor(Function() Val(host.OnUi(Function() dialog.lblGSTreadingC.Text)) > 0)
         host.OnUi(Sub() dialog.Button1.PerformClick())
         Release(dialog)
     End Sub
@@ -164,13 +166,15 @@ Public Class OrphanScreensTests
         Try
             OpenFromMenu(Function() form.ReconfigurationUsingKFactorToolStripMenuItem, userTable)
             Dim reconfiguration = host.WaitForForm(Of BelreDor.UGTReconfiguration)()
-            ProgramHost.WaitFor(Function() SimLog(mark).Contains("!11,mr,308"))
+            ' The table's fluid (300) and date (308, the last read) fill the screen, which then takes the new range.
+            ProgramHost.WaitFor(Function() host.OnUi(Function() reconfiguration.labels(0).Text = "Nitrogen" AndAlso reconfiguration.labels(7).Text = "01-Jan-24" AndAlso reconfiguration.GroupBox2.Enabled))
             host.OnUi(Sub() reconfiguration.btnCancel.PerformClick())
             Release(reconfiguration)
 
             OpenFromMenu(Function() form.SetSpanToolStripMenuItem, userTable)
             Dim span = host.WaitForForm(Of BelreDor.USetSpan)()
-            ProgramHost.WaitFor(Function() SimLog(mark).Contains("!11,read,7"))
+            ' The sensor counts the meter answers to read,7 are shown for the span.
+            ProgramHost.WaitFor(Function() Val(host.OnUi(Function() span.lblSensReading.Text)) > 0)
             host.OnUi(Sub() span.btnCancel.PerformClick())
             Release(span)
 
@@ -178,6 +182,13 @@ Public Class OrphanScreensTests
             Dim import = host.WaitForForm(Of BelreDor.UGT_Import)()
             host.OnUi(Sub() import.Button2.PerformClick())
             Release(import)
+
+            OpenFromMenu(Function() form.ExportToolStripMenuItem1, userTable)
+            Dim export = host.WaitForForm(Of BelreDor.UGT_Export)()
+            ' The listing is built once the last read (334) is in; 300 is the fluid name.
+            ProgramHost.WaitFor(Function() host.OnUi(Function() export.Button3.Enabled AndAlso export.TextBox1.Text.Contains("300" & vbTab & "Nitrogen")), 20000)
+            host.OnUi(Sub() export.Button2.PerformClick())
+            Release(export)
         Finally
             SimControl("11 gastable -")
         End Try
