@@ -157,6 +157,33 @@ Partial Public Class ComPorts
                                         UGTReconfiguration.GroupBox2.Enabled = True
                                     End If
                                 End If
+                                ' MGT rescaling shows the main gas table header, 71 to 78, in rows 0 to 7; 78, its
+                                ' last read, ends the load and lets the user choose the new range.
+                                If MGTReconfiguration.EELoadActive AndAlso (Val(myCommandInfo.Arguments(0)) = 111 OrElse (Val(myCommandInfo.Arguments(0)) >= 71 AndAlso Val(myCommandInfo.Arguments(0)) <= 78)) Then
+                                    MGTReconfiguration.ProgressBar1.PerformStep()
+                                    If CInt(myCommandInfo.Arguments(0)) <> 111 Then MGTReconfiguration.labels(CInt(myCommandInfo.Arguments(0)) - 71).Text = Reply
+                                    If CInt(myCommandInfo.Arguments(0)) = 78 Then
+                                        MGTReconfiguration.EELoadActive = False
+                                        MGTReconfiguration.ProgressBar1.Visible = False
+                                        MGTReconfiguration.GroupBox2.Enabled = True
+                                    End If
+                                End If
+                                ' The rescaling screens read the 16-point primary table: fractions at even 70 down
+                                ' to 40 and counts at odd 69 down to 39 for points 0 to 15; 39, the last read,
+                                ' completes it.
+                                If (MGTReconfiguration.PGTLoadActive OrElse UGTReconfiguration.PGTLoadActive) AndAlso Val(myCommandInfo.Arguments(0)) >= 39 AndAlso Val(myCommandInfo.Arguments(0)) <= 70 Then
+                                    Dim onMGT As Boolean = MGTReconfiguration.PGTLoadActive
+                                    Dim tablePFS() As String = If(onMGT, MGTReconfiguration.PGT_PFS, UGTReconfiguration.PGT_PFS)
+                                    Dim tableCounts() As String = If(onMGT, MGTReconfiguration.PGT_CFValue, UGTReconfiguration.PGT_CFValue)
+                                    Dim tableBar As System.Windows.Forms.ProgressBar = If(onMGT, MGTReconfiguration.ProgressBar1, UGTReconfiguration.ProgressBar1)
+                                    index = CInt(myCommandInfo.Arguments(0))
+                                    If index Mod 2 = 0 Then tablePFS((70 - index) \ 2) = Reply Else tableCounts((69 - index) \ 2) = Reply
+                                    tableBar.PerformStep()
+                                    If index = 39 Then
+                                        tableBar.Visible = False
+                                        If onMGT Then MGTReconfiguration.PGTLoadActive = False : MGTReconfiguration.PGT_Loaded = True Else UGTReconfiguration.PGTLoadActive = False : UGTReconfiguration.PGT_Loaded = True
+                                    End If
+                                End If
                                 ' The user gas table export keeps entries 0 to 34 for 300 to 334, and 334, its
                                 ' last read, starts the timer that builds the listing.
                                 If UGT_Export.EE_Export_Active AndAlso Val(myCommandInfo.Arguments(0)) >= 300 AndAlso Val(myCommandInfo.Arguments(0)) <= 334 Then
@@ -266,6 +293,17 @@ Partial Public Class ComPorts
                                             Case Else
                                                 Console.WriteLine("Data not valid: " & Reply)
                                         End Select
+                                    Case "20", "21", "22"
+                                        ' The nominal N2 range, RFE style and RFE configuration that the rescaling
+                                        ' menu items read before their screens open.
+                                        Dim rescalingLabels() As System.Windows.Forms.Label = {MGTReconfiguration.lblNomFSR, MGTReconfiguration.lblStyle, MGTReconfiguration.lblConf, _
+                                            UGTReconfiguration.lblNomFSR, UGTReconfiguration.lblStyle, UGTReconfiguration.lblConf}
+                                        rescalingLabels(CInt(myCommandInfo.Arguments(0)) - 20).Text = Reply
+                                        rescalingLabels(CInt(myCommandInfo.Arguments(0)) - 17).Text = Reply
+                                    Case "26"
+                                        ' The SC temperature of the primary calibration, which K-factor reconfiguration
+                                        ' writes to 311 when it is between 0 and 50.
+                                        UGTReconfiguration.SC_Temp_PGT = Reply
                                     Case "30"
                                         Select Case (Len(Reply))
                                             Case Is > 0

@@ -668,6 +668,7 @@ Public Class MGTReconfiguration
         ' and the previous choice is restored.
         If cmbFluid.SelectedIndex >= 6 Then cmbFluid.SelectedIndex = FluidIndexHold : Exit Sub
         FluidIndexHold = cmbFluid.SelectedIndex
+        btnRescale.Enabled = True
         ActualFluidMaxFlow = Val(lblNomFSR.Text) * OOB17Kfactors(ModFSIndex, FluidIndexHold, 15)
         ' Limits come from the nominal range and the fluid factors: the top uses factor 15, and
         ' the bottom is a quarter of nominal times factor 2. Example: nominal 10 with factors

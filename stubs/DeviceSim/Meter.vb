@@ -110,9 +110,10 @@ Friend Class Meter
         regs(16) = "10" : regs(20) = "100.0" : regs(21) = "1" : regs(22) = "2"
         regs(25) = "22.0" : regs(26) = "23.5" : regs(28) = "SIM TECH" : regs(29) = "SIM LAB"
         regs(30) = "01-Jan-24" : regs(31) = "01-Jan-25" : regs(32) = "1"
-        For k As Integer = 0 To 10
+        ' The primary table, 16 points: counts at odd 39..69, fractions at even 40..70 (59 = 32000, the span).
+        For k As Integer = 0 To 15
             regs(39 + 2 * k) = (3200 * k).ToString(Inv)
-            regs(40 + 2 * k) = (k / 10.0).ToString("0.000", Inv)
+            regs(40 + 2 * k) = (k / 15.0).ToString("0.000", Inv)
         Next
         regs(71) = "Nitrogen" : regs(72) = "100.0" : regs(73) = "70.0" : regs(74) = "14.696"
         regs(75) = "1.16375" : regs(76) = "FACTORY" : regs(77) = "01-Jan-24" : regs(78) = "0"

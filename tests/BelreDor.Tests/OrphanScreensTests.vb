@@ -34,12 +34,12 @@ Public Class OrphanScreensTests
     End Sub
 
     ''' <summary>Waits for the program's message box, presses the named button and returns its text.</summary>
-    Private Function AnswerMessageBox(buttonText As String) As String
+    Private Function AnswerMessageBox(buttonText As String, Optional timeoutMs As Integer = 10000) As String
         Dim box As Form = Nothing
         ProgramHost.WaitFor(Function()
                                 box = host.OnUi(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible))
                                 Return box IsNot Nothing
-                            End Function)
+                            End Function, timeoutMs)
         Dim textField = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Dim text As String = box.Text & ": " & If(textField Is Nothing, "", CStr(textField.GetValue(box)))
         host.OnUi(Sub() box.Controls.OfType(Of Button)().First(Function(b) b.Text = buttonText).PerformClick())
@@ -118,17 +118,49 @@ Public Class OrphanScreensTests
         Release(dialog)
     End Sub
 
+    ''' <summary>Chooses a list item as the user does, so the program's SelectionChangeCommitted handler runs.</summary>
+    Private Sub Choose(list As ComboBox, index As Integer)
+        host.OnUi(Sub()
+                      list.SelectedIndex = index
+                      GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(list, New Object() {EventArgs.Empty})
+                  End Sub)
+    End Sub
+
     <Fact>
-    Public Sub MgtRescalingReadsTheMeterIntoItsScreen()
+    Public Sub MgtRescalingRefusesARangeOutsideTheFluidLimitsThenBuildsAndUploadsTheNewTable()
         Dim form = host.Form
         Dim mark As Integer = SimLog().Length
         OpenFromMenu(Function() form.ToolsMenuItemMGTRescaling)
         Dim dialog = host.WaitForForm(Of BelreDor.MGTReconfiguration)()
-        ' mr,2 (queued by the handler) names the model on the screen; its own load reads 111 and 71-78.
-        ProgramHost.WaitFor(Function() host.OnUi(Function() dialog.lblModel.Text) = "ZFM-100-N2-SLPM")
-        ProgramHost.WaitFor(Function() SimLog(mark).Contains("!11,mr,78"))
-        host.OnUi(Sub() dialog.btnCancel.PerformClick())
+        ' mr,2 and mr,20 (queued by the handler) and the header the screen reads (71-78) fill it.
+        ProgramHost.WaitFor(Function() host.OnUi(Function() dialog.lblModel.Text = "ZFM-100-N2-SLPM" AndAlso dialog.lblNomFSR.Text = "100.0" AndAlso dialog.labels(7).Text = "0" AndAlso dialog.GroupBox2.Enabled))
+        ' Air on the simulator's 100 sl/min nitrogen range: 24.92 to 99.68 sl/min.
+        Choose(dialog.cmbFluid, 1)
+        host.OnUi(Sub()
+                      dialog.txtFSRange.Text = "150"
+                      dialog.txtRescaledBy.Text = "TESTER"
+                  End Sub)
+        host.Post(Sub() dialog.btnRescale.PerformClick())
+        Assert.Matches("out of the permissible range \[24\.920*? - 99\.680*\]: 150", AnswerMessageBox("OK"))
+        Threading.Thread.Sleep(1000)
+        Assert.DoesNotContain("!11,mr,70", SimLog(mark))
+        host.OnUi(Sub() dialog.txtFSRange.Text = "50")
+        host.Post(Sub() dialog.btnRescale.PerformClick())
+        AnswerMessageBox("OK")
+        ' Both halves of the primary table are read, 4 s apart, before the new table is built.
+        ProgramHost.WaitFor(Function() host.OnUi(Function() dialog.btnUpload.Enabled), 30000)
+        Dim fullScaleCount As String = host.OnUi(Function() dialog.MgtCFValue(0))
+        ' Half of Air's range lies between the table's points 0.533 (25600) and 0.467 (22400).
+        Assert.InRange(CInt(fullScaleCount), 22400, 25600)
+        host.Post(Sub() dialog.btnUpload.PerformClick())
+        Assert.Contains("Saved", AnswerMessageBox("OK", 30000))
         Release(dialog)
+        ProgramHost.WaitFor(Function() SimLog(mark).Contains("!11,mw,80,0.000"))
+        Dim sent As String = SimLog(mark)
+        For Each frame As String In {"!11,write,9,19840208", "!11,mw,71,Air", "!11,mw,72,50", "!11,mw,76,TESTER", "!11,mw,78,1", "!11,mw,111,1", _
+                                     "!11,mw,109," & fullScaleCount, "!11,mw,79,0"}
+            Assert.Contains(frame, sent)
+        Next
     End Sub
 
     <Fact>
@@ -168,15 +200,39 @@ Public Class OrphanScreensTests
             Dim reconfiguration = host.WaitForForm(Of BelreDor.UGTReconfiguration)()
             ' The table's fluid (300) and date (308, the last read) fill the screen, which then takes the new range.
             ProgramHost.WaitFor(Function() host.OnUi(Function() reconfiguration.labels(0).Text = "Nitrogen" AndAlso reconfiguration.labels(7).Text = "01-Jan-24" AndAlso reconfiguration.GroupBox2.Enabled))
-            host.OnUi(Sub() reconfiguration.btnCancel.PerformClick())
+            ' Carbon Monoxide (K-factor 1.0) at half the 100 sl/min nominal range, from the primary table.
+            Choose(reconfiguration.cmbFluid, 6)
+            host.OnUi(Sub()
+                          reconfiguration.txtFSRange.Text = "50"
+                          reconfiguration.txtRescaledBy.Text = "TESTER"
+                      End Sub)
+            host.Post(Sub() reconfiguration.btnRescale.PerformClick())
+            AnswerMessageBox("OK")
+            ProgramHost.WaitFor(Function() host.OnUi(Function() reconfiguration.btnUpload.Enabled), 30000)
+            Dim fullScaleCount As String = host.OnUi(Function() reconfiguration.MgtCFValue(0))
+            host.Post(Sub() reconfiguration.btnUpload.PerformClick())
+            Assert.Contains("Saved", AnswerMessageBox("OK", 30000))
             Release(reconfiguration)
+            ProgramHost.WaitFor(Function() SimLog(mark).Contains("!11,mw,314,0" & vbLf))
+            ' The primary calibration's SC temperature (mr,26, 23.5) goes with the new table.
+            For Each frame As String In {"!11,mw,300,Carbon Monoxide", "!11,mw,301,50", "!11,mw,311,23.5", "!11,mw,333," & fullScaleCount, "!11,mw,313,0"}
+                Assert.Contains(frame, SimLog(mark))
+            Next
 
             OpenFromMenu(Function() form.SetSpanToolStripMenuItem, userTable)
             Dim span = host.WaitForForm(Of BelreDor.USetSpan)()
             ' The sensor counts the meter answers to read,7 are shown for the span.
             ProgramHost.WaitFor(Function() Val(host.OnUi(Function() span.lblSensReading.Text)) > 0)
-            host.OnUi(Sub() span.btnCancel.PerformClick())
+            ' At 75 % flow the counts are below the span range; at full flow the table is saved from them.
+            host.Post(Sub() span.btnSave.PerformClick())
+            Assert.Contains("out of the range [30000-60000]", AnswerMessageBox("OK"))
+            SimControl("11 flow 100")
+            ProgramHost.WaitFor(Function() Val(host.OnUi(Function() span.lblSensReading.Text)) >= 30000)
+            Dim spanCounts As Integer = CInt(Val(host.OnUi(Function() span.lblSensReading.Text)))
+            host.OnUi(Sub() span.btnSave.PerformClick())
+            ProgramHost.WaitFor(Function() SimLog(mark).Contains("!11,mw,314,0.000"), 30000)
             Release(span)
+            Assert.Contains("!11,mw,333," & spanCounts & vbLf, SimLog(mark))
 
             OpenFromMenu(Function() form.ImportToolStripMenuItem1, userTable)
             Dim import = host.WaitForForm(Of BelreDor.UGT_Import)()
@@ -185,12 +241,13 @@ Public Class OrphanScreensTests
 
             OpenFromMenu(Function() form.ExportToolStripMenuItem1, userTable)
             Dim export = host.WaitForForm(Of BelreDor.UGT_Export)()
-            ' The listing is built once the last read (334) is in; 300 is the fluid name.
-            ProgramHost.WaitFor(Function() host.OnUi(Function() export.Button3.Enabled AndAlso export.TextBox1.Text.Contains("300" & vbTab & "Nitrogen")), 20000)
+            ' The listing is built once the last read (334) is in; 300 is the fluid name, rescaled above.
+            ProgramHost.WaitFor(Function() host.OnUi(Function() export.Button3.Enabled AndAlso export.TextBox1.Text.Contains("300" & vbTab & "Carbon Monoxide")), 20000)
             host.OnUi(Sub() export.Button2.PerformClick())
             Release(export)
         Finally
             SimControl("11 gastable -")
+            SimControl("11 flow 75")
         End Try
     End Sub
 End Class
