@@ -68,6 +68,8 @@ Partial Public Class ComPorts
                 End If
 
             End If
+            ' The AP sensor tare form (SetSpanForm) shows the raw AP sensor temperature counts.
+            If MainForm.SetSpanActive Then SetSpanForm.AP_RawTempCounts = Val(Mid(Reply, InStr(Reply, Colon) + 1))
         End If
         If (j = 7) AndAlso MainForm.USetSpanActive Then
             s = Colon

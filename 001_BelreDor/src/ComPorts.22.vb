@@ -244,7 +244,7 @@ Partial Public Class ComPorts
                     If (k = 0) Then
                         'if we arrive to the new point of calibration matrix or Even Number 
                         'One point per second then collect the correct number
-                        DRC_Form.Chart1.Series(0).Points.AddXY(CInt(nomFlow), Reply)
+                        DRC_Form.Chart1.Series(0).Points.AddXY(CInt(nomFlow), Val(Reply))
 
                         ' Only seconds 0 to 181 are stored in Flow, and the summary loop reads
                         ' them back by index.

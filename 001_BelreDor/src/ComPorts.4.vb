@@ -300,6 +300,12 @@ Partial Public Class ComPorts
                                             UGTReconfiguration.lblNomFSR, UGTReconfiguration.lblStyle, UGTReconfiguration.lblConf}
                                         rescalingLabels(CInt(myCommandInfo.Arguments(0)) - 20).Text = Reply
                                         rescalingLabels(CInt(myCommandInfo.Arguments(0)) - 17).Text = Reply
+                                        ' The same three are the meter's ID that the user gas table export writes and the import checks.
+                                        Select Case myCommandInfo.Arguments(0)
+                                            Case "20" : allGiDevices(MainForm.CurDevInd).PrimaryGasTableN2_FS = Reply : UGT_Import.lblNFS.Text = "Nominal FS:" & Reply
+                                            Case "21" : allGiDevices(MainForm.CurDevInd).RFE_Style = Reply : UGT_Import.lblRFE.Text = "RFE Style:" & Reply
+                                            Case "22" : allGiDevices(MainForm.CurDevInd).RFE_Config = Reply : UGT_Import.lblRFEConfig.Text = "RFE Configuration:" & Reply
+                                        End Select
                                     Case "26"
                                         ' The SC temperature of the primary calibration, which K-factor reconfiguration
                                         ' writes to 311 when it is between 0 and 50.

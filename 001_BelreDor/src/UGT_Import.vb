@@ -302,8 +302,8 @@ Public Class UGT_Import
                     Exit Sub
                 End If
             End If
-            ' Field 6 must hold a number. An empty or non-numeric value makes CInt throw here.
-            If CInt(UGT_ID_Field(6)) <> CInt(allGiDevices(MainForm.CurDevInd).UserGasTableNumber) Then
+            ' The table numbers are compared as numbers; Val turns an empty or non-numeric one into 0.
+            If CInt(Val(UGT_ID_Field(6))) <> CInt(Val(allGiDevices(MainForm.CurDevInd).UserGasTableNumber)) Then
                 msg = "WARNING: Imported PGT File was originally exported from User Gas Table #" & UGT_ID_Field(6) & ". Your meter current active User Gas Table is #" & allGiDevices(MainForm.CurDevInd).UserGasTableNumber & "." & Chr(vbKeyReturn) & Chr(vbKeyLineFeed) & "Do You Want upload User Gas Table Calibration and Configuration Parameters to UGT#" & allGiDevices(MainForm.CurDevInd).UserGasTableNumber & "?"
                 style = MsgBoxStyle.OkCancel Or MsgBoxStyle.Information Or MsgBoxStyle.DefaultButton2      'Cancel is the initial answer
                 title = "Click [OK] to Proceed, [Cancel] to Quit"

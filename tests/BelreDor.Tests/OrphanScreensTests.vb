@@ -105,7 +105,7 @@ Public Class OrphanScreensTests
     End Sub
 
     <Fact>
-    Public Sub AdcReferenceCalibrationSendsItsCommandsAndOpens()
+    Public Sub AdcReferenceCalibrationAveragesTheGasSensorAndSavesTheReference()
         Dim form = host.Form
         Dim mark As Integer = SimLog().Length
         OpenFromMenu(Function() form.ADCReferenceCalibrationToolStripMenuItem)
@@ -114,8 +114,43 @@ Public Class OrphanScreensTests
         Assert.Contains("!11,write,9,10962", SimLog(mark))
         ' The dialog's timer reads the gas sensor (read,8) and shows its counts.
         ProgramHost.WaitFor(Function() Val(host.OnUi(Function() dialog.lblGSTreadingC.Text)) > 0)
+        ' Calibrate at 25 deg. C: twenty readings a second apart, then their average (as shown) and
+        ' the reference in kelvin are saved.
+        host.OnUi(Sub()
+                      dialog.txtReferenceTemp.Text = "25"
+                      dialog.Button2.PerformClick()
+                  End Sub)
+        Assert.Contains("calibration has been completed", AnswerMessageBox("OK", 40000))
+        ProgramHost.WaitFor(Function() SimLog(mark).Contains("!11,mw,208,298.15" & vbLf))
+        Assert.Contains("!11,mw,147," & CInt(host.OnUi(Function() dialog.lblGSTaverage.Text)) & vbLf, SimLog(mark))
         host.OnUi(Sub() dialog.Button1.PerformClick())
         Release(dialog)
+    End Sub
+
+    <Fact>
+    Public Sub DrcRunPollsTheFlowIntoTheTableChartAndLogAndStopsAtTheEnd()
+        Dim form = host.Form
+        Dim mark As Integer = SimLog().Length
+        OpenFromMenu(Function() form.DRCTuningToolStripMenuItem)
+        Dim drc = host.WaitForForm(Of BelreDor.DRC_Form)()
+        ProgramHost.WaitFor(Function() host.OnUi(Function() drc.txtG2F.Text = "0"))
+        ' A 60 s run (the default span) at the simulator's 75 %FS.
+        host.OnUi(Sub()
+                      drc.txtTarget.Text = "75"
+                      drc.cmdRunStopDRC.PerformClick()
+                  End Sub)
+        ProgramHost.WaitFor(Function() host.OnUi(Function() drc.cmdRunStopDRC.Text = "Run DRC"), 90000)
+        host.OnUi(Sub()
+                      ' A point a second, the +/-2 band around the final reading, and a log line a second.
+                      Assert.Equal(60, drc.Chart1.Series(0).Points.Count)
+                      Assert.Equal(2, drc.Chart1.Series(1).Points.Count)
+                      Assert.Matches("^75 / 7\d\.\d\d,", drc.lblData(6).Text)
+                      Assert.Equal(60, drc.txtPI_Data.Lines.Count(Function(l) l <> ""))
+                      Assert.True(drc.blDRC_GotToTheEnd)
+                  End Sub)
+        host.OnUi(Sub() drc.cmdCancel.PerformClick())
+        Release(drc)
+        ProgramHost.WaitFor(Function() SimLog(mark).Contains("!11,r,D"))
     End Sub
 
     ''' <summary>Chooses a list item as the user does, so the program's SelectionChangeCommitted handler runs.</summary>
@@ -164,27 +199,59 @@ Public Class OrphanScreensTests
     End Sub
 
     <Fact>
-    Public Sub EditPrimaryGtReadsThePrimaryTableIntoItsBoxes()
+    Public Sub EditPrimaryGtReadsThePrimaryTableAndSavesAnEditedValue()
         Dim form = host.Form
         Dim mark As Integer = SimLog().Length
         OpenFromMenu(Function() form.EditPrimaryGTMenuItem1)
         Dim dialog = host.WaitForForm(Of BelreDor.EditPGT)()
         ' Register 20 (the simulator's primary table full scale) fills the first box, 31 the last.
         ProgramHost.WaitFor(Function() host.OnUi(Function() dialog.txtBoxes(0).Text = "100.0" AndAlso dialog.txtBoxes(8).Text = "01-Jan-25"), 15000)
-        host.OnUi(Sub() dialog.Button1.PerformClick())
-        Release(dialog)
+        ' An edited lab temperature (25) and the 1-year dates (30, 31) are written and read back.
+        host.OnUi(Sub()
+                      dialog.txtBoxes(3).Text = "21.5"
+                      dialog.Button4.PerformClick()
+                  End Sub)
+        Dim dueDate As String = host.OnUi(Function() dialog.txtBoxes(8).Text)
+        Try
+            host.Post(Sub() dialog.Button2.PerformClick())
+            Assert.Contains("Up Loaded to the EEPROM", AnswerMessageBox("OK", 30000))
+            Release(dialog)
+            ProgramHost.WaitFor(Function() SimLog(mark).Contains("!11,write,9,0"))
+            For Each frame As String In {"!11,write,9,19870707", "!11,mw,25,21.5", "!11,mw,31," & dueDate}
+                Assert.Contains(frame, SimLog(mark))
+            Next
+            OpenFromMenu(Function() form.EditPrimaryGTMenuItem1)
+            dialog = host.WaitForForm(Of BelreDor.EditPGT)()
+            ProgramHost.WaitFor(Function() host.OnUi(Function() dialog.txtBoxes(3).Text = "21.5" AndAlso dialog.txtBoxes(8).Text = dueDate), 15000)
+            host.OnUi(Sub() dialog.Button1.PerformClick())
+            Release(dialog)
+        Finally
+            SimControl("11 25 22.0") : SimControl("11 30 01-Jan-24") : SimControl("11 31 01-Jan-25")
+        End Try
     End Sub
 
     <Fact>
-    Public Sub SetPgtSpanInitializeTrapsTheTableAndReadsThePressureSensor()
+    Public Sub SetPgtSpanInitializeTrapsTheTableReadsThePressureSensorAndTaresIt()
         Dim form = host.Form
         Dim mark As Integer = SimLog().Length
         OpenFromMenu(Function() form.SetPGTSpanInitializeToolStripMenuItem)
         Dim dialog = host.WaitForForm(Of BelreDor.SetSpanForm)()
-        ProgramHost.WaitFor(Function() host.OnUi(Function() Val(dialog.lblSamples.Text)) >= 1, 15000)
+        ProgramHost.WaitFor(Function() host.OnUi(Function() Val(dialog.lblSamples.Text)) >= 2, 15000)
         Assert.Contains("!11,tc,m", SimLog(mark))
-        host.OnUi(Sub() dialog.btnCancel.PerformClick())
-        Release(dialog)
+        ' Reset starts the average again from the next sample: read,1 (the simulator's 50.0) gives the temperature counts.
+        host.OnUi(Sub() dialog.btnReset.PerformClick())
+        ProgramHost.WaitFor(Function() host.OnUi(Function() dialog.lblSamples.Text) = "1")
+        Assert.Equal("50", host.OnUi(Function() dialog.lblAPTempReading.Text))
+        Try
+            host.OnUi(Sub()
+                          dialog.txtAmbientPressure.Text = "14.5"
+                          dialog.btnSave.PerformClick()
+                      End Sub)
+            Release(dialog)
+            ProgramHost.WaitFor(Function() SimLog(mark).Contains("!11,z,a,14.5"))
+        Finally
+            SimControl("11 press 14.696")
+        End Try
     End Sub
 
     <Fact>
@@ -248,6 +315,66 @@ Public Class OrphanScreensTests
         Finally
             SimControl("11 gastable -")
             SimControl("11 flow 75")
+        End Try
+    End Sub
+
+    ''' <summary>Types a path into the program's file dialog (Mono's own) and presses its Open or Save button.</summary>
+    Private Sub ChooseFile(path As String)
+        Dim dialog As Form = Nothing
+        ProgramHost.WaitFor(Function()
+                                dialog = host.OnUi(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "DialogForm" AndAlso f.Visible))
+                                Return dialog IsNot Nothing
+                            End Function)
+        host.OnUi(Sub()
+                      Dim controls As New List(Of Control)
+                      Dim collect As Action(Of Control) = Nothing
+                      collect = Sub(c As Control)
+                                    controls.Add(c)
+                                    For Each child As Control In c.Controls : collect(child) : Next
+                                End Sub
+                      collect(dialog)
+                      controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = path
+                      controls.OfType(Of Button)().First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub UserGasTableImportWritesAFileTheExportScreenSaved()
+        Dim form = host.Form
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "belredor-ugt-" & Guid.NewGuid().ToString("N") & ".ugt")
+        host.OnUi(Sub() BelreDor.ComPorts.allGiDevices(form.CurDevInd).ActiveGasTable = "")
+        SimControl("11 gastable U")
+        Dim userTable As Func(Of Boolean) = Function() host.OnUi(Function() BelreDor.ComPorts.allGiDevices(form.CurDevInd).ActiveGasTable = "U" AndAlso BelreDor.ComPorts.TxQueueTailIndex = 0)
+        Try
+            OpenFromMenu(Function() form.ExportToolStripMenuItem1, userTable)
+            Dim export = host.WaitForForm(Of BelreDor.UGT_Export)()
+            ProgramHost.WaitFor(Function() host.OnUi(Function() export.Button3.Enabled), 20000)
+            host.Post(Sub() export.Button1.PerformClick())
+            ChooseFile(file)
+            Assert.Contains("has been Saved", AnswerMessageBox("OK"))
+            Release(export)
+            Dim lines() As String = IO.File.ReadAllLines(file)
+            ' The meter's ID (mr,20 is its nominal N2 range) heads the file, then 300 to 334.
+            Assert.Contains("Nominal FS Range (N2):100.0", lines)
+            Assert.Equal(35, lines.Count(Function(l) l.Contains(vbTab)))
+            ' The meter's table changes; the import puts the exported one back.
+            SimControl("11 306 SOMEONE")
+
+            OpenFromMenu(Function() form.ImportToolStripMenuItem1, userTable)
+            Dim import = host.WaitForForm(Of BelreDor.UGT_Import)()
+            host.Post(Sub() import.Button3.PerformClick())
+            ChooseFile(file)
+            ProgramHost.WaitFor(Function() host.OnUi(Function() import.Button1.Enabled))
+            Dim mark As Integer = SimLog().Length
+            host.Post(Sub() import.Button1.PerformClick())
+            Assert.Contains("Up Loaded to the EEPROM", AnswerMessageBox("OK", 30000))
+            Release(import)
+            For Each line As String In lines.Where(Function(l) l.Contains(vbTab))
+                Assert.Contains("!11,mw," & line.Replace(vbTab, ",") & vbLf, SimLog(mark))
+            Next
+        Finally
+            SimControl("11 gastable -")
+            If IO.File.Exists(file) Then IO.File.Delete(file)
         End Try
     End Sub
 End Class
