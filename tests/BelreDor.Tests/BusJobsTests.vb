@@ -17,33 +17,16 @@ Public Class BusJobsTests
 
     ' ---- helpers ----
 
-    Private Shared ReadOnly Property LineDir As String
-        Get
-            Dim dir As String = Environment.GetEnvironmentVariable("LINE_DIR")
-            If String.IsNullOrEmpty(dir) Then dir = "/tmp/belredor-line-" & IO.Path.GetFileName(Environment.GetEnvironmentVariable("BELREDOR_LINE_PORT"))
-            Return dir
-        End Get
-    End Property
-
     ''' <summary>The simulator's log from the given line on: every frame ("&lt;- ") and reply ("-&gt; ").</summary>
-    Private Shared Function SimLog(Optional fromLine As Integer = 0) As List(Of String)
-        Using reader As New IO.StreamReader(New IO.FileStream(IO.Path.Combine(LineDir, "devicesim.log"), IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite))
+    Private Shared Function SimLogLines(Optional fromLine As Integer = 0) As List(Of String)
+        Using reader As New IO.StreamReader(New IO.FileStream(SimLogPath(), IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite))
             Return reader.ReadToEnd().Split(New Char() {ChrW(10)}).Skip(fromLine).ToList()
         End Using
     End Function
 
     Private Shared Function LogMark() As Integer
-        Return SimLog().Count - 1
+        Return SimLogLines().Count - 1
     End Function
-
-    ''' <summary>A line for the simulator's control FIFO, e.g. "12 absent 1".</summary>
-    Private Shared Sub SimControl(line As String)
-        Using fifo As New IO.FileStream(IO.Path.Combine(LineDir, "control"), IO.FileMode.Open, IO.FileAccess.Write)
-            Dim bytes() As Byte = Text.Encoding.ASCII.GetBytes(line & ChrW(10))
-            fifo.Write(bytes, 0, bytes.Length)
-        End Using
-        ProgramHost.WaitFor(Function() SimLog().Any(Function(l) l.StartsWith("control: " & line)))
-    End Sub
 
     ''' <summary>Waits until no synchronization runs and the transmit queue is empty.</summary>
     Private Sub WaitIdle(Optional timeoutMs As Integer = 15000)
@@ -57,20 +40,6 @@ Public Class BusJobsTests
                 form.UserPort1.ReadyToTransmit, form.UserPort1.PortOpen, form.Enabled,
                 String.Join(";", Application.OpenForms.Cast(Of Form)().Select(Function(f) f.GetType().Name & ":" & f.Visible & ":" & f.Modal)))))
         End Try
-    End Sub
-
-    ''' <summary>Clicks a button of the message box the program shows (Mono draws real buttons).</summary>
-    Private Sub AnswerMessageBox(buttonText As String)
-        Dim button As Button = Nothing
-        ProgramHost.WaitFor(Function()
-                                button = host.OnUi(Function() Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible).
-                                                       SelectMany(Function(f) f.Controls.OfType(Of Button)()).FirstOrDefault(Function(b) b.Text = buttonText))
-                                Return button IsNot Nothing AndAlso host.OnUi(Function() button.Visible AndAlso button.IsHandleCreated)
-                            End Function)
-        ' Mono's box takes a click only once it runs its own message loop.
-        Thread.Sleep(300)
-        host.OnUi(Sub() button.PerformClick())
-        ProgramHost.WaitFor(Function() host.OnUi(Function() Not Application.OpenForms.Cast(Of Form)().Any(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible)))
     End Sub
 
     ''' <summary>Properties > RS485 Bus Config.: sets the Active column of rows 1.. and saves, as a user would.</summary>
@@ -130,7 +99,7 @@ Public Class BusJobsTests
         SetBusActive("1", "1", "1", "0")
         Assert.Equal("Total Devices: 4/3", host.OnUi(Function() form.ToolStripStatusLabel8.Text))
         host.Post(Sub() form.ToolStripButton1.PerformClick())
-        AnswerMessageBox("OK")
+        AnswerMessageBox(host, "OK")
         WaitIdle()
         Assert.Equal({"1,11,DPM #1,1", "2,12,DPM #2,0", "3,13,DPM #3,0", "4,14,DPM #4,0"},
                      host.OnUi(Function() BelreDor.Settings.Default.RS485Bus.Cast(Of String)().ToArray()))
@@ -149,7 +118,7 @@ Public Class BusJobsTests
             Assert.Equal("12", host.OnUi(Function() form.strCurrentAddress))
             Assert.Equal("CD: 2", host.OnUi(Function() form.ToolStripStatusLabel7.Text))
             ' Choosing the meter synchronizes it: its replies come from address 12.
-            Assert.Contains("-> !12,S:", String.Join(ChrW(10), SimLog(mark)))
+            Assert.Contains("-> !12,S:", String.Join(ChrW(10), SimLogLines(mark)))
             host.OnUi(Sub() form.ToolStripComboBox1.SelectedIndex = 0)
             WaitIdle()
             Assert.Equal("11", host.OnUi(Function() form.strCurrentAddress))
@@ -168,7 +137,7 @@ Public Class BusJobsTests
             Assert.True(host.OnUi(Function() BelreDor.ComPorts.allPiDevices(0).ActuallyOnBus AndAlso BelreDor.ComPorts.allPiDevices(1).ActuallyOnBus))
             Assert.Equal("11", host.OnUi(Function() form.strCurrentAddress))
             ' Meter 12 gets its first command only after meter 11 answered t,2,s.
-            Dim log = SimLog(mark)
+            Dim log = SimLogLines(mark)
             Dim t2s As Integer = log.FindIndex(Function(l) l.StartsWith("-> !11,T2S:"))
             Dim first12 As Integer = log.FindIndex(Function(l) l.StartsWith("<- !12,"))
             Assert.InRange(t2s, 0, Integer.MaxValue)
@@ -185,7 +154,7 @@ Public Class BusJobsTests
         Dim mark As Integer = LogMark()
         host.OnUi(Sub() form.SynchroniseAllToolStripMenuItem.PerformClick())
         WaitIdle()
-        Dim log = SimLog(mark)
+        Dim log = SimLogLines(mark)
         Assert.Contains("<- !11,t,2,s", log)
         Assert.DoesNotContain(log, Function(l) l.StartsWith("<- !12,"))
         Assert.False(host.OnUi(Function() BelreDor.ComPorts.allPiDevices(1).ActuallyOnBus))
@@ -198,7 +167,7 @@ Public Class BusJobsTests
             Dim mark As Integer = LogMark()
             host.OnUi(Sub() form.RunPIUpdateAllToolStripMenuItem.PerformClick())
             ' Each meter in turn is asked for its PI data and its row of the table is filled.
-            ProgramHost.WaitFor(Function() SimLog(mark).Contains("<- !12,pi") AndAlso SimLog(mark).Where(Function(l) l = "<- !11,pi").Count() >= 2, 20000)
+            ProgramHost.WaitFor(Function() SimLogLines(mark).Contains("<- !12,pi") AndAlso SimLogLines(mark).Where(Function(l) l = "<- !11,pi").Count() >= 2, 20000)
             Assert.Equal(2, host.OnUi(Function() form.TotalPIDev))
             Assert.Equal("2", host.OnUi(Function() form.DeviceNum(1).Text))
             Assert.EndsWith(" SL/min", host.OnUi(Function() form.FlowRate(1).Text))
@@ -212,8 +181,8 @@ Public Class BusJobsTests
                           form.AlmOnOff(1).Focus()
                           form.AlmOnOff(1).PerformClick()
                       End Sub)
-            ProgramHost.WaitFor(Function() SimLog(mark).Contains("-> !12,FA:" & wanted))
-            Assert.DoesNotContain("<- !11,fa," & wanted, SimLog(mark))
+            ProgramHost.WaitFor(Function() SimLogLines(mark).Contains("-> !12,FA:" & wanted))
+            Assert.DoesNotContain("<- !11,fa," & wanted, SimLogLines(mark))
             ProgramHost.WaitFor(Function() host.OnUi(Function() form.AlmOnOff(1).Text) = wanted)
             ' Meter 11's totalizer #1 button likewise.
             Dim tot As String = If(host.OnUi(Function() form.Tot1OnOff(0).Text) = "D", "E", "D")
@@ -221,7 +190,7 @@ Public Class BusJobsTests
                           form.Tot1OnOff(0).Focus()
                           form.Tot1OnOff(0).PerformClick()
                       End Sub)
-            ProgramHost.WaitFor(Function() SimLog(mark).Contains("<- !11,t,1," & tot))
+            ProgramHost.WaitFor(Function() SimLogLines(mark).Contains("<- !11,t,1," & tot))
             ProgramHost.WaitFor(Function() host.OnUi(Function() form.Tot1OnOff(0).Text) = tot)
             ' Put both back.
             host.OnUi(Sub()
@@ -255,15 +224,15 @@ Public Class BusJobsTests
             ProgramHost.WaitFor(Function() host.OnUi(Function() form.AllDevSynchronized AndAlso form.TAlmOnOff(1).Text = "D"), 20000)
             Dim mark As Integer = LogMark()
             host.OnUi(Sub() form.EnableToolStripMenuItem1.PerformClick())
-            ProgramHost.WaitFor(Function() SimLog(mark).Contains("<- !00,ta,E"))
+            ProgramHost.WaitFor(Function() SimLogLines(mark).Contains("<- !00,ta,E"))
             ' Both meters now report their temperature alarm (N: in range) in their PI data, and
             ' the table shows it enabled.
-            ProgramHost.WaitFor(Function() PITempAlarms(SimLog(mark), "<- !00,ta,E", "11").Contains("N") AndAlso
-                                           PITempAlarms(SimLog(mark), "<- !00,ta,E", "12").Contains("N"), 10000)
+            ProgramHost.WaitFor(Function() PITempAlarms(SimLogLines(mark), "<- !00,ta,E", "11").Contains("N") AndAlso
+                                           PITempAlarms(SimLogLines(mark), "<- !00,ta,E", "12").Contains("N"), 10000)
             ProgramHost.WaitFor(Function() host.OnUi(Function() form.TAlmOnOff(0).Text = "E" AndAlso form.TAlmOnOff(1).Text = "E"))
             host.OnUi(Sub() form.DisableToolStripMenuItem3.PerformClick())
-            ProgramHost.WaitFor(Function() PITempAlarms(SimLog(mark), "<- !00,ta,D", "11").Contains("D") AndAlso
-                                           PITempAlarms(SimLog(mark), "<- !00,ta,D", "12").Contains("D"), 10000)
+            ProgramHost.WaitFor(Function() PITempAlarms(SimLogLines(mark), "<- !00,ta,D", "11").Contains("D") AndAlso
+                                           PITempAlarms(SimLogLines(mark), "<- !00,ta,D", "12").Contains("D"), 10000)
             ProgramHost.WaitFor(Function() host.OnUi(Function() form.TAlmOnOff(0).Text = "D" AndAlso form.TAlmOnOff(1).Text = "D"))
         Finally
             StopPIUpdateAll()
@@ -276,18 +245,18 @@ Public Class BusJobsTests
         Dim errors As String = host.OnUi(Function() form.ToolStripStatusLabel5.Text)
         Dim mark As Integer = LogMark()
         host.OnUi(Sub() form.EnableToolStripMenuItem2.PerformClick())
-        ProgramHost.WaitFor(Function() SimLog(mark).Contains("<- !00,pa,E"))
+        ProgramHost.WaitFor(Function() SimLogLines(mark).Contains("<- !00,pa,E"))
         ' No reply timeout is armed for it and it is sent once: the queue is free at once.
         ProgramHost.WaitFor(Function() host.OnUi(Function() BelreDor.ComPorts.TxQueueTailIndex = 0 AndAlso form.UserPort1.ReadyToTransmit), 1000)
         Assert.False(host.OnUi(Function() form.tmrRxTimeOut.Enabled))
         Thread.Sleep(600)
-        Dim log = SimLog(mark)
+        Dim log = SimLogLines(mark)
         Assert.Equal(1, log.Where(Function(l) l.EndsWith(",pa,E")).Count())
         Assert.DoesNotContain(log, Function(l) l.StartsWith("-> "))
         Assert.Equal(errors, host.OnUi(Function() form.ToolStripStatusLabel5.Text))
         ' Put the simulated meters' pressure alarm back to its default (disabled).
         host.OnUi(Sub() form.DisableToolStripMenuItem4.PerformClick())
-        ProgramHost.WaitFor(Function() SimLog(mark).Contains("<- !00,pa,D"))
+        ProgramHost.WaitFor(Function() SimLogLines(mark).Contains("<- !00,pa,D"))
         WaitIdle()
     End Sub
 
@@ -295,7 +264,7 @@ Public Class BusJobsTests
 
     Private Function OpenAddressDialog() As BelreDor.HW_RS485Find
         host.Post(Sub() form.HWRS485AddressToolStripMenuItem.PerformClick())
-        AnswerMessageBox("OK")
+        AnswerMessageBox(host, "OK")
         Return host.WaitForForm(Of BelreDor.HW_RS485Find)()
     End Function
 
@@ -327,8 +296,8 @@ Public Class BusJobsTests
 
                 Dim mark As Integer = LogMark()
                 ChangeAddress(dialog, "21")
-                Assert.Contains("<- !00,mw,43,21", SimLog(mark))
-                Assert.Contains("-> !21,CM:1", SimLog(mark))
+                Assert.Contains("<- !00,mw,43,21", SimLogLines(mark))
+                Assert.Contains("-> !21,CM:1", SimLogLines(mark))
                 ChangeAddress(dialog, "11")
             Finally
                 CloseAddressDialog(dialog)

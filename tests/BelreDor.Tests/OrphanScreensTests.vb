@@ -11,42 +11,6 @@ Public Class OrphanScreensTests
         Me.host = host
     End Sub
 
-    Private Shared ReadOnly Property LineDir As String
-        Get
-            Dim dir As String = Environment.GetEnvironmentVariable("LINE_DIR")
-            If String.IsNullOrEmpty(dir) Then dir = "/tmp/belredor-line-" & IO.Path.GetFileName(Environment.GetEnvironmentVariable("BELREDOR_LINE_PORT"))
-            Return dir
-        End Get
-    End Property
-
-    ''' <summary>The simulator's log: every frame the program sent and every reply.</summary>
-    Private Shared Function SimLog(Optional since As Integer = 0) As String
-        Using reader As New IO.StreamReader(New IO.FileStream(IO.Path.Combine(LineDir, "devicesim.log"), IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite))
-            Return reader.ReadToEnd().Substring(since)
-        End Using
-    End Function
-
-    ''' <summary>Tells the simulated meters something through the control FIFO (e.g. "11 gastable U").</summary>
-    Private Shared Sub SimControl(line As String)
-        Using fifo As New IO.StreamWriter(New IO.FileStream(IO.Path.Combine(LineDir, "control"), IO.FileMode.Open, IO.FileAccess.Write))
-            fifo.Write(line & vbLf)
-        End Using
-    End Sub
-
-    ''' <summary>Waits for the program's message box, presses the named button and returns its text.</summary>
-    Private Function AnswerMessageBox(buttonText As String, Optional timeoutMs As Integer = 10000) As String
-        Dim box As Form = Nothing
-        ProgramHost.WaitFor(Function()
-                                box = host.OnUi(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible))
-                                Return box IsNot Nothing
-                            End Function, timeoutMs)
-        Dim textField = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        Dim text As String = box.Text & ": " & If(textField Is Nothing, "", CStr(textField.GetValue(box)))
-        host.OnUi(Sub() box.Controls.OfType(Of Button)().First(Function(b) b.Text = buttonText).PerformClick())
-        Release(box)
-        Return text
-    End Function
-
     ''' <summary>
     ''' Clicks a menu item whose handler shows a modal box, and answers its warning with OK (once the
     ''' reads the handler queued before it are in, when a condition is given).
@@ -54,7 +18,7 @@ Public Class OrphanScreensTests
     Private Sub OpenFromMenu(item As Func(Of ToolStripMenuItem), Optional readsIn As Func(Of Boolean) = Nothing)
         host.Post(Sub() item().PerformClick())
         If readsIn IsNot Nothing Then ProgramHost.WaitFor(readsIn)
-        AnswerMessageBox("OK")
+        AnswerMessageBox(host, "OK")
     End Sub
 
     ''' <summary>Types a value into a box and presses Enter, as the user does (posted: a refusal shows a message box).</summary>
@@ -97,7 +61,7 @@ Public Class OrphanScreensTests
         OpenFromMenu(Function() form.DRCTuningToolStripMenuItem)
         Dim drc = host.WaitForForm(Of BelreDor.DRC_Form)()
         TypeAndEnter(drc.txtK0, "1.5")
-        Assert.Contains("K0 Value is out of the range [0-1.0]", AnswerMessageBox("OK"))
+        Assert.Contains("K0 Value is out of the range [0-1.0]", AnswerMessageBox(host, "OK"))
         host.OnUi(Sub() drc.cmdCancel.PerformClick())
         Release(drc)
         ProgramHost.WaitFor(Function() SimLog(mark).Contains("!11,r,D"))
@@ -120,7 +84,7 @@ Public Class OrphanScreensTests
                       dialog.txtReferenceTemp.Text = "25"
                       dialog.Button2.PerformClick()
                   End Sub)
-        Assert.Contains("calibration has been completed", AnswerMessageBox("OK", 40000))
+        Assert.Contains("calibration has been completed", AnswerMessageBox(host, "OK", 40000))
         ProgramHost.WaitFor(Function() SimLog(mark).Contains("!11,mw,208,298.15" & vbLf))
         Assert.Contains("!11,mw,147," & CInt(host.OnUi(Function() dialog.lblGSTaverage.Text)) & vbLf, SimLog(mark))
         host.OnUi(Sub() dialog.Button1.PerformClick())
@@ -176,19 +140,19 @@ Public Class OrphanScreensTests
                       dialog.txtRescaledBy.Text = "TESTER"
                   End Sub)
         host.Post(Sub() dialog.btnRescale.PerformClick())
-        Assert.Matches("out of the permissible range \[24\.920*? - 99\.680*\]: 150", AnswerMessageBox("OK"))
+        Assert.Matches("out of the permissible range \[24\.920*? - 99\.680*\]: 150", AnswerMessageBox(host, "OK"))
         Threading.Thread.Sleep(1000)
         Assert.DoesNotContain("!11,mr,70", SimLog(mark))
         host.OnUi(Sub() dialog.txtFSRange.Text = "50")
         host.Post(Sub() dialog.btnRescale.PerformClick())
-        AnswerMessageBox("OK")
+        AnswerMessageBox(host, "OK")
         ' Both halves of the primary table are read, 4 s apart, before the new table is built.
         ProgramHost.WaitFor(Function() host.OnUi(Function() dialog.btnUpload.Enabled), 30000)
         Dim fullScaleCount As String = host.OnUi(Function() dialog.MgtCFValue(0))
         ' Half of Air's range lies between the table's points 0.533 (25600) and 0.467 (22400).
         Assert.InRange(CInt(fullScaleCount), 22400, 25600)
         host.Post(Sub() dialog.btnUpload.PerformClick())
-        Assert.Contains("Saved", AnswerMessageBox("OK", 30000))
+        Assert.Contains("Saved", AnswerMessageBox(host, "OK", 30000))
         Release(dialog)
         ProgramHost.WaitFor(Function() SimLog(mark).Contains("!11,mw,80,0.000"))
         Dim sent As String = SimLog(mark)
@@ -214,7 +178,7 @@ Public Class OrphanScreensTests
         Dim dueDate As String = host.OnUi(Function() dialog.txtBoxes(8).Text)
         Try
             host.Post(Sub() dialog.Button2.PerformClick())
-            Assert.Contains("Up Loaded to the EEPROM", AnswerMessageBox("OK", 30000))
+            Assert.Contains("Up Loaded to the EEPROM", AnswerMessageBox(host, "OK", 30000))
             Release(dialog)
             ProgramHost.WaitFor(Function() SimLog(mark).Contains("!11,write,9,0"))
             For Each frame As String In {"!11,write,9,19870707", "!11,mw,25,21.5", "!11,mw,31," & dueDate}
@@ -274,11 +238,11 @@ Public Class OrphanScreensTests
                           reconfiguration.txtRescaledBy.Text = "TESTER"
                       End Sub)
             host.Post(Sub() reconfiguration.btnRescale.PerformClick())
-            AnswerMessageBox("OK")
+            AnswerMessageBox(host, "OK")
             ProgramHost.WaitFor(Function() host.OnUi(Function() reconfiguration.btnUpload.Enabled), 30000)
             Dim fullScaleCount As String = host.OnUi(Function() reconfiguration.MgtCFValue(0))
             host.Post(Sub() reconfiguration.btnUpload.PerformClick())
-            Assert.Contains("Saved", AnswerMessageBox("OK", 30000))
+            Assert.Contains("Saved", AnswerMessageBox(host, "OK", 30000))
             Release(reconfiguration)
             ProgramHost.WaitFor(Function() SimLog(mark).Contains("!11,mw,314,0" & vbLf))
             ' The primary calibration's SC temperature (mr,26, 23.5) goes with the new table.
@@ -292,7 +256,7 @@ Public Class OrphanScreensTests
             ProgramHost.WaitFor(Function() Val(host.OnUi(Function() span.lblSensReading.Text)) > 0)
             ' At 75 % flow the counts are below the span range; at full flow the table is saved from them.
             host.Post(Sub() span.btnSave.PerformClick())
-            Assert.Contains("out of the range [30000-60000]", AnswerMessageBox("OK"))
+            Assert.Contains("out of the range [30000-60000]", AnswerMessageBox(host, "OK"))
             SimControl("11 flow 100")
             ProgramHost.WaitFor(Function() Val(host.OnUi(Function() span.lblSensReading.Text)) >= 30000)
             Dim spanCounts As Integer = CInt(Val(host.OnUi(Function() span.lblSensReading.Text)))
@@ -318,26 +282,6 @@ Public Class OrphanScreensTests
         End Try
     End Sub
 
-    ''' <summary>Types a path into the program's file dialog (Mono's own) and presses its Open or Save button.</summary>
-    Private Sub ChooseFile(path As String)
-        Dim dialog As Form = Nothing
-        ProgramHost.WaitFor(Function()
-                                dialog = host.OnUi(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "DialogForm" AndAlso f.Visible))
-                                Return dialog IsNot Nothing
-                            End Function)
-        host.OnUi(Sub()
-                      Dim controls As New List(Of Control)
-                      Dim collect As Action(Of Control) = Nothing
-                      collect = Sub(c As Control)
-                                    controls.Add(c)
-                                    For Each child As Control In c.Controls : collect(child) : Next
-                                End Sub
-                      collect(dialog)
-                      controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = path
-                      controls.OfType(Of Button)().First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
-                  End Sub)
-    End Sub
-
     <Fact>
     Public Sub UserGasTableImportWritesAFileTheExportScreenSaved()
         Dim form = host.Form
@@ -350,8 +294,8 @@ Public Class OrphanScreensTests
             Dim export = host.WaitForForm(Of BelreDor.UGT_Export)()
             ProgramHost.WaitFor(Function() host.OnUi(Function() export.Button3.Enabled), 20000)
             host.Post(Sub() export.Button1.PerformClick())
-            ChooseFile(file)
-            Assert.Contains("has been Saved", AnswerMessageBox("OK"))
+            AcceptFileDialog(host, file)
+            Assert.Contains("has been Saved", AnswerMessageBox(host, "OK"))
             Release(export)
             Dim lines() As String = IO.File.ReadAllLines(file)
             ' The meter's ID (mr,20 is its nominal N2 range) heads the file, then 300 to 334.
@@ -363,11 +307,11 @@ Public Class OrphanScreensTests
             OpenFromMenu(Function() form.ImportToolStripMenuItem1, userTable)
             Dim import = host.WaitForForm(Of BelreDor.UGT_Import)()
             host.Post(Sub() import.Button3.PerformClick())
-            ChooseFile(file)
+            AcceptFileDialog(host, file)
             ProgramHost.WaitFor(Function() host.OnUi(Function() import.Button1.Enabled))
             Dim mark As Integer = SimLog().Length
             host.Post(Sub() import.Button1.PerformClick())
-            Assert.Contains("Up Loaded to the EEPROM", AnswerMessageBox("OK", 30000))
+            Assert.Contains("Up Loaded to the EEPROM", AnswerMessageBox(host, "OK", 30000))
             Release(import)
             For Each line As String In lines.Where(Function(l) l.Contains(vbTab))
                 Assert.Contains("!11,mw," & line.Replace(vbTab, ",") & vbLf, SimLog(mark))

@@ -1,17 +1,32 @@
 ''' <summary>
-''' Steps the Device Settings tests share: open the dialog as the user does, pick a tree node, wait
-''' until the meter has answered every queued command, read the simulator's log and answer the
-''' program's message boxes.
+''' Steps the job tests share: read the simulator's log and tell it things, answer the program's
+''' message boxes and file dialogs; and for the Device Settings tests, open the dialog as the user
+''' does, pick a tree node and wait until the meter has answered every queued command.
 ''' </summary>
 Friend Module PanelSteps
 
-    ''' <summary>The simulator's log of frames and replies (stubs/line/line-env.sh: LINE_DIR).</summary>
-    Friend Function SimLogPath() As String
+    ''' <summary>The line's folder (stubs/line/line-env.sh: LINE_DIR): the simulator's log and control FIFO.</summary>
+    Friend Function LineDir() As String
         Dim dir As String = Environment.GetEnvironmentVariable("LINE_DIR")
-        If String.IsNullOrEmpty(dir) Then
-            dir = "/tmp/belredor-line-" & IO.Path.GetFileName(Environment.GetEnvironmentVariable("BELREDOR_LINE_PORT"))
-        End If
-        Return IO.Path.Combine(dir, "devicesim.log")
+        If Not String.IsNullOrEmpty(dir) Then Return dir
+        Return "/tmp/belredor-line-" & IO.Path.GetFileName(Environment.GetEnvironmentVariable("BELREDOR_LINE_PORT"))
+    End Function
+
+    ''' <summary>The simulator's log of frames and replies.</summary>
+    Friend Function SimLogPath() As String
+        Return IO.Path.Combine(LineDir(), "devicesim.log")
+    End Function
+
+    ''' <summary>What the simulator logged (every frame and reply) from the given length on.</summary>
+    Friend Function SimLog(Optional fromLength As Long = 0) As String
+        Using s As New IO.FileStream(SimLogPath(), IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
+            s.Position = Math.Min(fromLength, s.Length)
+            Return New IO.StreamReader(s).ReadToEnd()
+        End Using
+    End Function
+
+    Friend Function SimLogLength() As Long
+        Return New IO.FileInfo(SimLogPath()).Length
     End Function
 
     ''' <summary>Lines of the simulator's log so far; pass the count to SimLogSince later.</summary>
@@ -24,11 +39,7 @@ Friend Module PanelSteps
     End Function
 
     Private Function ReadSimLog() As String()
-        Using stream As New IO.FileStream(SimLogPath(), IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
-            Using reader As New IO.StreamReader(stream)
-                Return reader.ReadToEnd().Split(New Char() {ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries)
-            End Using
-        End Using
+        Return SimLog().Split(New Char() {ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries)
     End Function
 
     ''' <summary>Frames the program sent to meter 11 since the mark, without the address.</summary>
@@ -36,12 +47,16 @@ Friend Module PanelSteps
         Return SimLogSince(mark).Split(ControlChars.Lf).Where(Function(l) l.StartsWith("<- !11,")).Select(Function(l) l.Substring(7)).ToArray()
     End Function
 
-    ''' <summary>A line "&lt;addr|*&gt; &lt;key&gt; &lt;value&gt;" for the simulator's control channel.</summary>
+    ''' <summary>
+    ''' A line "&lt;addr|*&gt; &lt;key&gt; &lt;value&gt;" for the simulator's control channel, e.g. "12 absent 1";
+    ''' returns once the simulator has logged it (after acting on it).
+    ''' </summary>
     Friend Sub SimControl(line As String)
-        Using fifo As New IO.StreamWriter(New IO.FileStream(IO.Path.Combine(IO.Path.GetDirectoryName(SimLogPath()), "control"), IO.FileMode.Open, IO.FileAccess.Write))
+        Dim mark As Long = SimLogLength()
+        Using fifo As New IO.StreamWriter(New IO.FileStream(IO.Path.Combine(LineDir(), "control"), IO.FileMode.Open, IO.FileAccess.Write))
             fifo.Write(line & vbLf)
         End Using
-        Thread.Sleep(200)
+        ProgramHost.WaitFor(Function() SimLog(mark).Contains("control: " & line))
     End Sub
 
     ''' <summary>Waits until the queue is empty and the last command has its reply.</summary>
@@ -110,18 +125,43 @@ Friend Module PanelSteps
         Thread.Sleep(300)
     End Sub
 
-    ''' <summary>Answers the message box the program shows with the button of this caption.</summary>
-    Friend Function AnswerMessageBox(host As ProgramHost, caption As String) As String
+    ''' <summary>
+    ''' Waits for the program's message box, presses the button of this caption and returns the box's
+    ''' title and text ("title: text"). The box is disposed once hidden: Mono leaves even a closed
+    ''' message box undisposed and owned by the main window.
+    ''' </summary>
+    Friend Function AnswerMessageBox(host As ProgramHost, caption As String, Optional timeoutMs As Integer = 10000) As String
         Dim box As Form = Nothing
+        Dim button As Button = Nothing
         ProgramHost.WaitFor(Function()
                                 box = host.OnUi(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible))
-                                Return box IsNot Nothing
-                            End Function)
-        Dim title As String = host.OnUi(Function() box.Text)
-        host.OnUi(Sub()
-                      Dim button = box.Controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = caption)
-                      button.PerformClick()
-                  End Sub)
-        Return title
+                                If box Is Nothing Then Return False
+                                button = host.OnUi(Function() box.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = caption))
+                                Return button IsNot Nothing AndAlso host.OnUi(Function() button.Visible AndAlso button.IsHandleCreated)
+                            End Function, timeoutMs)
+        Dim textField = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim text As String = host.OnUi(Function() box.Text) & ": " & If(textField Is Nothing, "", CStr(textField.GetValue(box)))
+        ' Mono's box takes a click only once it runs its own message loop.
+        Thread.Sleep(300)
+        host.OnUi(Sub() button.PerformClick())
+        ProgramHost.WaitFor(Function() Not host.OnUi(Function() box.Visible))
+        host.OnUi(Sub() box.Dispose())
+        Return text
     End Function
+
+    ''' <summary>Fills the file name of the open or save dialog the program shows and accepts it.</summary>
+    Friend Sub AcceptFileDialog(host As ProgramHost, path As String)
+        Dim dialogForm As Form = Nothing
+        ProgramHost.WaitFor(Function()
+                                dialogForm = host.OnUi(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "DialogForm" AndAlso f.Visible))
+                                Return dialogForm IsNot Nothing
+                            End Function)
+        Const Hidden As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        host.OnUi(Sub()
+                      ' Mono: the dialog's form knows its FileDialog, which holds the name box and the Open/Save button.
+                      Dim fileDialog As Object = dialogForm.GetType().GetField("owner", Hidden).GetValue(dialogForm)
+                      CType(GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(fileDialog), ComboBox).Text = path
+                      CType(GetType(FileDialog).GetField("openSaveButton", Hidden).GetValue(fileDialog), Button).PerformClick()
+                  End Sub)
+    End Sub
 End Module

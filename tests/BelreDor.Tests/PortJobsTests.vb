@@ -14,38 +14,11 @@ Public Class PortJobsTests
 
     ' ----- helpers -----
 
-    Private Shared ReadOnly Property LineDir As String
-        Get
-            Dim dir As String = Environment.GetEnvironmentVariable("LINE_DIR")
-            If Not String.IsNullOrEmpty(dir) Then Return dir
-            Return "/tmp/belredor-line-" & IO.Path.GetFileName(Environment.GetEnvironmentVariable("BELREDOR_LINE_PORT"))
-        End Get
-    End Property
-
     Private Shared ReadOnly Property LinePort As String
         Get
             Return Environment.GetEnvironmentVariable("BELREDOR_LINE_PORT")
         End Get
     End Property
-
-    ''' <summary>What the simulator logged (every frame and reply) from the given length on.</summary>
-    Private Shared Function SimLog(Optional fromLength As Long = 0) As String
-        Using s As New IO.FileStream(IO.Path.Combine(LineDir, "devicesim.log"), IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
-            s.Position = Math.Min(fromLength, s.Length)
-            Return New IO.StreamReader(s).ReadToEnd()
-        End Using
-    End Function
-
-    Private Shared Function SimLogLength() As Long
-        Return New IO.FileInfo(IO.Path.Combine(LineDir, "devicesim.log")).Length
-    End Function
-
-    ''' <summary>Changes what a simulated meter holds ("&lt;addr&gt; &lt;key&gt; &lt;value&gt;").</summary>
-    Private Shared Sub SimControl(line As String)
-        Using w As New IO.StreamWriter(New IO.FileStream(IO.Path.Combine(LineDir, "control"), IO.FileMode.Open, IO.FileAccess.Write, IO.FileShare.ReadWrite))
-            w.WriteLine(line)
-        End Using
-    End Sub
 
     ''' <summary>The reply the simulator sent to the last frame that matches, e.g. "!11,f".</summary>
     Private Shared Function SimReplyTo(frame As String, fromLength As Long) As String
@@ -80,22 +53,6 @@ Public Class PortJobsTests
                           Dim m = Message.Create(form.rtbMonitor.Handle, &H102, New IntPtr(AscW(c)), IntPtr.Zero)
                           wndProc.Invoke(form.rtbMonitor, New Object() {m})
                       Next
-                  End Sub)
-    End Sub
-
-    ''' <summary>Fills the file name of the save dialog the program shows and accepts it.</summary>
-    Private Sub AcceptFileDialog(path As String)
-        Dim dialogForm As Form = Nothing
-        ProgramHost.WaitFor(Function()
-                                dialogForm = host.OnUi(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "DialogForm" AndAlso f.Visible))
-                                Return dialogForm IsNot Nothing
-                            End Function)
-        Const Hidden As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-        host.OnUi(Sub()
-                      ' Mono: the dialog's form knows its FileDialog, which holds the name box and the Save button.
-                      Dim fileDialog As Object = dialogForm.GetType().GetField("owner", Hidden).GetValue(dialogForm)
-                      CType(GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(fileDialog), ComboBox).Text = path
-                      CType(GetType(FileDialog).GetField("openSaveButton", Hidden).GetValue(fileDialog), Button).PerformClick()
                   End Sub)
     End Sub
 
@@ -358,7 +315,7 @@ Public Class PortJobsTests
         WaitIdle()
         Dim path As String = TempFile(".cdl")
         host.Post(Sub() form.ToolStripMenuItem3.PerformClick())
-        AcceptFileDialog(path)
+        AcceptFileDialog(host, path)
         ProgramHost.WaitFor(Function() host.OnUi(Function() form.DRCLogFileOpened))
         Assert.Equal("Close Data Log File", host.OnUi(Function() form.ToolStripMenuItem3.Text))
 
@@ -376,7 +333,7 @@ Public Class PortJobsTests
         WaitIdle()
         Dim path As String = TempFile(".dpi")
         host.Post(Sub() form.OpenToolStripButton.PerformClick())
-        AcceptFileDialog(path)
+        AcceptFileDialog(host, path)
         ProgramHost.WaitFor(Function() host.OnUi(Function() form.PILogFileOpened))
         Assert.Equal("Close PI Log File", host.OnUi(Function() form.ToolStripMenuItem1.Text))
 
@@ -405,7 +362,7 @@ Public Class PortJobsTests
         Dim form = host.Form
         Dim path As String = TempFile(".dal")
         host.Post(Sub() form.ToolStripButton11.PerformClick())
-        AcceptFileDialog(path)
+        AcceptFileDialog(host, path)
         ProgramHost.WaitFor(Function() host.OnUi(Function() form.AlarmLogFileOpened))
         Assert.Equal("Close Alarm Log File", host.OnUi(Function() form.mnuFile_Read.Text))
         Assert.True(host.OnUi(Function() form.ToolStripButton11.Checked))

@@ -27,62 +27,6 @@ Public Class ToolsJobsTests
 
     ' ----- helpers -----
 
-    ''' <summary>Waits for a message box, presses the named button and returns the box's text.</summary>
-    Private Function AnswerMessageBox(buttonText As String, Optional timeoutMs As Integer = 10000) As String
-        Dim box As Form = Nothing
-        ProgramHost.WaitFor(Function()
-                                box = host.OnUi(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible))
-                                Return box IsNot Nothing
-                            End Function, timeoutMs)
-        Dim textField = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        Dim text As String = box.Text & ": " & If(textField Is Nothing, "", CStr(textField.GetValue(box)))
-        host.OnUi(Sub() box.Controls.OfType(Of Button)().First(Function(b) b.Text = buttonText).PerformClick())
-        Return text
-    End Function
-
-    ''' <summary>Fills the file name of the open or save dialog the program shows and accepts it.</summary>
-    Private Sub AcceptFileDialog(path As String)
-        Dim dialogForm As Form = Nothing
-        ProgramHost.WaitFor(Function()
-                                dialogForm = host.OnUi(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "DialogForm" AndAlso f.Visible))
-                                Return dialogForm IsNot Nothing
-                            End Function)
-        Const Hidden As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-        host.OnUi(Sub()
-                      ' Mono: the dialog's form knows its FileDialog, which holds the name box and the Open/Save button.
-                      Dim fileDialog As Object = dialogForm.GetType().GetField("owner", Hidden).GetValue(dialogForm)
-                      CType(GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(fileDialog), ComboBox).Text = path
-                      CType(GetType(FileDialog).GetField("openSaveButton", Hidden).GetValue(fileDialog), Button).PerformClick()
-                  End Sub)
-    End Sub
-
-    Private Shared ReadOnly Property LineDir As String
-        Get
-            Dim dir As String = Environment.GetEnvironmentVariable("LINE_DIR")
-            If Not String.IsNullOrEmpty(dir) Then Return dir
-            Return "/tmp/belredor-line-" & IO.Path.GetFileName(Environment.GetEnvironmentVariable("BELREDOR_LINE_PORT"))
-        End Get
-    End Property
-
-    ''' <summary>What the simulator logged (every frame and reply) since the given length.</summary>
-    Private Shared Function SimLog(Optional fromLength As Long = 0) As String
-        Using s As New IO.FileStream(IO.Path.Combine(LineDir, "devicesim.log"), IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
-            s.Position = Math.Min(fromLength, s.Length)
-            Return New IO.StreamReader(s).ReadToEnd()
-        End Using
-    End Function
-
-    Private Shared Function SimLogLength() As Long
-        Return New IO.FileInfo(IO.Path.Combine(LineDir, "devicesim.log")).Length
-    End Function
-
-    ''' <summary>Changes what a simulated meter holds ("&lt;addr&gt; &lt;key&gt; &lt;value&gt;").</summary>
-    Private Shared Sub SimControl(line As String)
-        Using w As New IO.StreamWriter(New IO.FileStream(IO.Path.Combine(LineDir, "control"), IO.FileMode.Open, IO.FileAccess.Write))
-            w.WriteLine(line)
-        End Using
-    End Sub
-
     Private Shared Function TempFile(extension As String) As String
         Return IO.Path.Combine(IO.Path.GetTempPath(), "belredor-tools-" & Guid.NewGuid().ToString("N") & extension)
     End Function
@@ -91,12 +35,12 @@ Public Class ToolsJobsTests
     Private Sub ExportTo(path As String)
         Dim form = host.Form
         host.Post(Sub() form.ToolStripButton8.PerformClick())
-        AnswerMessageBox("OK")
+        AnswerMessageBox(host, "OK")
         Dim export = host.WaitForForm(Of BelreDor.CF_Export)()
         ProgramHost.WaitFor(Function() host.OnUi(Function() export.EE_Loaded AndAlso export.Button1.Enabled), 60000)
         host.Post(Sub() export.Button1.PerformClick())
-        AcceptFileDialog(path)
-        Assert.Contains("Saved", AnswerMessageBox("OK"))
+        AcceptFileDialog(host, path)
+        Assert.Contains("Saved", AnswerMessageBox(host, "OK"))
         ProgramHost.WaitFor(Function() Not host.OnUi(Function() export.Visible))
     End Sub
 
@@ -113,7 +57,7 @@ Public Class ToolsJobsTests
         host.OnUi(Sub() BelreDor.ComPorts.allPiDevices(form.CurDevInd).AutoZeroStatus = "")
         Dim mark As Long = SimLogLength()
         host.Post(Sub() form.GasFlowSensorToolStripMenuItem.PerformClick())
-        Assert.Contains("Tare Gas Flow", AnswerMessageBox("OK"))
+        Assert.Contains("Tare Gas Flow", AnswerMessageBox(host, "OK"))
         ProgramHost.WaitFor(Function() host.OnUi(Function() BelreDor.ComPorts.allPiDevices(form.CurDevInd).AutoZeroStatus) = "N")
         Assert.Contains("<- !11,z,n", SimLog(mark))
     End Sub
@@ -123,7 +67,7 @@ Public Class ToolsJobsTests
         Dim form = host.Form
         Dim mark As Long = SimLogLength()
         host.Post(Sub() form.AbsolutePressureSensorToolStripMenuItem.PerformClick())
-        Assert.Contains("Tare Absolute Pressure", AnswerMessageBox("OK"))
+        Assert.Contains("Tare Absolute Pressure", AnswerMessageBox(host, "OK"))
         Dim dialog = host.WaitForForm(Of BelreDor.SetSpanForm)()
         ' The dialog averages the sensor counts it polls (read,6 and read,1).
         ProgramHost.WaitFor(Function() Val(host.OnUi(Function() dialog.lblSamples.Text)) >= 2)
@@ -143,16 +87,16 @@ Public Class ToolsJobsTests
         Dim form = host.Form
         Dim mark As Long = SimLogLength()
         host.Post(Sub() form.AnalogOutputToolStripMenuItem.PerformClick())
-        Assert.Contains("Analog Interface Calibration", AnswerMessageBox("OK"))
+        Assert.Contains("Analog Interface Calibration", AnswerMessageBox(host, "OK"))
         Dim dialog = host.WaitForForm(Of BelreDor.AnalogOutCalDialog)()
         host.OnUi(Sub() dialog.RadioButton1.PerformClick())
         host.Post(Sub() dialog.btnStartInput.PerformClick())
-        AnswerMessageBox("OK")
-        Assert.Contains("Apply 5.000 Vdc", AnswerMessageBox("OK"))
+        AnswerMessageBox(host, "OK")
+        Assert.Contains("Apply 5.000 Vdc", AnswerMessageBox(host, "OK"))
         ' Ten read,0 at the high reference, then the low one.
-        Assert.Contains("Vdc", AnswerMessageBox("OK", 20000))
-        Assert.Contains("completed", AnswerMessageBox("OK", 20000))
-        Assert.Contains("have been saved", AnswerMessageBox("OK"))
+        Assert.Contains("Vdc", AnswerMessageBox(host, "OK", 20000))
+        Assert.Contains("completed", AnswerMessageBox(host, "OK", 20000))
+        Assert.Contains("have been saved", AnswerMessageBox(host, "OK"))
         Dim span As Double = Val(host.OnUi(Function() dialog.lblInputSpan.Text))
         Assert.True(span > 0)
         ProgramHost.WaitFor(Function() SimLog(mark).Contains("<- !11,mw,50," & host.OnUi(Function() dialog.lblInputOffset.Text)))
@@ -192,13 +136,13 @@ Public Class ToolsJobsTests
         SimControl("11 100 7.25")
         Dim mark As Long = SimLogLength()
         host.Post(Sub() form.ImportToolStripMenuItem.PerformClick())
-        AnswerMessageBox("OK")
+        AnswerMessageBox(host, "OK")
         Dim import = host.WaitForForm(Of BelreDor.CF_Import)()
         host.Post(Sub() import.Button3.PerformClick())
-        AcceptFileDialog(fileA)
+        AcceptFileDialog(host, fileA)
         ProgramHost.WaitFor(Function() host.OnUi(Function() import.Button1.Enabled))
         host.Post(Sub() import.Button1.PerformClick())
-        Assert.Contains("Up Loaded", AnswerMessageBox("OK", 90000))
+        Assert.Contains("Up Loaded", AnswerMessageBox(host, "OK", 90000))
         ProgramHost.WaitFor(Function() Not host.OnUi(Function() import.Visible))
         ProgramHost.WaitFor(Function() SimLog(mark).Contains("<- !11,write,9,0"))
         Assert.Contains("<- !11,write,9,19870707", SimLog(mark))
@@ -216,21 +160,21 @@ Public Class ToolsJobsTests
         IO.File.WriteAllLines(notConfig, {"01/02/2026 10:00:00" & vbTab & " Flow Alarm: " & vbTab & "H"})
         IO.File.WriteAllLines(otherMeter, {"Product:MITEVIO", "Serial Number:ZFM100-009999", "Model Number:ZFM-200-AR-SLPM", "100" & vbTab & "0"})
         host.Post(Sub() form.ToolStripButton9.PerformClick())
-        AnswerMessageBox("OK")
+        AnswerMessageBox(host, "OK")
         Dim import = host.WaitForForm(Of BelreDor.CF_Import)()
 
         host.Post(Sub() import.Button3.PerformClick())
-        AcceptFileDialog(notConfig)
-        Assert.Contains("not a MITEVIO Configuration File", AnswerMessageBox("OK"))
+        AcceptFileDialog(host, notConfig)
+        Assert.Contains("not a MITEVIO Configuration File", AnswerMessageBox(host, "OK"))
         Assert.False(host.OnUi(Function() import.Button1.Enabled))
 
         host.Post(Sub() import.Button3.PerformClick())
-        AcceptFileDialog(otherMeter)
+        AcceptFileDialog(host, otherMeter)
         ProgramHost.WaitFor(Function() host.OnUi(Function() import.Button1.Enabled))
         Assert.Equal(Drawing.Color.Red, host.OnUi(Function() import.lblSN.ForeColor))
         Dim mark As Long = SimLogLength()
         host.Post(Sub() import.Button1.PerformClick())
-        Assert.Contains("different meter", AnswerMessageBox("Cancel"))
+        Assert.Contains("different meter", AnswerMessageBox(host, "Cancel"))
         host.OnUi(Sub() import.Button2.PerformClick())
         ProgramHost.WaitFor(Function() Not host.OnUi(Function() import.Visible))
         Assert.DoesNotContain(",mw,100,", SimLog(mark))
@@ -254,7 +198,7 @@ Public Class ToolsJobsTests
         host.Post(Sub() form.EventLogToolStripMenuItem.PerformClick())
         Dim viewer = host.WaitForForm(Of BelreDor.EL_FromFile)()
         host.Post(Sub() viewer.Button1.PerformClick())
-        AcceptFileDialog(path)
+        AcceptFileDialog(host, path)
         ProgramHost.WaitFor(Function() host.OnUi(Function() viewer.DataGridView1.Rows.Count) = written)
         Assert.Contains("Alarm", host.OnUi(Function() CStr(viewer.DataGridView1.Rows(0).Cells(2).Value)))
         host.OnUi(Sub() viewer.Button2.PerformClick())
@@ -285,7 +229,7 @@ Public Class ToolsJobsTests
         Dim form = host.Form
         Dim mark As Long = SimLogLength()
         host.Post(Sub() form.GasMixtureCreatorToolStripMenuItem.PerformClick())
-        Assert.Contains("Gas Mixture", AnswerMessageBox("OK"))
+        Assert.Contains("Gas Mixture", AnswerMessageBox(host, "OK"))
         Dim mixer = host.WaitForForm(Of BelreDor.GasMixer)()
         host.OnUi(Sub()
                       mixer.btnAddMixture.PerformClick()
@@ -337,14 +281,14 @@ Public Class ToolsJobsTests
         Dim form = host.Form
         ' The meter's primary table is active: refused.
         host.Post(Sub() form.ToolStripButton10.PerformClick())
-        AnswerMessageBox("OK")
-        Assert.Contains("Wrong Gas Table", AnswerMessageBox("OK"))
+        AnswerMessageBox(host, "OK")
+        Assert.Contains("Wrong Gas Table", AnswerMessageBox(host, "OK"))
 
         SimControl("11 gastable U")
         Try
             host.Post(Sub() form.ToolStripButton10.PerformClick())
             ProgramHost.WaitFor(Function() host.OnUi(Function() BelreDor.ComPorts.allGiDevices(form.CurDevInd).ActiveGasTable) = "U")
-            AnswerMessageBox("OK")
+            AnswerMessageBox(host, "OK")
             Dim dialog = host.WaitForForm(Of BelreDor.EditConfig)()
             ProgramHost.WaitFor(Function() host.OnUi(Function() dialog.txtBoxes(11).Text) = "23.0")
             Assert.Equal("Nitrogen", host.OnUi(Function() dialog.txtBoxes(0).Text))
@@ -364,9 +308,9 @@ Public Class ToolsJobsTests
     Public Sub ViewHelpSaysTheHelpFileIsMissing()
         Dim form = host.Form
         host.Post(Sub() form.ViewHelpToolStripMenuItem.PerformClick())
-        Assert.Contains("DPM-HELP.chm", AnswerMessageBox("OK"))
+        Assert.Contains("DPM-HELP.chm", AnswerMessageBox(host, "OK"))
         host.Post(Sub() form.HelpToolStripButton.PerformClick())
-        Assert.Contains("DPM-HELP.chm", AnswerMessageBox("OK"))
+        Assert.Contains("DPM-HELP.chm", AnswerMessageBox(host, "OK"))
     End Sub
 
     <Fact>
