@@ -145,13 +145,15 @@ Partial Public Class ComPorts
                                 If EE_Access.EE_Access_Active Then
                                     EE_Access.lblMR_Reply.Text = Reply
                                 End If
-                                If EditConfig.ReadyToReadEE AndAlso Val(myCommandInfo.Arguments(0)) >= 300 AndAlso Val(myCommandInfo.Arguments(0)) <= 312 Then EditConfig.txtBoxes(CInt(myCommandInfo.Arguments(0)) - 300).Text = Reply
+                                ' The reads of the edit, rescaling and export screens below, by register number.
+                                index = CInt(Val(myCommandInfo.Arguments(0)))
+                                If EditConfig.ReadyToReadEE AndAlso index >= 300 AndAlso index <= 312 Then EditConfig.txtBoxes(index - 300).Text = Reply
                                 ' K-factor reconfiguration shows 300 to 306 in rows 0 to 6 and 308 in row 7;
                                 ' 308, its last read, ends the load and lets the user choose the new range.
-                                If UGTReconfiguration.EELoadActive AndAlso Val(myCommandInfo.Arguments(0)) >= 300 AndAlso Val(myCommandInfo.Arguments(0)) <= 308 AndAlso Val(myCommandInfo.Arguments(0)) <> 307 Then
-                                    UGTReconfiguration.labels(Math.Min(CInt(myCommandInfo.Arguments(0)) - 300, 7)).Text = Reply
+                                If UGTReconfiguration.EELoadActive AndAlso index >= 300 AndAlso index <= 308 AndAlso index <> 307 Then
+                                    UGTReconfiguration.labels(Math.Min(index - 300, 7)).Text = Reply
                                     UGTReconfiguration.ProgressBar1.PerformStep()
-                                    If CInt(myCommandInfo.Arguments(0)) = 308 Then
+                                    If index = 308 Then
                                         UGTReconfiguration.EELoadActive = False
                                         UGTReconfiguration.ProgressBar1.Visible = False
                                         UGTReconfiguration.GroupBox2.Enabled = True
@@ -159,10 +161,10 @@ Partial Public Class ComPorts
                                 End If
                                 ' MGT rescaling shows the main gas table header, 71 to 78, in rows 0 to 7; 78, its
                                 ' last read, ends the load and lets the user choose the new range.
-                                If MGTReconfiguration.EELoadActive AndAlso (Val(myCommandInfo.Arguments(0)) = 111 OrElse (Val(myCommandInfo.Arguments(0)) >= 71 AndAlso Val(myCommandInfo.Arguments(0)) <= 78)) Then
+                                If MGTReconfiguration.EELoadActive AndAlso (index = 111 OrElse (index >= 71 AndAlso index <= 78)) Then
                                     MGTReconfiguration.ProgressBar1.PerformStep()
-                                    If CInt(myCommandInfo.Arguments(0)) <> 111 Then MGTReconfiguration.labels(CInt(myCommandInfo.Arguments(0)) - 71).Text = Reply
-                                    If CInt(myCommandInfo.Arguments(0)) = 78 Then
+                                    If index <> 111 Then MGTReconfiguration.labels(index - 71).Text = Reply
+                                    If index = 78 Then
                                         MGTReconfiguration.EELoadActive = False
                                         MGTReconfiguration.ProgressBar1.Visible = False
                                         MGTReconfiguration.GroupBox2.Enabled = True
@@ -171,12 +173,11 @@ Partial Public Class ComPorts
                                 ' The rescaling screens read the 16-point primary table: fractions at even 70 down
                                 ' to 40 and counts at odd 69 down to 39 for points 0 to 15; 39, the last read,
                                 ' completes it.
-                                If (MGTReconfiguration.PGTLoadActive OrElse UGTReconfiguration.PGTLoadActive) AndAlso Val(myCommandInfo.Arguments(0)) >= 39 AndAlso Val(myCommandInfo.Arguments(0)) <= 70 Then
+                                If (MGTReconfiguration.PGTLoadActive OrElse UGTReconfiguration.PGTLoadActive) AndAlso index >= 39 AndAlso index <= 70 Then
                                     Dim onMGT As Boolean = MGTReconfiguration.PGTLoadActive
                                     Dim tablePFS() As String = If(onMGT, MGTReconfiguration.PGT_PFS, UGTReconfiguration.PGT_PFS)
                                     Dim tableCounts() As String = If(onMGT, MGTReconfiguration.PGT_CFValue, UGTReconfiguration.PGT_CFValue)
                                     Dim tableBar As System.Windows.Forms.ProgressBar = If(onMGT, MGTReconfiguration.ProgressBar1, UGTReconfiguration.ProgressBar1)
-                                    index = CInt(myCommandInfo.Arguments(0))
                                     If index Mod 2 = 0 Then tablePFS((70 - index) \ 2) = Reply Else tableCounts((69 - index) \ 2) = Reply
                                     tableBar.PerformStep()
                                     If index = 39 Then
@@ -186,10 +187,10 @@ Partial Public Class ComPorts
                                 End If
                                 ' The user gas table export keeps entries 0 to 34 for 300 to 334, and 334, its
                                 ' last read, starts the timer that builds the listing.
-                                If UGT_Export.EE_Export_Active AndAlso Val(myCommandInfo.Arguments(0)) >= 300 AndAlso Val(myCommandInfo.Arguments(0)) <= 334 Then
-                                    UGT_Export.myIndex(CInt(myCommandInfo.Arguments(0)) - 300) = myCommandInfo.Arguments(0)
-                                    UGT_Export.myValue(CInt(myCommandInfo.Arguments(0)) - 300) = Reply
-                                    If CInt(myCommandInfo.Arguments(0)) = 334 Then
+                                If UGT_Export.EE_Export_Active AndAlso index >= 300 AndAlso index <= 334 Then
+                                    UGT_Export.myIndex(index - 300) = myCommandInfo.Arguments(0)
+                                    UGT_Export.myValue(index - 300) = Reply
+                                    If index = 334 Then
                                         UGT_Export.Timer2.Enabled = True
                                         UGT_Export.Timer2.Start()
                                     End If
