@@ -35,9 +35,7 @@ Public Class ADCReferenceCal
         Button2.Enabled = True
         lblPrompt.Text = "Enter Reference Temperature in deg. C When done press [Calibrate] button."
         Label1.Visible = False
-        ' Hide keeps this instance alive, and Load does not run again when it is shown. That is
-        ' why this handler resets the fields itself.
-        Me.Hide()
+        Me.Close()
     End Sub
     '---------------------------------------------------------------------------------------------------------------------------------------
     ' Form Load

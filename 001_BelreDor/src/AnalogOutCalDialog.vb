@@ -20,8 +20,7 @@ Public Class AnalogOutCalDialog
     Public InputAccumulator As Double = 0.0
     Public InputCounter As Integer
     ''' <summary>
-    ''' Load fires only the first time the form is shown. Cancel hides rather than closes the form,
-    ''' so the Cancel handler has to reset the state itself for later reuse.
+    ''' Load fires each time the form is shown; the Cancel handler also resets the state itself.
     ''' </summary>
     Private Sub AnalogOutCalDialog_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         OutCurrentInd = 0
@@ -38,7 +37,7 @@ Public Class AnalogOutCalDialog
         ProgCurrentInd = 0
         FormAILoaded = False
         ' This clears the flag that marks analog calibration as active, so it is false whenever
-        ' the dialog is hidden through Cancel.
+        ' the dialog is closed through Cancel.
         MainForm.AnalogCalActive = False
         GroupBox5.Enabled = True
         InputTest = False
@@ -47,7 +46,7 @@ Public Class AnalogOutCalDialog
         ' Stopping Timer4 ends either a running live test or a calibration averaging pass, since
         ' both share this timer.
         Timer4.Stop()
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub btnStartCal1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)

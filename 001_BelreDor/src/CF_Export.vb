@@ -46,9 +46,7 @@ Public Class CF_Export
 
         Timer1.Stop()
         EE_Export_Active = False
-        ' Hiding instead of closing keeps this instance alive, so FormClosing does not run and the
-        ' cleanup is repeated here.
-        Me.Hide()
+        Me.Close()
     End Sub
     Private Function LoadEEtoArray() As Boolean
         Dim myRes As Boolean = True
@@ -174,9 +172,9 @@ Public Class CF_Export
         Else
             MessageBox.Show("Device Calibration and Configuration Parameters have not been Loaded from EEPROM!" & vbCrLf & "Please try again! Click [OK] to continue.", "System Monitor")
         End If
-        ' The form hides after a save, a cancel or the not-loaded message alike.
+        ' The form closes after a save, a cancel or the not-loaded message alike.
         EE_Export_Active = False
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub PrintDocument1_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage

@@ -184,7 +184,7 @@ Public Class CF_Import
             ComPorts.SendComandToTxQueue("write,9,0")
             EndUpload()
             MessageBox.Show("Device Calibration and Configuration Parameters have been Up Loaded to the EEPROM." & vbCrLf & "Click [OK] to continue.", "System Monitor: Success")
-            Me.Hide()
+            Me.Close()
         End If
     End Sub
 

@@ -228,7 +228,7 @@ Partial Public Class DRC_Form
             End If
         End If
         ' Hides rather than closes, so the form instance and its fields stay for the next show.
-        Me.Hide()
+        Me.Close()
     End Sub
     Private Sub Timer1_Tick(sender As System.Object, e As System.EventArgs) Handles Timer1.Tick
         'send command for live flow rate

@@ -18,7 +18,7 @@ Public Class EditConfig
 
     Private Sub EditConfig_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim lbl As Label
-        ' The rows are built only on the first load; Hide keeps the instance.
+        ' The rows are built only on the first load; Close keeps the instance.
         If txtBoxes(0) Is Nothing Then
             TableLayoutPanel2.CellBorderStyle = TableLayoutPanelCellBorderStyle.Single
             TableLayoutPanel1.CellBorderStyle = TableLayoutPanelCellBorderStyle.Single
@@ -74,7 +74,7 @@ Public Class EditConfig
             If Saving Then
                 ReadyToReadEE = False
                 MessageBox.Show("User Gas Table Configuration Parameters have been Up Loaded to the EEPROM." & vbCrLf & "Click [OK] to continue.", "System Monitor")
-                Me.Hide()
+                Me.Close()
             End If
         End If
     End Sub
@@ -103,6 +103,6 @@ Public Class EditConfig
         ProgressBar1.Visible = False
         Button2.Enabled = True
         ReadyToReadEE = False
-        Me.Hide()
+        Me.Close()
     End Sub
 End Class

@@ -36,7 +36,7 @@ Public Class EditPGT
         '********************
 
         ProgressBar1.Visible = False
-        ' The rows are built only on the first load. Hide keeps the instance, so building them
+        ' The rows are built only on the first load. Close keeps the instance, so building them
         ' again would add a second set of controls to the panels.
         If FormCompLoaded = False Then
             TableLayoutPanel2.CellBorderStyle = TableLayoutPanelCellBorderStyle.Single
@@ -255,7 +255,7 @@ Public Class EditPGT
         ReadyToReadEE = False
         ComPorts.SendComandToTxQueue("write,9,0")    ' 0 in EE address, Terminator char -> send to Cpu
         ComPorts.SendComandToTxQueue("mr,20")
-        Me.Hide()
+        Me.Close()
 
     End Sub
 #End Region
@@ -366,9 +366,9 @@ Public Class EditPGT
             ' Clearing the flag marks that this form is no longer reading memory, matching what
             ' Cancel does.
             ReadyToReadEE = False
-            ' The form is hidden, not closed, so the instance and its built controls are kept for
-            ' the next time it is shown.
-            Me.Hide()
+            ' Closing the dialog keeps the instance and its built controls for the next time it is
+            ' shown.
+            Me.Close()
             Exit Sub
 
         End If

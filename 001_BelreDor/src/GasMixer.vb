@@ -40,9 +40,9 @@ Public Class GasMixer
     Private ind1 As Integer = 0
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        ' Hide keeps this instance and the controls built in InitializeUserControls for the next
+        ' Close keeps this instance and the controls built in InitializeUserControls for the next
         ' Show.
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub GasMixer_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load

@@ -101,7 +101,7 @@ Public Class MGTReconfiguration
                 ReadyToReadEE = False
                 SendComandToTxQueue("write,9,0")
                 SendComandToTxQueue("mr,1")
-                Me.Hide()
+                Me.Close()
             Else
                 Exit Sub
             End If
@@ -110,7 +110,7 @@ Public Class MGTReconfiguration
         ReadyToReadEE = False
         SendComandToTxQueue("write,9,0")
         SendComandToTxQueue("mr,1")
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub MGTReconfiguration_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
@@ -655,7 +655,7 @@ Public Class MGTReconfiguration
                 SendComandToTxQueue("mr,20")
                 MessageBox.Show("Device Main Gas Calibration Table has been Saved." & vbCrLf & _
                                 "Click [OK] to continue.", "MGT Rescaling Monitor:")
-                Me.Hide()
+                Me.Close()
             Else
                 Timer2.Start()
             End If

@@ -18,7 +18,7 @@ Public Class MeterSettingsDialog
         AER_Panel.GetInstance().CheckBox1.Checked = False
 
         ' ControlBox is off in the designer, so this button is the dialog's visible exit.
-        Me.Hide()
+        Me.Close()
         Me.TreeView1.Nodes.Clear()
     End Sub
 

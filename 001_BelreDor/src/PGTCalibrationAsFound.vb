@@ -33,13 +33,13 @@ Public Class PGTCalibrationAsFound
     Dim dblDifPFS As Double = 0.0
 
     ''' <summary>
-    ''' The form is hidden, not closed, so its row arrays and entered values remain for the next
+    ''' Closing the dialog keeps the instance, so its row arrays and entered values remain for the next
     ''' Show.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
         Timer1.Stop()
         Timer1.Enabled = False
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Friend Sub RadioButton_Click(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -85,8 +85,7 @@ Public Class PGTCalibrationAsFound
     End Sub
 
     ''' <summary>
-    ''' Sent when the form actually closes. Hide (Cancel) does not raise this event, so these device
-    ''' commands are not sent on Cancel.
+    ''' Sent when the form closes, Cancel included.
     ''' </summary>
     Private Sub PGTCalibrationAsFound_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim Ind As Integer

@@ -27,7 +27,7 @@ Public Class SetGasFlowSpan
         End If
         intEE_Upload = 0
         SendComandToTxQueue("write,9,0")
-        Me.Hide()
+        Me.Close()
     End Sub
 
     ''' <summary>
@@ -88,7 +88,7 @@ Public Class SetGasFlowSpan
                 btnAutoAdjust.Enabled = False
                 txtCalStandardReading.Text = ""
                 txtCalStandardReading.Enabled = False
-                Me.Hide()
+                Me.Close()
             Else
                 Timer1.Start()
             End If

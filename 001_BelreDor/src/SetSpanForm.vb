@@ -101,7 +101,7 @@ Public Class SetSpanForm
         FirstReadingDone = False
         txtAmbientPressure.Text = ""
 
-        Me.Hide()
+        Me.Close()
     End Sub
 
 
@@ -121,7 +121,7 @@ Public Class SetSpanForm
                     lblSensReading.Text = "0"
                     lblAPTempReading.Text = "0"
 
-                    Me.Hide()
+                    Me.Close()
 
                 Else
                     MessageBox.Show("Raw AP Temperature Sensor counts are out of the range [ -8193 to 8192] Counts : [" & lblAPTempReading.Text & "] " & vbNewLine & "Please check Absolute Pressure Sensor and try again!")

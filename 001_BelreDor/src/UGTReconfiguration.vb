@@ -122,7 +122,7 @@ Public Class UGTReconfiguration
             Response = MsgBox(MSG, Style, StyleMsg)
             If Response = MsgBoxResult.Ok Then
                 ReadyToReadEE = False
-                Me.Hide()
+                Me.Close()
             Else
                 Exit Sub
             End If
@@ -135,7 +135,7 @@ Public Class UGTReconfiguration
         txtUDFKfactor.Text = ""
         txtUDFdensity.Text = ""
 
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub UGTReconfiguration_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
@@ -805,7 +805,7 @@ Public Class UGTReconfiguration
                 txtUDFluidName.Text = ""
                 txtUDFKfactor.Text = ""
                 txtUDFdensity.Text = ""
-                Me.Hide()
+                Me.Close()
             Else
                 Timer2.Start()
             End If
@@ -923,7 +923,7 @@ Public Class UGTReconfiguration
         End If
 
         ' Index 26 of KF and KF_STDdensity is overwritten here. Both are reset to 1.0 and 1.1637
-        ' when the form is hidden by Cancel or after an upload.
+        ' when the form is closed by Cancel or after an upload.
         KF(FluidIndexHold) = Val(txtUDFKfactor.Text)
         KF_STDdensity(FluidIndexHold) = Val(txtUDFdensity.Text)
 

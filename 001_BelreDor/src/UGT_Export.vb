@@ -69,9 +69,9 @@ Public Class UGT_Export
             MessageBox.Show("User Gas Table Calibration and Configuration Parameters have not been Loaded from EEPROM!" & vbCrLf & "Please try again! Click [OK] to continue.", "System Monitor")
         End If
         ' Runs on every path, including a cancelled dialog or a failed write, so the form always
-        ' hides after Save.
+        ' closes after Save.
         EE_Export_Active = False
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub UGT_Export_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -169,10 +169,10 @@ Public Class UGT_Export
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        ' Halts any reads still in progress before hiding.
+        ' Halts any reads still in progress before closing.
         Timer1.Stop()
         EE_Export_Active = False
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick

@@ -71,9 +71,7 @@ Public Class UGT_Import
         ProgressBar1.Visible = False
         Button3.Enabled = True
         EEPROM_ImportActive = False
-        ' Hide keeps this instance alive, and Load does not run again when the form is shown
-        ' later. That is why Button3 resets its per-file state itself.
-        Me.Hide()
+        Me.Close()
 
     End Sub
 
@@ -364,7 +362,7 @@ Public Class UGT_Import
             ProgressBar1.Visible = False
             Button3.Enabled = True
             MessageBox.Show("Device User Gus Table Calibration and Configuration Parameters have been Up Loaded to the EEPROM." & Chr(vbKeyReturn) & Chr(vbKeyLineFeed) & "Click [OK] to continue.", "System Monitor: Success")
-            Me.Hide()
+            Me.Close()
         End If
 
     End Sub

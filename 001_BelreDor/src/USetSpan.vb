@@ -56,8 +56,7 @@ Public Class USetSpan
             ProgressBar1.PerformStep()
             EEMemInd = EEMemInd - 2
             Arr_Ind = Arr_Ind + 1
-            ' Stops after the eleventh fraction is written at 314, then hides the form rather than
-            ' closing it.
+            ' Stops after the eleventh fraction is written at 314, then closes the form.
             If EEMemInd < 314 Then
                 btnCancel.Enabled = True
                 btnSave.Enabled = True
@@ -67,7 +66,7 @@ Public Class USetSpan
                 ProgressBar1.Visible = False
                 intEE_Upload = 0
                 MainForm.USetSpanActive = False
-                Me.Hide()
+                Me.Close()
             Else
                 Timer1.Start()
             End If
@@ -78,7 +77,7 @@ Public Class USetSpan
         Timer1.Stop()
         Timer1.Enabled = False
         MainForm.USetSpanActive = False
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click

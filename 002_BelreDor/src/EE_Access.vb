@@ -8,9 +8,7 @@ Public Class EE_Access
         EE_Access_Active = False
         CheckBox1.Checked = False
         GroupBox2.Enabled = False
-        ' The form is hidden rather than closed, so Load does not run again next time. That is why
-        ' the reset is repeated here.
-        Me.Hide()
+        Me.Close()
     End Sub
     Private Sub btnRead_Click(sender As Object, e As EventArgs) Handles btnRead.Click
         ' The spinner allows up to 413, so reads above 119 are refused here. Its minimum is 0, so

@@ -29,6 +29,30 @@ Public Class PanelTests
     End Sub
 
     <Fact>
+    Public Sub DeviceSettingsDrawsTheSerialNumberAndItsCancelGivesBackAWorkingMainWindow()
+        Dim dialog As BelreDor.MeterSettingsDialog = Nothing
+        Dim panel = OpenPanel(Of BelreDor.CopyFilePanel)(host, "General Info", dialog)
+        ' The label as the screen shows it: inside its border, the text is drawn in dark pixels on white.
+        Dim darkPixels As Integer = host.OnUi(Function()
+                                                 Dim label As Label = panel.lblSerialNumber
+                                                 Dim image As New Drawing.Bitmap(label.Width, label.Height)
+                                                 label.DrawToBitmap(image, New Drawing.Rectangle(0, 0, label.Width, label.Height))
+                                                 Dim dark As Integer = 0
+                                                 For x As Integer = 2 To image.Width - 3
+                                                     For y As Integer = 2 To image.Height - 3
+                                                         If image.GetPixel(x, y).GetBrightness() < 0.4 Then dark += 1
+                                                     Next
+                                                 Next
+                                                 Return dark
+                                             End Function)
+        Assert.True(darkPixels > 20, "the serial number is not drawn")
+        CloseSettings(host, dialog)
+        Assert.True(host.OnUi(Function() host.Form.Enabled))
+        ' The menu opens the dialog again.
+        CloseSettings(host, OpenSettings(host))
+    End Sub
+
+    <Fact>
     Public Sub MeasuringUnitsShowsAndChangesTheVolumeUnit()
         Dim dialog As BelreDor.MeterSettingsDialog = Nothing
         Dim panel = OpenPanel(Of BelreDor.FindDirectoriesPanel)(host, "Measuring Units", dialog)
