@@ -27,7 +27,7 @@ Partial Public Class ComPorts
 
         ' "s" turns the reply code into display text for the combo box. Every other subcommand
         ' stores the raw reply text in the device record.
-        Select Case myCommandInfo.Arguments(1)
+        Select Case myCommandInfo.Arguments(0)
             Case "s" 'Set Digital Output #1
                 If myCommandInfo.NumOfArg = 1 Then
                     ExpectedMsgDataFieldCount = 1 'Total Data Fields *: xxx

@@ -193,15 +193,16 @@ Partial Public Class ComPorts
                             End If
 
                             ' A single-device sync finishes on its S reply. This unlocks the menu
-                            ' and toolbar and, if PI updating is on, restarts polling for one
-                            ' device. The alarm hold value is taken from the stored flow alarm
-                            ' reading.
+                            ' and toolbar and, if PI updating is on, builds the one-device grid and
+                            ' restarts polling for it. The alarm hold value is taken from the stored
+                            ' flow alarm reading.
                             If MainForm.SyncCurrentActive = True Then
                                 MainForm.SyncCurrentActive = False
                                 MainForm.MenuStrip1.Enabled = True
                                 MainForm.ToolStrip1.Enabled = True
                                 If MainForm.RunPIupdateActive = True Then
                                     MainForm.TotalPIDev = 1
+                                    MainForm.InitializeTableLayoutCurrent()
                                     MainForm.tmrPIRead.Enabled = True
                                     MainForm.tmrPIRead.Start()
                                     MainForm.FAlarmStatusHold = allPiDevices(MainForm.CurDevInd).FlowAlarmReading

@@ -226,6 +226,7 @@ Partial Public Class ComPorts
                     ProcessRxMessage = Process_PI_Message(PromptStr)
                     If ProcessRxMessage = False Then
                         If MainForm.RunPIupdateActive = True Then
+                            MainForm.PITable = MainForm.GetPITable()
                             ' Set timer to Interval setting
                             MainForm.tmrPIRead.Start()
                         End If
@@ -292,7 +293,7 @@ Partial Public Class ComPorts
                     Process_TA_Message(PromptStr)
                 Case "pa"
                     Process_PA_Message(PromptStr)
-                Case "cm"
+                Case "cm", "ao"
                     Process_CM_Message(PromptStr)
                 Case "t"
                     Process_T_Message(PromptStr)

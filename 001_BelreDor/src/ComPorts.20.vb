@@ -94,6 +94,7 @@ Partial Public Class ComPorts
                                                         ' The poll timers are started only after a complete
                                                         ' reply; a malformed reply starts neither.
                                                         If MainForm.RunPIupdateActive = True Then
+                                                            MainForm.PITable = MainForm.GetPITable()
                                                             MainForm.tmrPIRead.Start()
                                                         End If
                                                         If MainForm.RunAllPIupdateActive = True Then

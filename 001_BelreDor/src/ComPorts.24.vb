@@ -7,7 +7,7 @@ Partial Public Class ComPorts
 	Friend Delegate Function WriteToComPortDelegate(ByVal textToWrite As String) As Boolean
 
 	''' <summary>
-	''' Handles the replies "CM:&lt;mode&gt;" and "AOS:&lt;N|Y&gt;". The text before the first colon
+	''' Handles the replies "CM:&lt;mode&gt;", "AOM:&lt;0|1|2&gt;" and "AOS:&lt;N|Y&gt;". The text before the first colon
 	''' is the command name. Everything after that colon, including any further colons, is the
 	''' argument.
 	''' </summary>
@@ -74,6 +74,16 @@ Partial Public Class ComPorts
 					End If
 				Else
 					Console.WriteLine("Argument#1 is missing for 'CM' command")
+					Return result
+				End If
+			ElseIf statusText = "AOM" Then
+				' The analog output mode digit is the index of its cmbOptOut2 item.
+				argument = Mid(Reply, delimPos + 1)
+				If argument = "0" Or argument = "1" Or argument = "2" Then
+					allGiDevices(My.Forms.MainForm.CurDevInd).DigOptOut2 = argument
+					If Not panelClosed Then OptOutPanel.GetInstance().cmbOptOut2.SelectedIndex = CInt(argument)
+				Else
+					Console.WriteLine("Wrong Reply for Command: AO,M")
 					Return result
 				End If
 			ElseIf statusText = "AOS" Then

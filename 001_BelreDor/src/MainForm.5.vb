@@ -420,7 +420,7 @@ Partial Public Class MainForm
 
         tmrPIRead.Stop()
 
-        ' Each tick adds two commands. With the tail past 17, this cycle is skipped and the timer
+        ' Each tick adds three commands. With the tail past 17, this cycle is skipped and the timer
         ' restarted, so the queue is not overfilled.
         If TxQueueTailIndex > 17 Then
             tmrPIRead.Start()
@@ -428,9 +428,10 @@ Partial Public Class MainForm
         End If
 
         SendComandToTxQueue("ap")  ' command to Read PI data
+        SendComandToTxQueue("pi")
         SendComandToTxQueue("s")
 
-        ' Once the run has ended, the last tick still queues its two commands, then hides the
+        ' Once the run has ended, the last tick still queues its three commands, then hides the
         ' event panels and disables the timer.
         If RunPIupdateActive = False Then
             txtEvRegister.Visible = False

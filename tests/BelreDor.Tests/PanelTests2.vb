@@ -20,15 +20,31 @@ Public Class PanelTests2
     End Sub
 
     <Fact>
-    Public Sub RelayAssignmentShowsAndWritesTheMetersRelay()
+    Public Sub RelayAssignmentShowsAndWritesTheMetersRelayAndAnalogOutput()
         Dim dialog As BelreDor.MeterSettingsDialog = Nothing
         Dim panel = OpenPanel(Of BelreDor.OptOutPanel)(host, "Analog Output & Relay Assignment", dialog)
         Try
             Assert.Equal(0, host.OnUi(Function() panel.cmbOptOut1.SelectedIndex))
             Dim mark = SimLogMark()
-            Pick(panel.cmbOptOut1, 2)
-            Assert.Contains("-> !11,R:FH", SimLogSince(mark))
+            Pick(panel.cmbOptOut1, 8)
+            Pick(panel.cmbOptOut2, 1)
+            Assert.Contains("-> !11,R:TH", SimLogSince(mark))
+            Assert.Contains("-> !11,AOM:1", SimLogSince(mark))
+            ' Reset Values reads the meter's relay mode, analog output mode and status again.
+            host.OnUi(Sub()
+                          panel.cmbOptOut1.SelectedIndex = 0
+                          panel.cmbOptOut2.SelectedIndex = 0
+                          panel.lblAOutStatus.Text = ""
+                      End Sub)
+            mark = SimLogMark()
+            Click(host, panel.ResetValuesButton)
+            Assert.Equal("High Temperature Alarm", host.OnUi(Function() CStr(panel.cmbOptOut1.SelectedItem)))
+            Assert.Equal("0-10 Vdc", host.OnUi(Function() CStr(panel.cmbOptOut2.SelectedItem)))
+            Dim status As String = host.OnUi(Function() panel.lblAOutStatus.Text)
+            Assert.Matches("^[NY]$", status)
+            Assert.Contains("-> !11,AOS:" & status, SimLogSince(mark))
             Pick(panel.cmbOptOut1, 0)
+            Pick(panel.cmbOptOut2, 0)
         Finally
             CloseSettings(host, dialog)
         End Try

@@ -307,6 +307,42 @@ Public Class PortJobsTests
         Assert.Equal(0, CountFrames("!11,s", quiet) + CountFrames("!11,ap", quiet))
     End Sub
 
+    <Fact>
+    Public Sub RunUpdateWritesAnAlarmThatComesAndGoesToTheAlarmLogAndThePILogHeader()
+        Dim form = host.Form
+        WaitIdle()
+        Dim alarmLog As String = TempFile(".dal"), piLog As String = TempFile(".dpi")
+        host.Post(Sub() form.ToolStripButton11.PerformClick())
+        AcceptFileDialog(host, alarmLog)
+        ProgramHost.WaitFor(Function() host.OnUi(Function() form.AlarmLogFileOpened))
+        host.Post(Sub() form.OpenToolStripButton.PerformClick())
+        AcceptFileDialog(host, piLog)
+        ProgramHost.WaitFor(Function() host.OnUi(Function() form.PILogFileOpened))
+        host.OnUi(Sub() form.ToolStripButton4.PerformClick())
+        Try
+            ' The meter's flow alarm (low limit 10 %) goes off below the limit and clears above it.
+            Dim flowAlarmShows = Function(state As String) host.OnUi(Function() form.FlowAlarm(0) IsNot Nothing AndAlso form.FlowAlarm(0).Text = state)
+            ProgramHost.WaitFor(Function() flowAlarmShows("N"), 15000)
+            SimControl("11 flow 5")
+            ProgramHost.WaitFor(Function() flowAlarmShows("L"), 15000)
+            SimControl("11 flow 100")
+            ProgramHost.WaitFor(Function() flowAlarmShows("N"), 15000)
+        Finally
+            host.OnUi(Sub() form.ToolStripButton4.PerformClick())
+            WaitIdle()
+        End Try
+        host.OnUi(Sub()
+                      form.mnuFile_Read.PerformClick()
+                      form.ToolStripMenuItem1.PerformClick()
+                  End Sub)
+        Dim alarms() As String = IO.File.ReadAllLines(alarmLog)
+        Assert.Contains(alarms, Function(l) l.EndsWith(" Flow Alarm: " & vbTab & "L"))
+        Assert.Contains(alarms, Function(l) l.EndsWith(" Flow Alarm: " & vbTab & "N"))
+        Assert.Contains(IO.File.ReadAllLines(piLog), Function(l) l.StartsWith("Date and Time"))
+        IO.File.Delete(alarmLog)
+        IO.File.Delete(piLog)
+    End Sub
+
     ' ----- 8. Logs -----
 
     <Fact>
