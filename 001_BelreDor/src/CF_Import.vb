@@ -96,7 +96,9 @@ Public Class CF_Import
                 Value = Mid(Lines(i), TabInd + 1)
                 If Index < 0 Or Index > 119 Or ValueCount > 119 Then
                     FileReadError += 1
-                ElseIf Len(Value) > 0 Then
+                ElseIf Len(Value) > 0 AndAlso Index <> 1 AndAlso Index <> 2 AndAlso Index <> 43 Then
+                    ' The meter keeps its own identity: serial number (1), model number (2) and
+                    ' RS-485 address (43).
                     myIndex(ValueCount) = CStr(Index)
                     myValue(ValueCount) = Value
                     ValueCount += 1
@@ -181,7 +183,11 @@ Public Class CF_Import
             End If
             Timer1.Start()
         Else
-            ComPorts.SendComandToTxQueue("write,9,0")
+            ' Like the mw writes, the closing write is tried again on the next tick when refused.
+            If Not ComPorts.SendComandToTxQueue("write,9,0") Then
+                Timer1.Start()
+                Exit Sub
+            End If
             EndUpload()
             MessageBox.Show("Device Calibration and Configuration Parameters have been Up Loaded to the EEPROM." & vbCrLf & "Click [OK] to continue.", "System Monitor: Success")
             Me.Close()

@@ -124,31 +124,50 @@ Public Class ToolsJobsTests
     ' ----- 20. Configuration file -----
 
     <Fact>
-    Public Sub ExportThenImportRoundTripsEveryValue()
+    Public Sub AFileExportedFromOneMeterImportsIntoAnotherThatKeepsItsIdentity()
         Dim form = host.Form
         Dim fileA As String = TempFile(".mitevio"), fileB As String = TempFile(".mitevio")
+        SimControl("11 118 7.25")
         ExportTo(fileA)
         Dim exported() As String = DataLines(fileA)
         Assert.Equal(120, exported.Length)
         Assert.All(exported, Sub(l) Assert.Matches("^\d+\t.+$", l))
 
-        ' The meter changes; the import writes the file's values back.
-        SimControl("11 100 7.25")
-        Dim mark As Long = SimLogLength()
-        host.Post(Sub() form.ImportToolStripMenuItem.PerformClick())
-        AnswerMessageBox(host, "OK")
-        Dim import = host.WaitForForm(Of BelreDor.CF_Import)()
-        host.Post(Sub() import.Button3.PerformClick())
-        AcceptFileDialog(host, fileA)
-        ProgramHost.WaitFor(Function() host.OnUi(Function() import.Button1.Enabled))
-        host.Post(Sub() import.Button1.PerformClick())
-        Assert.Contains("Up Loaded", AnswerMessageBox(host, "OK", 90000))
-        ProgramHost.WaitFor(Function() Not host.OnUi(Function() import.Visible))
-        ProgramHost.WaitFor(Function() SimLog(mark).Contains("<- !11,write,9,0"))
-        Assert.Contains("<- !11,write,9,19870707", SimLog(mark))
+        ' Meter 12 becomes the current meter (on the bus, as RS485 Bus Config. marks an active row).
+        host.OnUi(Sub()
+                      BelreDor.ComPorts.allGiDevices(1).PresentOnBus = True
+                      form.ToolStripComboBox1.SelectedIndex = 1
+                  End Sub)
+        Try
+            WaitIdle(host)
+            Dim mark As Long = SimLogLength()
+            host.Post(Sub() form.ImportToolStripMenuItem.PerformClick())
+            AnswerMessageBox(host, "OK")
+            Dim import = host.WaitForForm(Of BelreDor.CF_Import)()
+            host.Post(Sub() import.Button3.PerformClick())
+            AcceptFileDialog(host, fileA)
+            ProgramHost.WaitFor(Function() host.OnUi(Function() import.Button1.Enabled))
+            host.Post(Sub() import.Button1.PerformClick())
+            Assert.Contains("different meter", AnswerMessageBox(host, "OK"))
+            Assert.Contains("Up Loaded", AnswerMessageBox(host, "OK", 90000))
+            ProgramHost.WaitFor(Function() Not host.OnUi(Function() import.Visible))
+            ProgramHost.WaitFor(Function() SimLog(mark).Contains("<- !12,write,9,0"))
+            Assert.Contains("<- !12,write,9,19870707", SimLog(mark))
 
-        ExportTo(fileB)
-        Assert.Equal(exported, DataLines(fileB))
+            ' Meter 12 still answers at its address with its own serial number, and holds every other value of 11.
+            ExportTo(fileB)
+            Dim imported() As String = DataLines(fileB)
+            Assert.Contains("1" & vbTab & "ZFM100-001248", imported)
+            Assert.Contains("43" & vbTab & "12", imported)
+            Dim identity() As String = {"1", "2", "43"}
+            Assert.Equal(exported.Where(Function(l) Not identity.Contains(l.Split(ControlChars.Tab)(0))),
+                         imported.Where(Function(l) Not identity.Contains(l.Split(ControlChars.Tab)(0))))
+        Finally
+            host.OnUi(Sub() form.ToolStripComboBox1.SelectedIndex = 0)
+            WaitIdle(host)
+            host.OnUi(Sub() BelreDor.ComPorts.allGiDevices(1).PresentOnBus = False)
+            SimControl("11 118 0")
+        End Try
         IO.File.Delete(fileA)
         IO.File.Delete(fileB)
     End Sub
