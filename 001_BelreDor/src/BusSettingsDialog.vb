@@ -61,8 +61,18 @@ Public Class BusSettingsDialog
         Return sorted
     End Function
 
+    ' The grid is filled unbound: Mono's DataGridView throws when its new row is committed to a DataTable.
     Private Sub BusSettingsDialog_VisibleChanged(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.VisibleChanged
-        If Me.Visible Then Me.DataGridView1.DataSource = ReadBusTable()
+        If Not Me.Visible Then Exit Sub
+        If Me.DataGridView1.Columns.Count = 0 Then
+            For Each column As DataColumn In NewBusTable().Columns
+                Me.DataGridView1.Columns.Add(column.ColumnName, column.ColumnName)
+            Next
+        End If
+        Me.DataGridView1.Rows.Clear()
+        For Each row As DataRow In ReadBusTable().Rows
+            Me.DataGridView1.Rows.Add(row.ItemArray)
+        Next
     End Sub
 
     Private Sub DataGridView1_DataError(ByVal sender As Object, ByVal e As DataGridViewDataErrorEventArgs) Handles DataGridView1.DataError
@@ -71,14 +81,23 @@ Public Class BusSettingsDialog
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
-        Dim table As DataTable = CType(Me.DataGridView1.DataSource, DataTable)
+        Dim table As DataTable = NewBusTable()
         Dim rows() As DataRow
         Dim number As Integer
         Dim address As String
         Dim active As String
+        Dim entries As New System.Collections.Specialized.StringCollection()
 
         Me.DataGridView1.EndEdit()
-        Me.BindingContext(table).EndCurrentEdit()
+        For Each gridRow As DataGridViewRow In Me.DataGridView1.Rows
+            If Not gridRow.IsNewRow Then
+                If Not Integer.TryParse(Convert.ToString(gridRow.Cells("Number").Value), number) OrElse table.Rows.Find(number) IsNot Nothing Then
+                    MessageBox.Show("Each meter needs a Number of its own.", Me.Text)
+                    Exit Sub
+                End If
+                table.Rows.Add(number, gridRow.Cells("Address").Value, gridRow.Cells("Name").Value, gridRow.Cells("Active").Value)
+            End If
+        Next
         rows = table.Select("", "Number ASC")
 
         If rows.Length = 0 OrElse rows.Length > MaxDevices Then
@@ -103,13 +122,13 @@ Public Class BusSettingsDialog
             End If
         Next
 
-        If My.Settings.RS485Bus Is Nothing Then My.Settings.RS485Bus = New System.Collections.Specialized.StringCollection()
-        My.Settings.RS485Bus.Clear()
         For Each row As DataRow In rows
             ' A comma in the name would split the entry, so it is dropped.
-            My.Settings.RS485Bus.Add(CStr(row("Number")) & "," & row("Address").ToString() & "," & _
-                                     row("Name").ToString().Replace(",", " ") & "," & row("Active").ToString())
+            entries.Add(CStr(row("Number")) & "," & row("Address").ToString() & "," & _
+                        row("Name").ToString().Replace(",", " ") & "," & row("Active").ToString())
         Next
+        ' A new collection: Mono saves a collection changed in place as an empty value.
+        My.Settings.RS485Bus = entries
         My.Settings.Save()
 
         UpdateMainForm()

@@ -82,6 +82,8 @@ Public Class BusJobsTests
                       End Sub)
             WaitIdle()
             Assert.Equal("2,12,Line B,1", host.OnUi(Function() BelreDor.Settings.Default.RS485Bus(1)))
+            ' What the next start reads: the table as saved in user.config.
+            Assert.Equal("2,12,Line B,1", host.OnUi(Function() New BelreDor.Settings().RS485Bus(1)))
             Assert.Equal("Total Devices: 4/2", host.OnUi(Function() form.ToolStripStatusLabel8.Text))
             Assert.Equal("CD: 1", host.OnUi(Function() form.ToolStripStatusLabel7.Text))
             Assert.Equal({"11", "12", "13", "14"}, host.OnUi(Function() form.ToolStripComboBox1.Items.Cast(Of String)().ToArray()))
@@ -92,6 +94,37 @@ Public Class BusJobsTests
             host.OnUi(Sub() BelreDor.Settings.Default.RS485Bus(1) = "2,12,DPM #2,0")
         End Try
         Assert.Equal("Total Devices: 4/1", host.OnUi(Function() form.ToolStripStatusLabel8.Text))
+    End Sub
+
+    <Fact>
+    Public Sub BusConfigDialogAddsAMeterInTheNewRow()
+        host.Post(Sub() form.RS485BusConfigurationToolStripMenuItem.PerformClick())
+        Dim dialog = host.WaitForForm(Of BelreDor.BusSettingsDialog)()
+        Try
+            ' The user clicks into the grid's new row and types the meter's fields, moving on after each.
+            host.OnUi(Sub()
+                          Dim values() As String = {"5", "15", "Line E", "0"}
+                          For column As Integer = 0 To 3
+                              dialog.DataGridView1.CurrentCell = dialog.DataGridView1.Rows(4).Cells(column)
+                              dialog.DataGridView1.BeginEdit(True)
+                              dialog.DataGridView1.EditingControl.Text = values(column)
+                          Next
+                          dialog.btnOK.PerformClick()
+                      End Sub)
+            WaitIdle()
+            Assert.Equal("5,15,Line E,0", host.OnUi(Function() BelreDor.Settings.Default.RS485Bus(4)))
+            Assert.Equal({"11", "12", "13", "14", "15"}, host.OnUi(Function() form.ToolStripComboBox1.Items.Cast(Of String)().ToArray()))
+            Assert.Equal("Total Devices: 5/1", host.OnUi(Function() form.ToolStripStatusLabel8.Text))
+        Finally
+            host.Post(Sub() form.RS485BusConfigurationToolStripMenuItem.PerformClick())
+            dialog = host.WaitForForm(Of BelreDor.BusSettingsDialog)()
+            host.OnUi(Sub()
+                          If dialog.DataGridView1.Rows.Count > 5 Then dialog.DataGridView1.Rows.RemoveAt(4)
+                          dialog.btnOK.PerformClick()
+                      End Sub)
+            WaitIdle()
+        End Try
+        Assert.Equal(4, host.OnUi(Function() form.ToolStripComboBox1.Items.Count))
     End Sub
 
     <Fact>
