@@ -320,21 +320,23 @@ Public Class PortJobsTests
         ProgramHost.WaitFor(Function() host.OnUi(Function() form.PILogFileOpened))
         host.OnUi(Sub() form.ToolStripButton4.PerformClick())
         Try
-            ' The meter's flow alarm (low limit 10 %) goes off below the limit and clears above it.
+            ' The meter's flow alarm (limits 10 and 100 %) goes off below the low limit and clears above it.
             Dim flowAlarmShows = Function(state As String) host.OnUi(Function() form.FlowAlarm(0) IsNot Nothing AndAlso form.FlowAlarm(0).Text = state)
+            SimControl("11 flow 50")
             ProgramHost.WaitFor(Function() flowAlarmShows("N"), 15000)
             SimControl("11 flow 5")
             ProgramHost.WaitFor(Function() flowAlarmShows("L"), 15000)
-            SimControl("11 flow 100")
+            SimControl("11 flow 50")
             ProgramHost.WaitFor(Function() flowAlarmShows("N"), 15000)
         Finally
             host.OnUi(Sub() form.ToolStripButton4.PerformClick())
+            SimControl("11 flow 100")
             WaitIdle()
+            host.OnUi(Sub()
+                          form.mnuFile_Read.PerformClick()
+                          form.ToolStripMenuItem1.PerformClick()
+                      End Sub)
         End Try
-        host.OnUi(Sub()
-                      form.mnuFile_Read.PerformClick()
-                      form.ToolStripMenuItem1.PerformClick()
-                  End Sub)
         Dim alarms() As String = IO.File.ReadAllLines(alarmLog)
         Assert.Contains(alarms, Function(l) l.EndsWith(" Flow Alarm: " & vbTab & "L"))
         Assert.Contains(alarms, Function(l) l.EndsWith(" Flow Alarm: " & vbTab & "N"))
