@@ -7,9 +7,9 @@ Partial Public Class ComPorts
 	Friend Delegate Function WriteToComPortDelegate(ByVal textToWrite As String) As Boolean
 
 	''' <summary>
-	''' Handles the replies "CM:&lt;mode&gt;", "AOM:&lt;0|1|2&gt;" and "AOS:&lt;N|Y&gt;". The text before the first colon
-	''' is the command name. Everything after that colon, including any further colons, is the
-	''' argument.
+	''' Handles the replies "CM:&lt;mode&gt;", "AOM:&lt;0|1|2&gt;" and "AOS:&lt;N|Y&gt;". The text
+	''' before the first colon is the command name. Everything after that colon, including any
+	''' further colons, is the argument.
 	''' </summary>
 	Friend Function Process_CM_Message(ByVal Reply As String) As Boolean
 		Dim statusText As String
