@@ -7,7 +7,8 @@ Partial Public Class ComPorts
 	Friend Delegate Function WriteToComPortDelegate(ByVal textToWrite As String) As Boolean
 
 	''' <summary>
-	''' Handles the replies "CM:&lt;mode&gt;", "AOM:&lt;0|1|2&gt;" and "AOS:&lt;N|Y&gt;". The text
+	''' Handles the replies "CM:&lt;mode&gt;", "AOM:&lt;0|1|2&gt;", "AOS:&lt;N|Y&gt;" and the Gas
+	''' Mixture Editor's "CM2xx:", "CM2xxC:", "CM2xxW:" and "CMD:". The text
 	''' before the first colon is the command name. Everything after that colon, including any
 	''' further colons, is the argument.
 	''' </summary>
@@ -110,6 +111,46 @@ Partial Public Class ComPorts
 					Console.WriteLine("Wrong # of Arguments for Command: AO,S")
 					Return result
 				End If
+			ElseIf statusText = "CMD" Then
+				' cm,d removes the last mixture and replies with the count left. The list loses the
+				' mixture GasMixer held in DeletedNumbeHold when it is the one the meter no longer has.
+				GasMixer.TotalNumberOfMixtures = CInt(Mid(Reply, delimPos + 1))
+				If GasMixer.DeletedNumbeHold - 200 = GasMixer.TotalNumberOfMixtures Then GasMixer.ListBox1.Items.RemoveAt(GasMixer.TotalNumberOfMixtures)
+				GasMixer.DeletedNumbeHold = 0
+				GasMixer.InitializeGasComponentsTable()
+				GasMixer.Timer2.Start()
+			ElseIf statusText Like "CM2##" Then
+				' The name of a mixture, requested in device index order while GasMixer loads.
+				GasMixer.ListBox1.Items.Add(Mid(Reply, delimPos + 1))
+			ElseIf statusText Like "CM2##W" Then
+				' A mixture was written; Timer3 reads its components back.
+				GasMixer.strMixtureName = Mid(Reply, delimPos + 1)
+				GasMixer.Timer3.Start()
+			ElseIf statusText Like "CM2##C" Then
+				' The components of a mixture: "<index;index...>,<ratio;ratio...>".
+				argument = Mid(Reply, delimPos + 1)
+				strMixGasIndex = Split(Split(argument, ",")(0), ";")
+				strMixGasRatio = Split(Mid(argument, InStr(argument, ",") + 1), ";")
+				GasMixer.InitializeGasComponentsTable()
+				For j = 0 To UBound(strMixGasIndex)
+					GasMixer.txtRatio(j).Text = strMixGasRatio(j)
+					GasMixer.cboGasName(j).SelectedIndex = CInt(strMixGasIndex(j))
+				Next
+				If GasMixer.UpdateMixListName Then
+					' Read back after a write: an added mixture joins the list, an edited one is renamed.
+					If GasMixer.AddNewMixtureActive Then
+						GasMixer.ListBox1.Items.Add(GasMixer.strMixtureName)
+						GasMixer.TotalNumberOfMixtures += 1
+						GasMixer.AddNewMixtureActive = False
+					Else
+						GasMixer.ListBox1.Items(GasMixer.ListBox1.SelectedIndex) = GasMixer.strMixtureName
+					End If
+					GasMixer.UpdateMixListName = False
+				ElseIf GasMixer.ListBox1.SelectedIndex >= 0 Then
+					GasMixer.txtMixName.Text = CStr(GasMixer.ListBox1.SelectedItem)
+				End If
+				' Timer2 sets the buttons for the selection and the count.
+				GasMixer.Timer2.Start()
 			Else
 				Console.WriteLine("Command is not: AO")
 				Return result

@@ -127,6 +127,7 @@ Partial Public Class MainForm
         ' Queued before the prompt, and sent even if the user then cancels.
         ComPorts.SendComandToTxQueue("mw,1000,1")
         ComPorts.SendComandToTxQueue("cm")
+        ComPorts.SendComandToTxQueue("mr,129")
         res = MsgBox(MyMessage, Mybuttons, Mytitle)
 
         If res = vbOK Then
@@ -138,6 +139,9 @@ Partial Public Class MainForm
             GasMixer.btnEditMix.Enabled = False
             GasMixer.btnDeleteMix.Enabled = False
             GasMixer.btnCancelEdit.Visible = False
+            ' The meter's mixture count, read above, is how many names the editor requests.
+            GasMixer.NumberOfMixtures = CInt(ComPorts.allGiDevices(CurDevInd).NumUserDefMixtures)
+            GasMixer.TotalNumberOfMixtures = GasMixer.NumberOfMixtures
             GasMixer.ShowDialog()
         End If
 

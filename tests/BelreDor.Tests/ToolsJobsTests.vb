@@ -243,32 +243,69 @@ Public Class ToolsJobsTests
 
     ' ----- 23. Gas mixtures -----
 
-    <Fact>
-    Public Sub GasMixtureEditorSendsANewMixture()
+    ''' <summary>Tools > Gas Mixture Editor, answered once the meter's mixture count (mr,129) is in.</summary>
+    Private Function OpenMixer() As BelreDor.GasMixer
         Dim form = host.Form
-        Dim mark As Long = SimLogLength()
+        host.OnUi(Sub() BelreDor.ComPorts.allGiDevices(form.CurDevInd).NumUserDefMixtures = Nothing)
         host.Post(Sub() form.GasMixtureCreatorToolStripMenuItem.PerformClick())
+        ProgramHost.WaitFor(Function() host.OnUi(Function() BelreDor.ComPorts.allGiDevices(form.CurDevInd).NumUserDefMixtures) IsNot Nothing)
         Assert.Contains("Gas Mixture", AnswerMessageBox(host, "OK"))
-        Dim mixer = host.WaitForForm(Of BelreDor.GasMixer)()
+        Return host.WaitForForm(Of BelreDor.GasMixer)()
+    End Function
+
+    ''' <summary>Add Mixture with two components, then Save; waits until the list holds the name.</summary>
+    Private Sub AddMixture(mixer As BelreDor.GasMixer, gas1 As Integer, ratio1 As String, gas2 As Integer, ratio2 As String, name As String)
         host.OnUi(Sub()
                       mixer.btnAddMixture.PerformClick()
-                      mixer.cboGasName(0).SelectedIndex = 1
-                      mixer.txtRatio(0).Text = "25.00"
-                      mixer.cboGasName(1).SelectedIndex = 4
-                      mixer.txtRatio(1).Text = "75.00"
-                      mixer.txtMixName.Text = "MIX1"
+                      mixer.cboGasName(0).SelectedIndex = gas1
+                      mixer.txtRatio(0).Text = ratio1
+                      mixer.cboGasName(1).SelectedIndex = gas2
+                      mixer.txtRatio(1).Text = ratio2
+                      mixer.txtMixName.Text = name
                       ' Enter in a ratio box validates the table and enables Save.
                       mixer.txtRatio_KeyPress(mixer.txtRatio(1), New KeyPressEventArgs(ChrW(13)))
                       mixer.btnEditMix.PerformClick()
                   End Sub)
-        ' The meter stores the new mixture under index 200.
-        ProgramHost.WaitFor(Function() SimLog(mark).Contains("-> !11,CM200W:MIX1"))
-        Assert.Contains("<- !11,cm,200,1;4,25.00;75.00,MIX1", SimLog(mark))
-        Assert.Equal("Edit Mixture", host.OnUi(Function() mixer.btnEditMix.Text))
-        ' No parser lists the meter's mixtures (protocol notes 2.10), so the list offers nothing to
-        ' delete: the meter's mixture is removed with the command Delete Mixture sends.
-        host.OnUi(Sub() BelreDor.ComPorts.SendComandToTxQueue("cm,d"))
-        ProgramHost.WaitFor(Function() SimLog(mark).Contains("-> !11,CMD:0"))
+        ProgramHost.WaitFor(Function() host.OnUi(Function() mixer.ListBox1.Items.Contains(name) AndAlso Not mixer.AddNewMixtureActive))
+    End Sub
+
+    <Fact>
+    Public Sub GasMixtureEditorListsAddsEditsAndDeletesTheMetersMixtures()
+        Dim mark As Long = SimLogLength()
+        Dim mixer = OpenMixer()
+        AddMixture(mixer, 1, "25.00", 4, "75.00", "MIX1")
+        AddMixture(mixer, 3, "40.00", 5, "60.00", "MIX2")
+        Assert.Contains("<- !11,cm,201,3;5,40.00;60.00,MIX2", SimLog(mark))
+        host.OnUi(Sub() mixer.Button1.PerformClick())
+        ProgramHost.WaitFor(Function() Not host.OnUi(Function() mixer.Visible))
+
+        ' Reopened, the editor lists the meter's two mixtures.
+        mixer = OpenMixer()
+        ProgramHost.WaitFor(Function() host.OnUi(Function() mixer.ListBox1.Items.Count) = 2)
+        Assert.Equal({"MIX1", "MIX2"}, host.OnUi(Function() mixer.ListBox1.Items.Cast(Of String)().ToArray()))
+        ' Selecting the first shows its components and name.
+        host.OnUi(Sub() mixer.ListBox1.SelectedIndex = 0)
+        ProgramHost.WaitFor(Function() host.OnUi(Function() mixer.txtMixName.Text) = "MIX1")
+        Assert.Equal({"Argon", "Oxygen", "25.00", "75.00"}, host.OnUi(Function() {mixer.cboGasName(0).Text, mixer.cboGasName(1).Text, mixer.txtRatio(0).Text, mixer.txtRatio(1).Text}))
+
+        ' Edit renames it in place, at 200.
+        host.OnUi(Sub() mixer.btnEditMix.PerformClick())
+        host.OnUi(Sub()
+                      mixer.txtMixName.Text = "MIXA"
+                      mixer.btnEditMix.PerformClick()
+                  End Sub)
+        ProgramHost.WaitFor(Function() host.OnUi(Function() CStr(mixer.ListBox1.Items(0))) = "MIXA")
+        Assert.Contains("<- !11,cm,200,1;4,25.00;75.00,MIXA", SimLog(mark))
+
+        ' Only the last mixture can be deleted; the list and the count follow.
+        host.OnUi(Sub() mixer.ListBox1.SelectedIndex = 1)
+        ProgramHost.WaitFor(Function() host.OnUi(Function() mixer.btnDeleteMix.Enabled))
+        host.Post(Sub() mixer.btnDeleteMix.PerformClick())
+        Assert.Contains("MIX2", AnswerMessageBox(host, "OK"))
+        ProgramHost.WaitFor(Function() host.OnUi(Function() mixer.ListBox1.Items.Count) = 1)
+        Assert.Contains("-> !11,CMD:1", SimLog(mark))
+        Assert.Equal(1, host.OnUi(Function() mixer.TotalNumberOfMixtures))
+        Assert.Equal("MIXA", host.OnUi(Function() CStr(mixer.ListBox1.Items(0))))
         host.OnUi(Sub() mixer.Button1.PerformClick())
         ProgramHost.WaitFor(Function() Not host.OnUi(Function() mixer.Visible))
     End Sub
