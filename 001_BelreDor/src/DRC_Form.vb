@@ -227,7 +227,7 @@ Partial Public Class DRC_Form
                 SendComandToTxQueue("u," & HoldStr)
             End If
         End If
-        ' Hides rather than closes, so the form instance and its fields stay for the next show.
+        ' Closing the dialog keeps the form instance and its fields for the next show.
         Me.Close()
     End Sub
     Private Sub Timer1_Tick(sender As System.Object, e As System.EventArgs) Handles Timer1.Tick
