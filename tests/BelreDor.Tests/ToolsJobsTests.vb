@@ -277,7 +277,8 @@ Public Class ToolsJobsTests
         AddMixture(mixer, 3, "40.00", 5, "60.00", "MIX2")
         Assert.Contains("<- !11,cm,201,3;5,40.00;60.00,MIX2", SimLog(mark))
         host.OnUi(Sub() mixer.Button1.PerformClick())
-        ProgramHost.WaitFor(Function() Not host.OnUi(Function() mixer.Visible))
+        ' Its modal loop ends before the menu opens it again.
+        ProgramHost.WaitFor(Function() Not host.OnUi(Function() mixer.Visible OrElse mixer.Modal))
 
         ' Reopened, the editor lists the meter's two mixtures.
         mixer = OpenMixer()
