@@ -161,7 +161,8 @@ Partial Public Class MainForm
  
     ''' <summary>
     ''' Copies the current meter's readings into row 0 of the display. It writes the PI log header
-    ''' once per log, and appends alarm-log lines when alarm states or totalizer limits change.
+    ''' once per log, and appends alarm-log lines when alarm states or totalizer limits change. Then
+    ''' CheckAlarms shows the event lists for the registers just read.
     ''' </summary>
     Public Function GetPITable() As DataTable
 
@@ -408,6 +409,7 @@ Partial Public Class MainForm
                 End If
             End If
         End If
+        CheckAlarms()
         Return dt
 
     End Function

@@ -345,6 +345,37 @@ Public Class PortJobsTests
         IO.File.Delete(piLog)
     End Sub
 
+    <Fact>
+    Public Sub RunUpdateListsALatchedAlarmEventAndItsResetClearsItOnTheMeter()
+        Dim form = host.Form
+        WaitIdle()
+        host.OnUi(Sub() form.ToolStripButton4.PerformClick())
+        Try
+            ' Flow alarm off, so its range bits stay clear; the Flow Above Limit event (bit 6) latches.
+            host.OnUi(Sub()
+                          BelreDor.ComPorts.SendComandToTxQueue("fa,D")
+                          BelreDor.ComPorts.SendComandToTxQueue("ae,l,0x0040")
+                      End Sub)
+            SimControl("11 flow 120")
+            ProgramHost.WaitFor(Function() host.OnUi(Function() form.txtEvRegister.Visible AndAlso form.txtEvRegister.Text.Contains("Flow Above Limit")), 15000)
+            SimControl("11 flow 50")
+            Thread.Sleep(1500)
+            Assert.True(host.OnUi(Function() form.txtEvRegister.Visible AndAlso form.cmdResetDER.Visible))
+            Dim mark As Long = SimLogLength()
+            host.OnUi(Sub() form.cmdResetDER.PerformClick())
+            ProgramHost.WaitFor(Function() SimReplyTo("!11,ae,r", mark) IsNot Nothing, 15000)
+            ProgramHost.WaitFor(Function() Not host.OnUi(Function() form.txtEvRegister.Visible OrElse form.cmdResetDER.Visible), 15000)
+        Finally
+            host.OnUi(Sub() form.ToolStripButton4.PerformClick())
+            host.OnUi(Sub()
+                          BelreDor.ComPorts.SendComandToTxQueue("fa,E")
+                          BelreDor.ComPorts.SendComandToTxQueue("ae,l,0x0000")
+                      End Sub)
+            SimControl("11 flow 100")
+            WaitIdle()
+        End Try
+    End Sub
+
     ' ----- 8. Logs -----
 
     <Fact>
