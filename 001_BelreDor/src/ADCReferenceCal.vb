@@ -72,6 +72,7 @@ Public Class ADCReferenceCal
             lblGSTaverage.Text = ""
             lblGSTaverage.Visible = True
             CalInProcess = True
+            Timer1.Start()
             Button2.Enabled = False
             ProgressBar1.Visible = True
             ' With a minimum of 1, a maximum of 21 and a step of 1, the twenty PerformStep calls
@@ -156,7 +157,7 @@ Public Class ADCReferenceCal
                         ComPorts.SendComandToTxQueue("mw,147," & CInt(lblGSTaverage.Text))   ' Write GST reference ADC Counts to address 147
                         ' The reference is stored in kelvin. For example, an entry of 25 is sent
                         ' as 298.15.
-                        ComPorts.SendComandToTxQueue("mw,208," & Format(Val(txtReferenceTemp.Text) + 273.15, "###0.00#"))   ' Write GST reference temp to address 208
+                        ComPorts.SendComandToTxQueue("mw,208," & (Val(txtReferenceTemp.Text) + 273.15).ToString("###0.00#", System.Globalization.CultureInfo.InvariantCulture))   ' Write GST reference temp to address 208
                         lblPrompt.Text = "New Instrument GST calibration parameters has been saved in to EEPROM. Click [Cancel] to Exit."
                     Else
                         lblPrompt.Text = "GST Calibration has been abborted. Click [Cancel] to Exit."

@@ -87,6 +87,13 @@ Public Class OrphanScreensTests
         Assert.Contains("calibration has been completed", AnswerMessageBox(host, "OK", 40000))
         ProgramHost.WaitFor(Function() SimLog(mark).Contains("!11,mw,208,298.15" & vbLf))
         Assert.Contains("!11,mw,147," & CInt(host.OnUi(Function() dialog.lblGSTaverage.Text)) & vbLf, SimLog(mark))
+        ' Calibrating again at 30 deg. C in the same dialog samples anew and saves 303.15.
+        host.OnUi(Sub()
+                      dialog.txtReferenceTemp.Text = "30"
+                      dialog.Button2.PerformClick()
+                  End Sub)
+        Assert.Contains("calibration has been completed", AnswerMessageBox(host, "OK", 40000))
+        ProgramHost.WaitFor(Function() SimLog(mark).Contains("!11,mw,208,303.15" & vbLf))
         host.OnUi(Sub() dialog.Button1.PerformClick())
         Release(dialog)
     End Sub
