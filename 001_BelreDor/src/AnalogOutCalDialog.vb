@@ -40,6 +40,7 @@ Public Class AnalogOutCalDialog
         ' the dialog is closed through Cancel.
         MainForm.AnalogCalActive = False
         GroupBox5.Enabled = True
+        GroupBox1.Enabled = True
         InputTest = False
         btnInTest.Text = "Start"
         btnStartInput.Enabled = True
@@ -102,6 +103,7 @@ Public Class AnalogOutCalDialog
         ' An empty InputBox result, which is what Cancel returns, ends the sequence. Before it
         ' does, it re-enables the interface group so another type can be chosen.
         If GetVal1 Is "" Then
+            SendComandToTxQueue("write,4,N") ' resume modbus regulation
             GroupBox5.Enabled = True
             Exit Sub
         Else
@@ -119,6 +121,7 @@ Public Class AnalogOutCalDialog
                     Label7.Visible = True
                 Else
                     MessageBox.Show("Analog Output 100% reading is below 5.0 Vdc." & vbNewLine & "Calibration is Aborted. Click [OK] to continue.")
+                    SendComandToTxQueue("write,4,N") ' resume modbus regulation
                     Label7.Visible = False
                     GroupBox5.Enabled = True
                     Exit Sub
@@ -136,6 +139,7 @@ Public Class AnalogOutCalDialog
                     Label7.Visible = True
                 Else
                     MessageBox.Show("Analog Output 100% reading is below 10.0 Vdc." & vbNewLine & "Calibration is Aborted. Click [OK] to continue.")
+                    SendComandToTxQueue("write,4,N") ' resume modbus regulation
                     Label7.Visible = False
                     GroupBox5.Enabled = True
                     Exit Sub
@@ -156,6 +160,7 @@ Public Class AnalogOutCalDialog
                     Label7.Visible = True
                 Else
                     MessageBox.Show("Analog Output 100% reading is below 22.0 mA." & vbNewLine & "Calibration is Aborted. Click [OK] to continue.")
+                    SendComandToTxQueue("write,4,N") ' resume modbus regulation
                     Label7.Visible = False
                     GroupBox5.Enabled = True
                     Exit Sub
@@ -210,6 +215,7 @@ Public Class AnalogOutCalDialog
         DefaultValue = ""
         GetVal1 = InputBox(Message2, msgboxTitle, DefaultValue)
         If GetVal1 Is "" Then
+            SendComandToTxQueue("write,4,N") ' resume modbus regulation
             GroupBox5.Enabled = True
             Exit Sub
         Else
@@ -226,6 +232,7 @@ Public Class AnalogOutCalDialog
                         Out1_Offset_mA = -(AOoffset1Reading * Out1_Scale_mA)
                     Else
                         MessageBox.Show("Analog Output 0% F.S. reading is above 0.25 Vdc." & vbNewLine & "Calibration is Aborted. Click [OK] to continue.")
+                        SendComandToTxQueue("write,4,N") ' resume modbus regulation
                         ProgressBar1.Visible = False
                         Label7.Visible = False
                         GroupBox5.Enabled = True
@@ -237,6 +244,7 @@ Public Class AnalogOutCalDialog
                         Out1_Offset_mA = -(AOoffset1Reading * Out1_Scale_mA)
                     Else
                         MessageBox.Show("Analog Output 0% F.S. reading is above 0.4 Vdc." & vbNewLine & "Calibration is Aborted. Click [OK] to continue.")
+                        SendComandToTxQueue("write,4,N") ' resume modbus regulation
                         ProgressBar1.Visible = False
                         Label7.Visible = False
                         GroupBox5.Enabled = True
@@ -277,6 +285,7 @@ Public Class AnalogOutCalDialog
                     Else
                         MessageBox.Show("Analog 4-20mA Output Calibration Parameters have been saved." & vbNewLine & "Click [OK] to continue.")
                     End If
+                    SendComandToTxQueue("write,4,N") ' resume modbus regulation
                     GroupBox5.Enabled = True
                 Else
                     If AnalogInterfaceOut = "5V" Then
@@ -286,6 +295,7 @@ Public Class AnalogOutCalDialog
                     Else
                         MessageBox.Show("WARNING: Analog 4-20mA Output Calibration has been Aborted." & vbNewLine & "Click [OK] to continue.")
                     End If
+                    SendComandToTxQueue("write,4,N") ' resume modbus regulation
                     ProgressBar1.Visible = False
                     Label7.Visible = False
                     GroupBox5.Enabled = True
@@ -294,6 +304,7 @@ Public Class AnalogOutCalDialog
                 If AnalogInterfaceOut <> "5V" And AnalogInterfaceOut <> "10V" Then
                     MessageBox.Show("Analog Output 0% F.S. reading is above 6.0 mA." & vbNewLine & "Calibration is Aborted. Click [OK] to continue.")
                 End If
+                SendComandToTxQueue("write,4,N") ' resume modbus regulation
                 ProgressBar1.Visible = False
                 Label7.Visible = False
                 GroupBox5.Enabled = True
@@ -626,7 +637,7 @@ Public Class AnalogOutCalDialog
                     ' with Val for the slope, so the calculation uses the rounded value. The
                     ' accumulator is cleared straight after, so the low-reference stage averages
                     ' only its own readings.
-                    lblADC_SpanCounts.Text = Format((InputAccumulator / InputCounter), "####0.###0")
+                    lblADC_SpanCounts.Text = (InputAccumulator / InputCounter).ToString("####0.###0", System.Globalization.CultureInfo.InvariantCulture)
                     InputAccumulator = 0.0
                     InputCounter = 0
                     Label7.Visible = False
@@ -667,7 +678,7 @@ Public Class AnalogOutCalDialog
                     Timer4.Start()
                 Else
                     ProgressBar1.Visible = False
-                    lblADC_OffsetCounts.Text = Format(InputAccumulator / InputCounter, "####0.###0")
+                    lblADC_OffsetCounts.Text = (InputAccumulator / InputCounter).ToString("####0.###0", System.Globalization.CultureInfo.InvariantCulture)
                     InputAccumulator = 0.0
                     InputCounter = 0
                     Label7.Visible = False
@@ -706,8 +717,8 @@ Public Class AnalogOutCalDialog
                         Else
                             Low_Current = Val(lblADC_OffsetCounts.Text) - High_Current * 4.0
                         End If
-                        lblInputSpan.Text = Format(High_Current, "####0.#########0")
-                        lblInputOffset.Text = Format(Low_Current, "####0.#########0")
+                        lblInputSpan.Text = High_Current.ToString("####0.#########0", System.Globalization.CultureInfo.InvariantCulture)
+                        lblInputOffset.Text = Low_Current.ToString("####0.#########0", System.Globalization.CultureInfo.InvariantCulture)
                         ' The range check runs after the span and offset labels are filled, so the
                         ' technician still sees the computed values when the result is rejected.
                         ' Nothing is written to the device on this path.
