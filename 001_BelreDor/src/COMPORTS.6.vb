@@ -40,10 +40,11 @@ Partial Public Class ComPorts
                             ' Val reads only the leading number, so "12.5x" gives 12.5 and
                             ' non-numeric text gives 0.
                             VolFlowRate = Val(Data)
-                            ' This is a floor only, and the raw text in Data is still what gets
-                            ' stored and shown. CInt rounds half to even, so a floored 0.5 still
-                            ' puts 0 on the progress bar.
+                            ' This is floored and capped at the progress bar maximum, and the raw
+                            ' text in Data is still what gets stored and shown. CInt rounds half to
+                            ' even, so a floored 0.5 still puts 0 on the progress bar.
                             If VolFlowRate < 0.5 Then VolFlowRate = 0.5
+                            If VolFlowRate > MainForm.ProgressBar2.Maximum Then VolFlowRate = MainForm.ProgressBar2.Maximum
                             NumOfDataFields = NumOfDataFields + 1
                             ' With no bulk operation running, the current device and the window
                             ' are always updated. During sync-all, only the device matching
