@@ -65,7 +65,7 @@ Partial Public Class ComPorts
                 ' Total 1 settup
                 '================================
                 If (myCommandInfo.NumOfArg = 1) Then
-                    ExpectedLoopCounter = 4
+                    ExpectedLoopCounter = 3
                     pos1 = InStr(Reply, DelimiterChar)
                     If (pos1 > 0) Then
                         ' The prefix before ":" must be exactly "TS". Example: "TS:E,50,100,E"
@@ -228,6 +228,7 @@ Partial Public Class ComPorts
                     End If
                 Else
                     Console.WriteLine("Wrong number of arguments")
+                    Exit Function
                 End If
 
             Case "E", "D"
@@ -493,6 +494,7 @@ Partial Public Class ComPorts
 
                             ' Reply format is TW:E
                             If (Len(TmpStr) > 0) Then
+                                LoopCounter = LoopCounter + 1
 
                                 allGiDevices(MainForm.CurDevInd).Total1PODelay = TmpStr
                                 If (Not TotalPanelClosed1) Then
