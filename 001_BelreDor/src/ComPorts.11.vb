@@ -49,7 +49,7 @@ Partial Public Class ComPorts
             Select Case myCommandInfo.Arguments(1)
                 Case "s"
                     If myCommandInfo.NumOfArg = 2 Then '2 data field are expected for SET totalizer mode and Configuration
-                        myNumOfExpectedParameters = 2 + 5
+                        myNumOfExpectedParameters = 5
                         ' InStr is 1-based and returns 0 when ':' is absent or Reply is empty or
                         ' Nothing. Left(j - 1) and Mid(j + 1) then split around the delimiter, so
                         ' "T1S:E,..." gives "T1S" and "E,...".
@@ -433,6 +433,7 @@ Partial Public Class ComPorts
                                     Tmp_string1 = Mid(myPODelay, j + 1)
                                     k = k + 1
                                     If Len(Tmp_string1) > 0 Then
+                                        k = k + 1
                                         If TotalAddress = 1 Then
                                             allGiDevices(MainForm.CurDevInd).Total1VolLimit = Val(Tmp_string1)
                                         Else
@@ -684,6 +685,7 @@ Partial Public Class ComPorts
                             If Tmp_string1 = "T1L" Or Tmp_string1 = "T2L" Then
                                 myPODelay = Mid(Reply, j + 1)
                                 If Len(myPODelay) > 0 Then
+                                    k = k + 1
                                     ' Any non-zero field means locked. While locked, Button1 on an
                                     ' open panel is disabled.
                                     If (Val(myPODelay)) = 0 Then
