@@ -217,14 +217,13 @@ Partial Public Class ComPorts
                                         If Microsoft.VisualBasic.Len(reply2Temp) > 0 Then
                                             Temp = reply2Temp
                                             allGiDevices(MainForm.CurDevInd).POActiveTime = Temp
-                                            ' The fourth field is counted only while the panel is
-                                            ' open. With the panel closed the value is still
-                                            ' stored, but the count stays at 3 of 4, so the
-                                            ' function returns False.
+                                            ' The fourth field is counted even when the panel is
+                                            ' closed, so the reply succeeds without updating the
+                                            ' screen.
                                             If Not ErrorOccured Then
                                                 PulseOutput.GetInstance.txtAlarmLFL.Text = Temp
-                                                MsgDataFieldCount = MsgDataFieldCount + 1
                                             End If
+                                            MsgDataFieldCount = MsgDataFieldCount + 1
 
                                         Else
                                             System.Console.WriteLine("Fourth argument is missing")
@@ -347,9 +346,9 @@ Partial Public Class ComPorts
                         Return False
                     End If
                 Else
-                    ' This branch does not return. With both counts at zero the function still
-                    ' returns True.
+                    ' A wrong argument count rejects the reply.
                     System.Console.WriteLine("Wrong number of arguments")
+                    Return False
                 End If
                 ' ==============  Command = Pt : Active width time
             Case "t"
