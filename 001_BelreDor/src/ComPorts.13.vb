@@ -44,6 +44,7 @@ Partial Public Class ComPorts
                             ' are rejected.
                             If myStr2 = "E" Or myStr2 = "D" Then
                                 allGiDevices(MainForm.CurDevInd).SC_NLES_Mode = myStr2
+                                ind1 = 1
                                 ' The stored mode is updated for any NumOfArg, but the panel only
                                 ' follows it when NumOfArg is 1.
                                 If myCommandInfo.NumOfArg = 1 Then
@@ -88,6 +89,7 @@ Partial Public Class ComPorts
                         If datalength > 0 Then
                             If myStr2 = "E" Or myStr2 = "D" Then
                                 allGiDevices(MainForm.CurDevInd).SenRawNLES_Mode = myStr2
+                                ind1 = 1
                                 If myCommandInfo.NumOfArg = 1 Then
                                     If Not panelIsNothing Then
                                         If myStr2 = "E" Then
@@ -133,6 +135,7 @@ Partial Public Class ComPorts
                                 ' The reply text is stored as received. The panel gets its integer
                                 ' value.
                                 allGiDevices(MainForm.CurDevInd).PWM_FlowDamping = myStr2
+                                ind1 = 1
                                 If myCommandInfo.NumOfArg = 1 Then
                                     ' CInt rounds to the nearest integer, with ties going to the
                                     ' even number, so "12.5" shows as 12.
@@ -172,6 +175,7 @@ Partial Public Class ComPorts
                             ' shown in numFlowDamp.
                             If Val(myStr2) >= 1.0 And Val(myStr2) <= 255.0 Then
                                 allGiDevices(MainForm.CurDevInd).AP_Damping = myStr2
+                                ind1 = 1
                                 If myCommandInfo.NumOfArg = 1 Then
                                     If Not panelIsNothing Then
                                         If Not panelIsNothing Then PWM_DSP_Panel.GetInstance.numFlowDamp.Value = CInt(Val(myStr2))
@@ -209,6 +213,7 @@ Partial Public Class ComPorts
                             ' NumericUpDown2.
                             If Val(myStr2) >= 1.0 And Val(myStr2) <= 255.0 Then
                                 allGiDevices(MainForm.CurDevInd).TempDamping = myStr2
+                                ind1 = 1
                                 If myCommandInfo.NumOfArg = 1 Then
                                     If Not panelIsNothing Then
                                         If Not panelIsNothing Then PWM_DSP_Panel.GetInstance.NumericUpDown2.Value = CInt(Val(myStr2))
@@ -351,6 +356,7 @@ Partial Public Class ComPorts
         If ArgCounter = ind1 Then
             Status = True
         End If
+        Return Status
 
     End Function
 
@@ -655,6 +661,7 @@ Partial Public Class ComPorts
         If ArgCounter = ind1 Then
             Status = True
         End If
+        Return Status
 
     End Function
 
