@@ -254,6 +254,7 @@ Partial Public Class ComPorts
         If NumOfArgReceived = NumOfArgExpected Then
             Pass = True
         End If
+        Return Pass
     End Function
 
     ''' <summary>
@@ -309,6 +310,7 @@ Partial Public Class ComPorts
         If NumOfArgReceived = NumOfArgExpected Then
             Pass = True
         End If
+        Return Pass
     End Function
 
     ''' <summary>
@@ -370,6 +372,7 @@ Partial Public Class ComPorts
         If NumOfArgReceived = NumOfArgExpected Then
             Pass = True
         End If
+        Return Pass
     End Function
     ''' <summary>
     ''' Parses the FP family: "FPS:&lt;T&gt;,&lt;P&gt;", "FPN:&lt;a&gt;,&lt;b&gt;" and
@@ -538,6 +541,7 @@ Partial Public Class ComPorts
         If NumOfArgReceived = NumOfArgExpected Then
             Pass = True
         End If
+        Return Pass
     End Function
 
 #End Region
