@@ -83,7 +83,7 @@ Partial Public Class ComPorts
                                         If Val(TempStr) > 0 Then
                                             allGiDevices(My.Forms.MainForm.CurDevInd).KFUserDefindVal = TempStr
                                             If allGiDevices(My.Forms.MainForm.CurDevInd).KfactorMode = "I" Then
-                                                allGiDevices(My.Forms.MainForm.CurDevInd).KFInternalIndex = DataStr
+                                                If CInt(DataStr) > 0 And CInt(DataStr) < 27 Then allGiDevices(My.Forms.MainForm.CurDevInd).KFInternalIndex = DataStr
                                                 ' The status text shows the stored index, e.g.
                                                 ' "KF:I,5".
                                                 StatusText = "KF:I," & allGiDevices(My.Forms.MainForm.CurDevInd).KFInternalIndex
@@ -93,7 +93,7 @@ Partial Public Class ComPorts
                                                 ' "KF:U,1.2346".
                                                 StatusText = "KF:U," & Format(Val(allGiDevices(My.Forms.MainForm.CurDevInd).KFUserDefindVal), "#0.0###")
                                             Else
-                                                allGiDevices(My.Forms.MainForm.CurDevInd).KFUserDefindVal = DataStr
+                                                allGiDevices(My.Forms.MainForm.CurDevInd).KFUserDefindVal = TempStr
                                                 StatusText = "KF:D,1.000"
                                             End If
                                             My.Forms.MainForm.ToolStripStatusLabel14.Text = StatusText
@@ -146,6 +146,7 @@ Partial Public Class ComPorts
                         ' During a run-all update or sync, the status label is left unchanged. The
                         ' device record is still updated.
                         If Not My.Forms.MainForm.RunAllPIupdateActive And Not My.Forms.MainForm.SyncAllActive Then My.Forms.MainForm.ToolStripStatusLabel14.Text = "KF:D,1.000"
+                        FieldCount += 1
                     Else
                         Console.WriteLine("Command is not: K,D")
                         Return Success
@@ -222,6 +223,7 @@ Partial Public Class ComPorts
                                     RemainStr = Mid(RemainStr, DelimPos + 1)
                                     If Len(RemainStr) > 0 Then
                                         allGiDevices(My.Forms.MainForm.CurDevInd).UserDefindKFdensityVal = RemainStr
+                                        FieldCount += 1
                                     Else
                                         Console.WriteLine("Argument#2 is missing")
                                         Return Success
@@ -290,6 +292,7 @@ Partial Public Class ComPorts
         ' A branch skipped by its NumOfArg check leaves both counts at zero, so they compare
         ' equal.
         If FieldCount = ExpectedFields Then Success = True
+        Return Success
     End Function
 
     ''' <summary>
@@ -499,6 +502,7 @@ Partial Public Class ComPorts
 
         ' Every branch sets ExpectedFields, so a reply passing all checks gives equal counts.
         If FieldCount = ExpectedFields Then Success = True
+        Return Success
     End Function
 
 End Class
