@@ -238,9 +238,10 @@ Partial Public Class ComPorts
             Exit Function
         End If
 
-        If (SavedRegister = 2) Then
+        If (SavedRegister = 1) Then
             CheckSum = True
         End If
+        Return CheckSum
 
     End Function
 
@@ -500,9 +501,12 @@ Partial Public Class ComPorts
                 End If
 
             Case Else
+                Return CheckSum
 
         End Select
 
+        CheckSum = True
+        Return CheckSum
     End Function
 
 #End Region
@@ -547,9 +551,12 @@ Partial Public Class ComPorts
             If LeftString = ReplyCommand Then
                 RightString = Mid(Reply, pos1 + 1)
                 If Len(RightString) > 0 Then
-                    ' There is no IsNumeric guard here, so a field that is not valid hex makes
-                    ' CInt throw instead of returning False.
+                    ' A field that is not valid hex logs to the console and returns False.
                     LeftString = "&H" & RightString
+                    If Not IsNumeric(LeftString) Then
+                        System.Console.WriteLine("Data Field #1 is not valid hex")
+                        Return CheckSum
+                    End If
                     Mask = CInt(LeftString)
 
                     ' Replies to a set command (with arguments) do not touch the checkboxes, so
@@ -593,6 +600,7 @@ Partial Public Class ComPorts
         If (ReplyCount = ReplyCommandMark) Then
             CheckSum = True
         End If
+        Return CheckSum
 
     End Function
 
@@ -633,7 +641,11 @@ Partial Public Class ComPorts
                 RightString = Mid(Reply, pos1 + 1)
                 If Len(RightString) > 0 Then
                     LeftString = "&H" & RightString
-                    ' A field that is not valid hex makes CInt throw here as well.
+                    ' A field that is not valid hex returns False here as well.
+                    If Not IsNumeric(LeftString) Then
+                        System.Console.WriteLine("Data Field #1 is not valid hex")
+                        Return CheckSum
+                    End If
                     Mask = CInt(LeftString)
 
                     If myCommandInfo.NumOfArg = 0 Then
@@ -673,6 +685,7 @@ Partial Public Class ComPorts
         If (ReplyCount = ReplyCommandMark) Then
             CheckSum = True
         End If
+        Return CheckSum
 
     End Function
 
