@@ -133,9 +133,14 @@ Partial Public Class ComPorts
                                 If LCD_PanelIsVisible = False Then
                                     ' Val reads the leading number and gives 0 for text that does
                                     ' not start with one. CInt then rounds, so "12.6" becomes 13.
-                                    ' No Try surrounds this line, so a value outside the control's
-                                    ' range throws out of this function.
-                                    LCD_Panel.GetInstance().NumericUpDown1.Value = CInt(Val(Tmp))
+                                    ' A Try surrounds this line, so a value outside the control's
+                                    ' range shows a message instead of throwing.
+                                    Try
+                                        LCD_Panel.GetInstance().NumericUpDown1.Value = CInt(Val(Tmp))
+                                    Catch ex As Exception
+                                        MessageBox.Show("The reported value is outside of the permissible range " & ex.Message & vbNewLine & _
+                                                        "Please correct settings and try again!")
+                                    End Try
                                 End If
                             End If
                             k = k + 1
@@ -252,6 +257,7 @@ Partial Public Class ComPorts
                                     Next
                                 End If
                             End If
+                            k = k + 1
                         Else
                             Console.WriteLine("Data Field #1 is missing")
                             Return Process_L_Message
@@ -399,9 +405,14 @@ Partial Public Class ComPorts
                             If myCommandInfo.NumOfArg = 1 Then
                                 'one argument
                                 If LCD_PanelIsVisible = False Then
-                                    ' No Try surrounds this line, so a value outside the control's
-                                    ' range throws out of this function.
-                                    LCD_Panel.GetInstance().NumericUpDown2.Value = CInt(Val(Tmp))
+                                    ' A Try surrounds this line, so a value outside the control's
+                                    ' range shows a message instead of throwing.
+                                    Try
+                                        LCD_Panel.GetInstance().NumericUpDown2.Value = CInt(Val(Tmp))
+                                    Catch ex As Exception
+                                        MessageBox.Show("The reported running average is outside of the permissible range " & ex.Message & vbNewLine & _
+                                                        "Please correct settings and try again!")
+                                    End Try
                                 End If
                             End If
                             k = k + 1
