@@ -416,7 +416,7 @@ Partial Public Class ComPorts
                                         AnalogOutCalDialog.RadioButton4.Checked = True
 
                                     Case Else
-                                        AnalogOutCalDialog.AnalogInterfaceOut = ""
+                                        AnalogOutCalDialog.AnalogInterfaceIn = ""
                                 End Select
                             End If
                         End If
