@@ -357,7 +357,7 @@ Partial Public Class ComPorts
                     ' two-character slot is accepted. For "PSP03:50.0,10", index is 6, this gives
                     ' "PSP" and the line below gives "PSP03". For "PSP3:50.0,10" this gives "PS"
                     ' and the reply is rejected.
-                    LeftTwoPorts = Left(Reply, index - 3)
+                    LeftTwoPorts = Left(Reply, Math.Max(index - 3, 0))
                     LeftPort = Left(Reply, index - 1)
                     If LeftTwoPorts = "PSP" Then
                         holderCMD = Mid(LeftPort, 4)
@@ -399,6 +399,9 @@ Partial Public Class ComPorts
                                     Console.WriteLine("Data Field #2 is missing")
                                     Return ReturnStatus
                                 End If
+                            Else
+                                Console.WriteLine("Slot number is not valid")
+                                Return ReturnStatus
                             End If
 
                             MydevIndex = MydevIndex + 1
@@ -440,8 +443,8 @@ Partial Public Class ComPorts
                                     ' sixteen mask boxes.
                                     For CMDdelimiter = 0 To 15
                                         command_delimit = 1 << CMDdelimiter
-                                        MydevIndex = command_delimit And value
-                                        If MydevIndex > 0 Then
+                                        command_delimit = command_delimit And value
+                                        If command_delimit > 0 Then
                                             DataLog_Panel.GetInstance.chkMask(CMDdelimiter).Checked = True
                                         Else
                                             DataLog_Panel.GetInstance.chkMask(CMDdelimiter).Checked = False
@@ -452,6 +455,7 @@ Partial Public Class ComPorts
 
 
                             End If
+                            MydevIndex = MydevIndex + 1
 
                         Else
                             Console.WriteLine("Data Field #1 is missing")
@@ -475,7 +479,7 @@ Partial Public Class ComPorts
         If MydevIndex = CMDcount Then
             ReturnStatus = True
         End If
-
+        Return ReturnStatus
     End Function
 #Enable Warning BC42105 ' Function doesn't return a value on all code paths
 
