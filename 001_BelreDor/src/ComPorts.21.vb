@@ -134,26 +134,25 @@ Partial Public Class ComPorts
 
             ElseIf j = 14 Then
                 s = Colon
-                ' From here on, j holds the position of the first colon in Reply, not the command
-                ' number. The EL_FromEE and LTCalibration checks below compare against this
-                ' position.
-                j = InStr(Reply, s)
-                If (j > 0) Then
+                ' From here on, i holds the position of the first colon in Reply, and j keeps the
+                ' command number for the EL_FromEE and LTCalibration checks below.
+                i = InStr(Reply, s)
+                If (i > 0) Then
 
-                    Arg1 = Left(Reply, (j - 1))
+                    Arg1 = Left(Reply, (i - 1))
                     If (Arg1 = "CNL") Then
 
-                        s2 = Mid(Reply, (j + 1))
-                        j = InStr(s2, s)
-                        If (j > 0) Then
+                        s2 = Mid(Reply, (i + 1))
+                        i = InStr(s2, s)
+                        If (i > 0) Then
                             ' Keeps all but the last four characters before the second colon. With
                             ' the colon at position 9, the first 4 characters are kept. If the
                             ' colon comes before position 5, Left gets a negative length and
                             ' throws.
-                            Arg1 = Left(s2, (j - 5))
+                            Arg1 = Left(s2, (i - 5))
                             ' MainForm.CurDevInd must be a valid index into allGiDevices.
                             allGiDevices(MainForm.CurDevInd).ValveStatusRegister = Arg1
-                            s2 = Mid(s2, (j + 1))
+                            s2 = Mid(s2, (i + 1))
                             allGiDevices(MainForm.CurDevInd).DAC_CFG_Register = s2
                             Arg1 = "&H" + Arg1
                             ' The "&H" prefix lets the string-to-Integer conversion read the text
