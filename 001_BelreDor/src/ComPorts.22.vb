@@ -366,9 +366,9 @@ Partial Public Class ComPorts
 
                     End If
 
-                    ' Find still advances after the summary. The stop comes when time reaches
-                    ' MaxSpan, and that reading has already been charted and logged above. With
-                    ' MaxSpan 180, this is Find 360.
+                    ' Find still advances after the summary. The stop comes when time, rounded by
+                    ' CInt, reaches MaxSpan, and that reading has already been charted and logged
+                    ' above. CInt rounds half to even, so with MaxSpan 180 this is Find 359.
                     If (CInt(nomFlow) < DRC_Form.MaxSpan) Then
                         DRC_Form.Find = DRC_Form.Find + 1
                     Else
@@ -391,6 +391,7 @@ Partial Public Class ComPorts
         If i = iRef Then
             Response = True
         End If
+        Process_F_Message = Response
 
     End Function
 
