@@ -486,6 +486,10 @@ Partial Public Class ComPorts
                 End If
 
         End Select
+
+        If ExpectedIndex > 0 Then
+            Process_Z_Message = True
+        End If
     End Function
 
     ''' <summary>
@@ -529,7 +533,7 @@ Partial Public Class ComPorts
                                 If Len(Status) > 0 Then
                                     Try
                                         ReceivedEE_Index = ExpectedIndex
-                                        Return False
+                                        Return True
                                     Catch ex As Exception
                                         MessageBox.Show(ex.Message)
                                     End Try
