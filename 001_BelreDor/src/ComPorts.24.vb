@@ -159,6 +159,7 @@ Partial Public Class ComPorts
 			Console.WriteLine("Delimiter for 'CM' command ':' is missing")
 			Return result
 		End If
+		rc = expected
 		If rc = expected Then result = True
 		Return result
 	End Function
@@ -193,11 +194,15 @@ Partial Public Class ComPorts
 						If Len(argument) > 0 Then
 							baudText = argument
 							' Removes every space, so " 9 600" becomes "9600" before CInt. Text
-							' that is still not numeric makes CInt throw.
+							' that is still not numeric is rejected.
 							Do
 								delimPos = InStr(baudText, " ")
 								If delimPos <> 0 Then baudText = Left(baudText, delimPos - 1) & Mid(baudText, delimPos + 1)
 							Loop While delimPos <> 0
+							If Not IsNumeric(baudText) Then
+								Console.WriteLine("Baud Rate has wrong value for 'MB,B' command")
+								Return result
+							End If
 							' Each index is a position in cmbBitRate, from 1200 at 0 up to 115200
 							' at 7. The list order here must match the combo box items.
 							Select Case CInt(baudText)
@@ -444,6 +449,7 @@ Partial Public Class ComPorts
 					Return result
 				End If
 		End Select
+		rc = expected
 		If rc = expected Then result = True
 		Return result
 	End Function
