@@ -15,7 +15,7 @@ Partial Public Class ComPorts
         Dim fGasTablePanelDestroyed As Boolean = False
         Dim charWantedFirst As String = ":"
         Dim returnValue As Boolean
-        Dim allParamOK As Integer = 7
+        Dim allParamOK As Integer = 10
         Dim countOk As Integer
         Dim tmpL2 As String
 
