@@ -118,6 +118,7 @@ Partial Public Class ComPorts
                                         EditPGT.ProgressBar1.PerformStep()
                                     Case 22
                                         EditPGT.txtBoxes(2).Text = Reply
+                                        EditPGT.ProgressBar1.PerformStep()
                                     Case 25
                                         EditPGT.txtBoxes(3).Text = Reply
                                         EditPGT.ProgressBar1.PerformStep()
@@ -552,7 +553,7 @@ Partial Public Class ComPorts
             Return isDataValid
         End If
 
-        If Xindex = NumberOfArguments Then
+        If Xindex = NumberOfArguments + 1 Then
             ' True when Address is valid. S response is gotten
             isDataValid = True
         End If
