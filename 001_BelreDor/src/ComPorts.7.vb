@@ -180,6 +180,7 @@ Partial Public Class ComPorts
                                                             End If
                                                         End If
 
+                                                        TempIndex = TempIndex + 1
                                                         CurString = Mid(CurString, StartPosition + 1)
                                                         ' The sixth field is everything after the fifth
                                                         ' comma. Any extra comma-separated text stays in
@@ -403,6 +404,7 @@ Partial Public Class ComPorts
 
                                 If Len(CCode) > 0 Then
                                     allGiDevices(MainForm.CurDevInd).LowFlowAlarmLimit = Val(CCode)
+                                    TempIndex = TempIndex + 1
                                     'update GUI if needed
                                     If Not MainForm.SyncAllActive Then
                                     Else
@@ -425,8 +427,12 @@ Partial Public Class ComPorts
                         Console.WriteLine("Delimiter ':' is missing")
                         Return CmdRes
                     End If ' the delimiter is identified
-                    Console.WriteLine("Wrong number of arguments")
-                    Return CmdRes
+                    If TempIndex = ExpectedArg Then
+                        CmdRes = True
+                    Else
+                        Console.WriteLine("Wrong number of arguments")
+                        Return CmdRes
+                    End If
                 End If
             Case "r"
                 If myCommandInfo.NumOfArg = 1 Then
