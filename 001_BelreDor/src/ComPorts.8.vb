@@ -139,6 +139,7 @@ Partial Public Class ComPorts
 
 
                                                         'allGiDevices => app level arrays of structs
+                                                        allGiDevices(MainForm.CurDevInd).TempAlarmLatch = (Val(ReplyPart) = 1)
                                                         If Not isTaPanelPaused Then
 
                                                             ' Val of non-numeric text is 0, so anything not
@@ -153,6 +154,7 @@ Partial Public Class ComPorts
                                                         End If
 
                                                         ReplyRemainder = Mid(ReplyRemainder, myPos + 1)
+                                                        NumOfValidatedArgs = NumOfValidatedArgs + 1
 
                                                         'count is one lower because of cr terminator at end of reply
                                                         If Len(ReplyRemainder) > 0 Then
@@ -169,6 +171,7 @@ Partial Public Class ComPorts
                                                                 ' keeps the text even if this setter fails.
                                                                 TempAlarmPanel.GetInstance().NumericUpDown2.Value = Val(ReplyPart)
                                                             End If
+                                                            NumOfValidatedArgs = NumOfValidatedArgs + 1
                                                         Else
                                                             Console.WriteLine("Last Argument is missing")
                                                             Exit Function
@@ -239,6 +242,7 @@ Partial Public Class ComPorts
                                 Else
                                     allGiDevices(MainForm.CurDevInd).TempAlarmLatch = False
                                 End If
+                                Process_TA_Message = True
                             Else
                                 Console.WriteLine("Argument#1 is missing")
                                 Exit Function
@@ -272,6 +276,7 @@ Partial Public Class ComPorts
                                 ' "13.46".
                                 If Val(ReplyRemainder) >= 0 Then
                                     allGiDevices(MainForm.CurDevInd).TempAlarmDelay = ReplyRemainder
+                                    Process_TA_Message = True
                                 End If
                             Else
                                 Console.WriteLine("Argument#1 is missing")
@@ -371,6 +376,7 @@ Partial Public Class ComPorts
                                 End If
                             End If
                         End If
+                        Process_TA_Message = True
                     Else
                         Console.WriteLine("Delimiter ':' is missing")
                         Exit Function
@@ -405,6 +411,7 @@ Partial Public Class ComPorts
                                 NumOfValidatedArgs = NumOfValidatedArgs + 1
                                 If Len(ReplyPart) > 0 Then   'Process Condition String
                                     allGiDevices(MainForm.CurDevInd).LowTempAlarmLimit = Val(ReplyPart)
+                                    Process_TA_Message = True
 
                                 Else
                                     Console.WriteLine("Argument#2 is missing")
@@ -442,11 +449,18 @@ Partial Public Class ComPorts
                             If Len(ReplyRemainder) > 0 Then        ' ReplyRemainder => N, D, E, ...
                                 ' Alarm Status 
 
-                                If (ReplyRemainder = "N") Or (ReplyRemainder = "L") Or (ReplyRemainder = "H") Or (ReplyRemainder = "D") Then
-                                    ' Only a bare N, L, H or D is stored. A reply such as "N:0.00"
-                                    ' fails this match and the previous reading stays, yet the
-                                    ' panel below still shows the raw text.
-                                    allPiDevices(MainForm.CurDevInd).TempAlarmReading = ReplyRemainder
+                                myPos = InStr(ReplyRemainder, Delimiter)
+                                If myPos > 0 Then
+                                    ReplyPart = Left(ReplyRemainder, myPos - 1)
+                                Else
+                                    ReplyPart = ReplyRemainder
+                                End If
+                                If (ReplyPart = "N") Or (ReplyPart = "L") Or (ReplyPart = "H") Or (ReplyPart = "D") Then
+                                    ' Only the status letter N, L, H or D before any ":" is stored,
+                                    ' so "N:0.00" stores "N". The panel below still shows the
+                                    ' raw text.
+                                    allPiDevices(MainForm.CurDevInd).TempAlarmReading = ReplyPart
+                                    Process_TA_Message = True
                                 End If
 
                                 If Not isTaPanelPaused Then
@@ -505,6 +519,7 @@ Partial Public Class ComPorts
                                     ' and the text is stored as received, so "TAP:7.24" stores
                                     ' "7.24".
                                     allGiDevices(MainForm.CurDevInd).TempAlarmPowerUpDelay = ReplyRemainder
+                                    Process_TA_Message = True
                                 End If
                             Else
                                 Console.WriteLine("Argument#1 is missing")
