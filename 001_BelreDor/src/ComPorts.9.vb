@@ -113,6 +113,7 @@ Partial Public Class ComPorts
                                             If DelimitPos > 0 Then
                                                 TempStr = Microsoft.VisualBasic.Left(RawData, DelimitPos - 1)
                                                 If Len(TempStr) > 0 Then
+                                                    allGiDevices(MainForm.CurDevInd).PresAlarmLatch = (Val(TempStr) = 1)
                                                     If Not SuppresLimitUpdate Then
                                                         If Val(TempStr) = 1 Then
                                                             allGiDevices(MainForm.CurDevInd).PresAlarmLatch = True
@@ -123,12 +124,14 @@ Partial Public Class ComPorts
                                                         End If
                                                     End If
                                                     RawData = Mid(RawData, DelimitPos + 1)
+                                                    CountProcessedOK = CountProcessedOK + 1
                                                     ' The power-up delay is everything after the fifth
                                                     ' comma, so any further commas become part of it. In
                                                     ' the example this is "30".
                                                     If Len(RawData) > 0 Then
                                                         TempStr = RawData
                                                         allGiDevices(MainForm.CurDevInd).PresAlarmPowerUpDelay = TempStr
+                                                        CountProcessedOK = CountProcessedOK + 1
                                                         If Not SuppresLimitUpdate Then
                                                             GD_Panel.GetInstance.NumericUpDown2.Value = Val(TempStr)
                                                         End If
@@ -265,10 +268,10 @@ Partial Public Class ComPorts
                         TempStr = Microsoft.VisualBasic.Left(Reply, DelimitPos - 1)
 
                         If Reply = "PA:D" Then
-                            GD_Panel.GetInstance.lblPresAlarmStatus.Text = "D"
+                            If Not SuppresLimitUpdate Then GD_Panel.GetInstance.lblPresAlarmStatus.Text = "D"
                             RawData = "D"
                         ElseIf Reply = "PA:E" Then
-                            GD_Panel.GetInstance.lblPresAlarmStatus.Text = "E"
+                            If Not SuppresLimitUpdate Then GD_Panel.GetInstance.lblPresAlarmStatus.Text = "E"
                             RawData = "E"
                         Else
                             RawData = "D"
@@ -363,6 +366,7 @@ Partial Public Class ComPorts
                             CountProcessedOK = CountProcessedOK + 1
                             If Len(TempStr) > 0 Then
                                 allGiDevices(MainForm.CurDevInd).LowPresAlarmLimit = Val(TempStr)
+                                CountProcessedOK = CountProcessedOK + 1
                             Else
                                 Console.WriteLine("Argument#2 is missing")
                                 Exit Function
@@ -377,8 +381,12 @@ Partial Public Class ComPorts
                     End If
                 End If
 
-                Console.WriteLine("Wrong number of arguments for PA")
-                Exit Function
+                If CountProcessedOK = NumOfArgProcessOK Then
+                    Process_PA_Message = True
+                Else
+                    Console.WriteLine("Wrong number of arguments for PA")
+                    Exit Function
+                End If
 
             ' Reads the live alarm state into the process-info array, not the general-info array
             ' that holds the settings.
