@@ -51,7 +51,7 @@ Partial Public Class DRC_Form
             ElseIf System.Math.Abs(MaxOverLimitPFS_Current) < 4 Then
                 dbNewGain = Val(txtG1.Text) - (Val(txtG1.Text) * (0.5))
             Else
-                dbNewGain = Val(txtG1.Text) - (Val(txtG1.Text) * (0.075))
+                dbNewGain = Val(txtG1.Text) - (Val(txtG1.Text) * (1))
             End If
             ' Only this bucket falls back to 0.25. That value is nonzero, so the 0.125 check at
             ' the end never replaces it.
@@ -96,7 +96,7 @@ Partial Public Class DRC_Form
             End If
             strNewK0 = "0.9975"
         End If
-        ' A zero result comes only from a G1 of zero, and Val also returns 0 for text that does
+        ' Above 5, a zero result comes only from a G1 of zero, and Val also returns 0 for text that does
         ' not start with a number. In the buckets above 5, a fixed 0.125 is used instead.
         If dbNewGain = 0 Then
             dbNewGain = 0.125
