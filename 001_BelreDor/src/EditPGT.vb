@@ -135,8 +135,6 @@ Public Class EditPGT
             Ulabels(7).Text = "" : Me.TableLayoutPanel1.Controls.Add(Ulabels(7), 3, 7)
             Ulabels(8) = New Label() : Ulabels(8).TextAlign = ContentAlignment.MiddleLeft
             Ulabels(8).Text = "" : Me.TableLayoutPanel1.Controls.Add(Ulabels(8), 3, 8)
-            Ulabels(8) = New Label() : Ulabels(8).TextAlign = ContentAlignment.MiddleLeft
-            Ulabels(8).Text = "" : Me.TableLayoutPanel1.Controls.Add(Ulabels(8), 3, 8)
 
 
             FormCompLoaded = True
