@@ -45,7 +45,7 @@ Public Class FUC_Panel
     Private Sub UpdateParameters()
         MainForm.ProgressBar1.Visible = True
         MainForm.ProgressBar1.Minimum = 1
-        MainForm.ProgressBar1.Maximum = 2
+        MainForm.ProgressBar1.Maximum = 3
         MainForm.ProgressBar1.Value = 1
         MainForm.ProgressBar1.Step = 1
 
