@@ -343,7 +343,7 @@ Partial Public Class FindDirectoriesPanel
 
         ' Val reads only the leading number and stops at the first invalid character, e.g. "1.2.3"
         ' gives 1.2.
-        If (Val(txtUDUfactor.Text) >= 0) Then
+        If (Val(txtUDUfactor.Text) > 0) Then
             Density = "1"
             ' SelectedIndex 0 to 3 stands for Second, Minute, Hour, Day, and is -1 when no time
             ' base is selected.
