@@ -114,10 +114,10 @@ Public Class FlowAlarmPanel
 
 
         If (LimitsChanged() = True) Then
-            HALimit = txtAlarmHFL.Text
-            LALimit = txtAlarmLFL.Text
+            HALimit = Val(txtAlarmHFL.Text).ToString(System.Globalization.CultureInfo.InvariantCulture)
+            LALimit = Val(txtAlarmLFL.Text).ToString(System.Globalization.CultureInfo.InvariantCulture)
             If (CheckLimits(HALimit, LALimit) = True) Then
-                ' Sends the text as typed, not the value Val parsed from it.
+                ' Sends the value Val parsed from the text, not the text as typed.
                 SendComandToTxQueue(("fa,c," & (HALimit & ("," & LALimit))))
             Else
                 Exit Sub
