@@ -301,6 +301,8 @@ Public Class GasMixer
                     ComPorts.SendComandToTxQueue(SendComandTextData)
 
                 Else
+                    AddNewMixtureActive = False
+                    btnCancelEdit.Text = "Cancel Edit"
                     MessageBox.Show("The number of componets in new Gas Mixture is less than two: [" + CStr(NumberComponents) + "] Please correct new Gas Mixture number of components!")
                 End If
             Else
@@ -322,9 +324,9 @@ Public Class GasMixer
             btnCancelEdit.Visible = False
         Else
             ' Delete comes back only when the last mixture is selected.
-            If (ListBox1.SelectedIndex = (TotalNumberOfMixtures - 1)) Then btnDeleteMix.Enabled = True
+            If (TotalNumberOfMixtures > 0) And (ListBox1.SelectedIndex = (TotalNumberOfMixtures - 1)) Then btnDeleteMix.Enabled = True
             GroupBox1.Enabled = True
-            btnEditMix.Enabled = True
+            btnEditMix.Enabled = (TotalNumberOfMixtures > 0)
             btnAddMixture.Enabled = True
             btnCancelEdit.Text = "Cancel Edit"
             btnCancelEdit.Visible = False
@@ -352,7 +354,7 @@ Public Class GasMixer
 
         For j = 0 To 4
             If Not (txtRatio(j).Text = "") Then
-                txtRatio(j).Text = Format(Val(txtRatio(j).Text), "##0.#0")
+                txtRatio(j).Text = Val(txtRatio(j).Text).ToString("##0.#0", System.Globalization.CultureInfo.InvariantCulture)
                 If Val(txtRatio(j).Text) > 0 Then
                     temp += Val(txtRatio(j).Text)
                 End If
@@ -360,7 +362,7 @@ Public Class GasMixer
         Next
 
         'Change Background color If not equal to 100%
-        lblTotalRatio.Text = Format(temp, "##0.#0")
+        lblTotalRatio.Text = temp.ToString("##0.#0", System.Globalization.CultureInfo.InvariantCulture)
 
         ' Compared after formatting to two decimals, so rounding in the Double sum cannot keep a
         ' true 100% from matching.
@@ -510,6 +512,9 @@ Public Class GasMixer
                 If Not (LastValidComp < LastValidRatio) Then
                     If (NumberValidRatio > LastValidRatio) Then
                         LastValid = NumberValidRatio
+                        For j = 0 To NumberValidRatio - 1
+                            If cboGasName(j).SelectedIndex < 0 Then LastValid = 0
+                        Next
                     End If
                 End If
             End If
@@ -539,7 +544,7 @@ Public Class GasMixer
         For j = 0 To 4
             If Not (txtRatio(j).Text = "") Then
                 ' Rewrites the text of each non-empty ratio box with two decimals.
-                txtRatio(j).Text = Format(Val(txtRatio(j).Text), "#00.#0")
+                txtRatio(j).Text = Val(txtRatio(j).Text).ToString("#00.#0", System.Globalization.CultureInfo.InvariantCulture)
 
                 If Val(txtRatio(j).Text) > 0 Then
                     TotalRatio += Val(txtRatio(j).Text)
@@ -550,7 +555,7 @@ Public Class GasMixer
 
         ' Summing two-decimal values as Double can land just off 100. Formatting first and reading
         ' the text back gives exactly 100.
-        passValue = Format(TotalRatio, "##0.#0")
+        passValue = TotalRatio.ToString("##0.#0", System.Globalization.CultureInfo.InvariantCulture)
 
         If Val(passValue) = 100 Then
             lblTotalRatio.BackColor = Color.White

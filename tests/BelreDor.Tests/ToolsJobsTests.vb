@@ -292,6 +292,10 @@ Public Class ToolsJobsTests
     Public Sub GasMixtureEditorListsAddsEditsAndDeletesTheMetersMixtures()
         Dim mark As Long = SimLogLength()
         Dim mixer = OpenMixer()
+        ' With no mixtures, Add then Cancel Add leaves Edit and Delete off.
+        host.OnUi(Sub() mixer.btnAddMixture.PerformClick())
+        host.OnUi(Sub() mixer.btnCancelEdit.PerformClick())
+        Assert.False(host.OnUi(Function() mixer.btnEditMix.Enabled OrElse mixer.btnDeleteMix.Enabled))
         AddMixture(mixer, 1, "25.00", 4, "75.00", "MIX1")
         AddMixture(mixer, 3, "40.00", 5, "60.00", "MIX2")
         Assert.Contains("<- !11,cm,201,3;5,40.00;60.00,MIX2", SimLog(mark))
