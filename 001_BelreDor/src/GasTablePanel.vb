@@ -252,9 +252,10 @@ Public Class GasTablePanel
 
         Timer1.Interval = 1000
 
-        ' The g command is queued only when the entered index differs from the device's current
-        ' one. The read-back timer starts either way. Empty or non-numeric text makes CInt throw.
-        If Not CInt(txtNewGasIndex.Text) = CInt(allGiDevices(MainForm.CurDevInd).ActiveGasTable) Then
+        ' The g command is queued when the device's current index is not yet known or differs
+        ' from the entered one. The read-back timer starts either way. Empty or non-numeric
+        ' entry text makes CInt throw.
+        If Len(allGiDevices(MainForm.CurDevInd).ActiveGasTable) = 0 OrElse Not CInt(txtNewGasIndex.Text) = CInt(allGiDevices(MainForm.CurDevInd).ActiveGasTable) Then
             SendComandToTxQueue("g," & txtNewGasIndex.Text)
         End If
         Timer1.Enabled = True
@@ -326,11 +327,11 @@ Public Class GasTablePanel
     Private Sub txtNewGasIndex_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtNewGasIndex.KeyPress
 
         Dim keyAscii As Integer = Asc(e.KeyChar)
-        ' Digits, backspace and period pass. Enter (13) checks and applies the index, and every
-        ' other key is swallowed.
+        ' Digits, backspace and period pass. Enter (13) checks and applies a numeric index, and
+        ' every other key is swallowed.
         If Not IsNumeric(Chr(keyAscii)) And keyAscii <> 8 And keyAscii <> 46 Then
 
-            If keyAscii = 13 Then
+            If keyAscii = 13 AndAlso IsNumeric(txtNewGasIndex.Text) Then
 
 
                 If CInt(allGiDevices(MainForm.CurDevInd).NumUserDefMixtures) = 0 Then
