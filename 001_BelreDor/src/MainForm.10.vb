@@ -125,10 +125,10 @@ Partial Public Class MainForm
         'and so on until the highest TabIndexes are assigned to highest InitTab
         If TmpControl.TabIndex >= 50 Then
             ' Integer "/" yields a Double that is rounded half-to-even on assignment, so TestIndex
-            ' is exact only when TabIndex sits on the stride of 4. This handler subtracts 54 after
-            ' testing against 50, unlike the sibling handlers, which subtract the same base they
-            ' test.
-            TestIndex = (TmpControl.TabIndex - 54) / 4
+            ' is exact only when TabIndex sits on the stride of 4. Like the sibling handlers, this
+            ' handler subtracts the same base it tests.
+            TestIndex = (TmpControl.TabIndex - 50) / 4
+            If cboEngUnit(TestIndex).SelectedIndex < 0 Then Exit Sub
             Devindex = AllPIDevIndexes(TestIndex)
             AllPI_EU_Index = Devindex
             AllPI_EU_RawIndex = TestIndex
