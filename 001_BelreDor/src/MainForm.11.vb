@@ -105,8 +105,10 @@ Partial Public Class MainForm
             ' the first nine characters matches them even when a code or detail follows.
             FormatedMsg = Strings.Left(TempBuffer, 9)
             Select Case FormatedMsg
-                Case "CRC ERROR"
+                Case "No Respon"
                     MessageBox.Show("There was No Response from the controller!" & Chr(13) & " Check Settings and try again. Click OK to Exit!")
+                Case "CRC ERROR"
+                    MessageBox.Show("A CRC Error occurred in the last packet!")
                 Case "Ex.Error:"
                     TotalFF = "An exception error occurred!"
                     ' The exception code is taken from the last two characters, so "Ex.Error: 02"
@@ -592,9 +594,9 @@ Partial Public Class MainForm
         response = MsgBox(str, Style, title)
 
         If response = MsgBoxResult.Ok Then    ' User chose OK.
-            ' TimeSincePowerUp is in hours, so 0.25 is 15 minutes; Val gives 0 for text that does
+            ' TimeSincePowerUp is in hours, so 0.5 is 30 minutes; Val gives 0 for text that does
             ' not start with a number, so an unread value aborts the calibration.
-            If Val(ADCReferenceCal.TimeSincePowerUp) < 0.25 Then
+            If Val(ADCReferenceCal.TimeSincePowerUp) < 0.5 Then
                 MessageBox.Show("Instrument is powered up only for " & ADCReferenceCal.TimeSincePowerUp & " hours!" & Chr(13) & Chr(10) & _
                                 "Make sure instrument is powered up for at least 30 minutes! Calibration is Aborted. Click [OK] to continue.")
                 Return
