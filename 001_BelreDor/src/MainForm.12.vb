@@ -47,7 +47,7 @@ Partial Public Class MainForm
         If res = vbOK Then
             ' Either abort here returns before the write below, so nothing is written to the
             ' instrument.
-            If Val(ADCReferenceCal.TimeSincePowerUp) < 0.25 Then
+            If Val(ADCReferenceCal.TimeSincePowerUp) < 0.5 Then
                 MessageBox.Show("Instrument is powered up only for " & ADCReferenceCal.TimeSincePowerUp & " hours!" & Chr(13) & Chr(10) & "Make sure instrument is powered up for at least 30 minutes! Span Calibration is Aborted. Click [OK] to continue.")
                 Return
             End If
