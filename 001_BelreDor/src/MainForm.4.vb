@@ -27,7 +27,7 @@ Partial Public Class MainForm
         If RunAllPIupdateActive Then
             If AllDevSynchronized Then
                 Try
-                    StatusMsg = "No Responce from Slave Device: " & (CurDevInd).ToString & "  Address: " & strCurrentAddress
+                    StatusMsg = "No Responce from Slave Device: " & (CurDevInd + 1).ToString & "  Address: " & strCurrentAddress
                     ComPorts.allPiDevices(CurDevInd).AllPIErrorCounter += 1
                     DisplayStatus(StatusMsg, Drawing.Color.Red)
                     ' The counter is raised before this test, so a device stays in the rotation
@@ -100,6 +100,7 @@ Partial Public Class MainForm
             If SyncAllActive Then
                 RespErrMsg = "No Responce from Slave Device: " & (CurDevInd + 1).ToString & "  Address: " & strCurrentAddress & _
                              vbCrLf & "Do you want to continue All Devices Synchronization?"
+                Dim SilentDevInd As Integer = CurDevInd
                 ' Once the progress bar is at its last step, the sync-all run counts as finished,
                 ' and the device selected before it is restored.
                 If ProgressBar1.Value > ProgressBar1.Maximum - 1 Then
@@ -119,7 +120,7 @@ Partial Public Class MainForm
                     Else
                         ' No: the silent device is taken off the bus, and the menus and the
                         ' selected device are restored.
-                        ComPorts.allPiDevices(CurDevInd).ActuallyOnBus = False
+                        ComPorts.allPiDevices(SilentDevInd).ActuallyOnBus = False
                         SyncAllActive = False
                         CurDevInd = CurDevIndexTmp
                         strCurrentAddress = ComPorts.allGiDevices(CurDevInd).RS845Address

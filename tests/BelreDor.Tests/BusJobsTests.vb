@@ -176,6 +176,30 @@ Public Class BusJobsTests
             Assert.InRange(t2s, 0, Integer.MaxValue)
             Assert.True(first12 > t2s, "meter 12 was addressed before meter 11's T2S reply")
             Assert.Equal("<- !12,mr,1", log(first12))
+
+            ' Meter 12 stays silent through its last command and the user answers No: meter 12, not meter 11, leaves the bus.
+            Dim portSettings = Sub(limit As Integer, rxTimeOut As String)
+                                   host.Post(Sub() form.mnuProperties_PortSettings1.PerformClick())
+                                   Dim dialog = host.WaitForForm(Of BelreDor.PortSettingsDialog)()
+                                   host.OnUi(Sub()
+                                                 dialog.numErrEventLimit.Value = limit
+                                                 dialog.txtRxTimeOut.Text = rxTimeOut
+                                                 dialog.btnOK.PerformClick()
+                                             End Sub)
+                                   ProgramHost.WaitFor(Function() Not host.OnUi(Function() dialog.Visible OrElse dialog.Modal))
+                               End Sub
+            portSettings(6, "300")
+            SimControl("12 absent 1")
+            Try
+                host.OnUi(Sub() form.SynchroniseAllToolStripMenuItem.PerformClick())
+                Assert.Contains("Address: 12", AnswerMessageBox(host, "No", 20000))
+                WaitIdle()
+                Assert.True(host.OnUi(Function() BelreDor.ComPorts.allPiDevices(0).ActuallyOnBus), "meter 11 was taken off the bus")
+                Assert.False(host.OnUi(Function() BelreDor.ComPorts.allPiDevices(1).ActuallyOnBus))
+            Finally
+                SimControl("12 absent 0")
+                portSettings(3, "2000")
+            End Try
         Finally
             RestoreDefaultBus()
         End Try
