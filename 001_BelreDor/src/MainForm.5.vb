@@ -34,10 +34,12 @@ Partial Public Class MainForm
             ToolsToolStripMenuItem1.Enabled = False
             PropertiesToolStripMenuItem.Enabled = False
             mnuCommands_OpenOrClosePort1.Enabled = False
+            mnu_Commands_OpenTerminal.Enabled = False
             ToolStripComboBox1.Enabled = False
             ToolStripButton1.Enabled = False
             ToolStripButton11.Enabled = False
             OpenToolStripButton.Enabled = False
+            ToolStripButton2.Enabled = False
             ToolStripButton3.Enabled = False
             ToolStripButton5.Enabled = False
             ToolStripButton6.Enabled = False

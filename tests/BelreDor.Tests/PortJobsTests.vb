@@ -285,6 +285,8 @@ Public Class PortJobsTests
         Try
             Assert.True(host.OnUi(Function() form.RunPIupdateActive))
             Assert.False(host.OnUi(Function() form.PropertiesToolStripMenuItem.Enabled))
+            ' The terminal and toolbar button 2 would use the line beside the polling.
+            Assert.False(host.OnUi(Function() form.mnu_Commands_OpenTerminal.Enabled Or form.ToolStripButton2.Enabled))
             ' After the sync, "ap" and "s" are polled again and again.
             Dim mark As Long = SimLogLength()
             ProgramHost.WaitFor(Function() CountFrames("!11,s", mark) >= 3, 15000)
@@ -298,7 +300,7 @@ Public Class PortJobsTests
             SimControl("11 press 14.7")
         End Try
         Assert.False(host.OnUi(Function() form.RunPIupdateActive))
-        Assert.True(host.OnUi(Function() form.PropertiesToolStripMenuItem.Enabled))
+        Assert.True(host.OnUi(Function() form.PropertiesToolStripMenuItem.Enabled And form.mnu_Commands_OpenTerminal.Enabled))
         ' Stopped: at most the last tick's commands still go out, then the line stays quiet.
         Thread.Sleep(1500)
         WaitIdle()
