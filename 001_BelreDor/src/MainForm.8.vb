@@ -25,7 +25,12 @@ Partial Public Class MainForm
         Label11.Location = New Point(845, 13)
         ' Removes the controls of any previous build so a second call does not stack rows.
         ' ColumnStyles and RowStyles are cleared below for the same reason.
+        Dim oldControls(TableLayoutPanel1.Controls.Count - 1) As Control
+        TableLayoutPanel1.Controls.CopyTo(oldControls, 0)
         TableLayoutPanel1.Controls.Clear()
+        For Each oldCtl As Control In oldControls
+            oldCtl.Dispose()
+        Next
         ' Thirteen columns, matching the thirteen ColumnStyles added below and the column indices
         ' 0 to 12 used when adding controls. The absolute widths sum to 850 pixels, before
         ' borders.
