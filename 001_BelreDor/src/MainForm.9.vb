@@ -23,6 +23,9 @@ Partial Public Class MainForm
         ' Layout is suspended while the grid is cleared and refilled and is resumed once at the
         ' end, so the panel is laid out only once.
         TableLayoutPanel1.SuspendLayout()
+        For i = TableLayoutPanel1.Controls.Count - 1 To 0 Step -1
+            TableLayoutPanel1.Controls(i).Dispose()
+        Next
         TableLayoutPanel1.Controls.Clear()
         TableLayoutPanel1.ColumnCount = 13
 
