@@ -152,7 +152,6 @@ Module ModBus
             If crc_lo <> crc_calc_low Or crc_hi <> crc_calc_high Then
                 read_data_reg(1) = CRC_ERROR
                 storage_register = Asc(Mid(data_string, 3, 1))
-                read_data_reg(1) = CShort(storage_register)
                 value_read_string = value_read_string & Trim(Str(storage_register)) & " "
                 ' Bytes 4 and 5 are read as one word, high byte first, for display only. In a
                 ' 5-byte frame these are the two CRC bytes.
@@ -227,16 +226,17 @@ Module ModBus
                                 If j > 32767 Then
                                     ' This is the 16-bit two's complement: 0xFC18 = 64536 becomes
                                     ' 64536 - 65536 = -1000.
-                                    read_data_reg(q) = j - 65536
+                                    crc_string = Trim(Str(j))
+                                    If q <= UBound(read_data_reg) Then read_data_reg(q) = j - 65536
                                     If sent_or_received = 0 Then
                                         ' logic below to prevent the unintended rounding
                                         If l < end_location - 1 Then
-                                            crc_string = Trim(Str(read_data_reg(q)))
+                                            crc_string = Trim(Str(j - 65536))
                                         End If
                                     End If
                                 Else
                                     crc_string = Trim(Str(datavalue_high + datavalue_low))
-                                    read_data_reg(q) = CShort(Val(crc_string))
+                                    If q <= UBound(read_data_reg) Then read_data_reg(q) = CShort(Val(crc_string))
 
                                 End If
                                 If l < end_location - 2 Then
@@ -260,6 +260,7 @@ Module ModBus
                                 datavalue_low = Asc(Mid(data_string, l + 1, 1))
                                 ' checking for readings greater than 32767 (nov values)
                                 j = datavalue_high + datavalue_low
+                                crc_string = Trim(Str(j))
 
                                 If l = 5 Then       ' data value is located in the second set or two data bytes (5 & 6)
                                     If j > 32767 Then
@@ -592,9 +593,9 @@ Module ModBus
             Exit Function
         Else
             ' set the default storage value (for missing multiple read values)                    
-            For l = 0 To 33
-                ' Only slots 0 to 33 are reset here, so slots 34 to 65 keep whatever an earlier
-                ' parse left.
+            For l = 0 To 65
+                ' All 66 slots are reset so that a shorter message does not leave values from an
+                ' earlier parse.
                 read_data_reg(l) = DEFAULT_REGISTER_VALUE
             Next
             ' interpret the data and update the read_data array.
