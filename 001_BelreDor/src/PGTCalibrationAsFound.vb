@@ -72,7 +72,7 @@ Public Class PGTCalibrationAsFound
                         arrRdBtnWarMsg(0) = "Reference Flow Rate for "
                         arrRdBtnWarMsg(1) = txtPFS(J).Text
                         arrRdBtnWarMsg(2) = " %F.S. is not entered!"
-                        arrRdBtnWarMsg(3) = txtPFS(ActiveTBIndex).Text
+                        arrRdBtnWarMsg(3) = ""
                         arrRdBtnWarMsg(4) = vbCrLf & "Please Eneter Flow Rate reading from Reference Standard!"
                         MessageBox.Show(String.Concat(arrRdBtnWarMsg))
                         txtRefFlowEU(J).BackColor = Color.MistyRose
@@ -404,9 +404,9 @@ Public Class PGTCalibrationAsFound
         FileName = TmpStr
         fSaveInfo.FileName = FileName & DateStr & "_PGTCalAsFound"
         If fSaveInfo.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+            Dim myStream As Stream = Nothing
             Try
                 Dim myStreamWriter As StreamWriter
-                Dim myStream As Stream
                 myStream = fSaveInfo.OpenFile()
 
                 If (myStream IsNot Nothing) Then
@@ -444,6 +444,12 @@ Public Class PGTCalibrationAsFound
                 End If
 
             Catch Ex As Exception
+                If myStream IsNot Nothing Then
+                    Try
+                        myStream.Close()
+                    Catch
+                    End Try
+                End If
                 MessageBox.Show(Ex.Message)
             End Try
         Else
