@@ -55,12 +55,12 @@ Partial Public Class PWM_DSP_Panel
     Dim strValue, strValue2 As String
 
     ' Runs whether or not the advanced group is unlocked. The A pair is sent only as a pair and
-    ' only if CheckLimits passes. The text goes out exactly as typed, not as the value Val
-    ' parsed.
+    ' only if CheckLimits passes. The values go out as Val parsed them, not as the raw text
+    ' typed.
     If NLES_ValuesA_Changed() Then
       If CheckLimits(Val(txtA0.Text), Val(txtA1.Text)) Then
-        strValue = txtA0.Text
-        strValue2 = txtA1.Text
+        strValue = Val(txtA0.Text).ToString(System.Globalization.CultureInfo.InvariantCulture)
+        strValue2 = Val(txtA1.Text).ToString(System.Globalization.CultureInfo.InvariantCulture)
         CountCharToSend += 1
         SendComandToTxQueue("sc,a," & strValue & "," & strValue2)
       End If
@@ -76,7 +76,7 @@ Partial Public Class PWM_DSP_Panel
     End If
 
     If CDbl(numFlowDamp.Value) <> Val(allGiDevices(MainForm.CurDevInd).AP_Damping) Then
-      strValue = numFlowDamp.Value
+      strValue = numFlowDamp.Value.ToString(System.Globalization.CultureInfo.InvariantCulture)
       SendComandToTxQueue("sc,f," & strValue)
       CountCharToSend += 1
     End If
