@@ -148,8 +148,8 @@ Public Class SetGasFlowSpan
             MessageBox.Show("The Entered Value of Calibrator Standard reading is out of the range [80 to 105] %FS: [" & txtCalStandardReading.Text & "] " & vbCrLf & "Please correct settings and try again!")
         Else
             ' The span scales by instrument over standard. For example, 10 SLPM read, 9.5 SLPM
-            ' standard and a held span of 30000 give 31578.9 counts.
-            Dim NewFsCnt As Double = (FlowEU_SLPM * Val(GasSpanHold)) / CalStdEU_SLPM
+            ' standard and a held span of 30000 give 31579 counts after rounding.
+            Dim NewFsCnt As Double = Math.Round((FlowEU_SLPM * Val(GasSpanHold)) / CalStdEU_SLPM)
             If CDec(NewFsCnt) < 65000 Then
                 NumericUpDown1.Value = CDec(NewFsCnt)
                 SendComandToTxQueue("mw,59," & CStr(NumericUpDown1.Value))
