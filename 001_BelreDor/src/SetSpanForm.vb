@@ -114,7 +114,7 @@ Public Class SetSpanForm
 
                     Timer1.Stop()
                     Timer1.Enabled = False
-                    SendComandToTxQueue("z,a," + txtAmbientPressure.Text)
+                    SendComandToTxQueue("z,a," + localAP.ToString(System.Globalization.CultureInfo.InvariantCulture))
                     FirstReadingDone = False
                     txtAmbientPressure.Text = ""
 
