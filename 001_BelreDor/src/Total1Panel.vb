@@ -73,7 +73,7 @@ Partial Public Class Total1Panel
         If LimitsChanged() Then
             ' The high limit is rounded to at most two decimals before sending, e.g. "12.345"
             ' becomes "12.35" and "5" becomes "5.0". The low limit goes out as typed.
-            Dim HiLimit = Format(Val(txtAlarmHFL.Text), "#0.0#")
+            Dim HiLimit = Val(txtAlarmHFL.Text).ToString("#0.0#", System.Globalization.CultureInfo.InvariantCulture)
             Dim LoLimit = txtAlarmLFL.Text
             ' A start-flow value over 100 %FS aborts the whole click, so the mode, delay and
             ' auto-reset changes below are not sent either.

@@ -164,7 +164,22 @@ Public Class PanelTests
             Assert.Contains("-> !11,T1P:12", SimLogSince(mark))
             host.OnUi(Sub() panel.txtPODelay.Text = "0")
             Click(host, panel.ExececuteMethodButton)
+            ' A German user enters start flow 12.5: the meter must get 12.5, not "12,5" split in two.
+            mark = SimLogMark()
+            host.OnUi(Sub() panel.txtAlarmHFL.Text = "12.5")
+            host.OnUi(Sub()
+                          Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+                          panel.ExececuteMethodButton.PerformClick()
+                      End Sub)
+            WaitIdle(host)
+            Assert.Contains("<- !11,t,1,c,12.5,", SimLogSince(mark))
         Finally
+            Click(host, panel.ResetValuesButton)
+            host.OnUi(Sub()
+                          panel.txtAlarmHFL.Text = "5.0"
+                          panel.txtAlarmLFL.Text = "1000"
+                      End Sub)
+            Click(host, panel.ExececuteMethodButton)
             CloseSettings(host, dialog)
         End Try
     End Sub
