@@ -165,7 +165,7 @@ Public Class UGTReconfiguration
         lblStatus.Text = ""
         txtRescaledBy.Text = ""
         MGT_SAVE_INPROCESS = False
-        FluidIndexHold = 0
+        FluidIndexHold = -1
         Me.Text = "User Gas Table Reconfiguration U:" + Format(CInt(Val(allGiDevices(MainForm.CurDevInd).UserGasTableNumber)), "##") + "   " + allGiDevices(MainForm.CurDevInd).FlowingFluid
 
         If cmbFluid.Items.Count = 0 Then
@@ -673,6 +673,7 @@ Public Class UGTReconfiguration
 
     Private Sub btnUpload_Click(sender As System.Object, e As System.EventArgs) Handles btnUpload.Click
         'Save rescaled user gas table in to device
+        btnCancel.Enabled = False
         Chart1.Visible = False
         lblStatus.Text = "Uploading new User Gas Table in to the instrument. Standby..."
         ProgressBar1.Visible = True
