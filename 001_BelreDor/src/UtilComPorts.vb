@@ -498,6 +498,8 @@ Public Class UtilComPorts
                         Me.SelectedPort.ReadTimeout = 5000
                         Me.SelectedPort.WriteTimeout = 5000
 
+                        RemoveHandler SelectedPort.DataReceived, SerialDataReceivedEventHandler1
+                        RemoveHandler SelectedPort.ErrorReceived, SerialErrorReceivedEventHandler1
                         AddHandler SelectedPort.DataReceived, SerialDataReceivedEventHandler1
                         AddHandler SelectedPort.ErrorReceived, SerialErrorReceivedEventHandler1
 
@@ -763,6 +765,7 @@ Public Class UtilComPorts
 
         If (MainForm.UtilRS232 = False) Then
 
+            If (Len(ReplyString) = 0) Then Exit Function
             cut_off = ReplyString.Chars(0)
             If (cut_off = "!") Then
                 commaLocation = InStr(ReplyString, prefix)
