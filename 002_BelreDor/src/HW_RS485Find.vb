@@ -57,6 +57,8 @@ Public Class HW_RS485Find
         MainForm.strCurrentAddress = AddressHold
         Timer1.Stop()
         Timer1.Enabled = False
+        Timer2.Stop()
+        Timer2.Enabled = False
         ' Must run before hiding, or the main form keeps the short 400 ms reply timeout.
         MainForm.tmrRxTimeOut.Interval = intRxTimeOutHold
         lblNotify.Visible = False

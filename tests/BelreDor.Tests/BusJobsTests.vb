@@ -356,6 +356,19 @@ Public Class BusJobsTests
                 Assert.Contains("<- !00,mw,43,21", SimLogLines(mark))
                 Assert.Contains("-> !21,CM:1", SimLogLines(mark))
                 ChangeAddress(dialog, "11")
+
+                ' The user clicks Change Address and Cancel at once: the program stays on address 11.
+                host.OnUi(Sub()
+                              dialog.txtNewAddress.Text = "21"
+                              dialog.btnChangeAddress.PerformClick()
+                              dialog.btnCancel.PerformClick()
+                          End Sub)
+                Thread.Sleep(1500)
+                Dim afterCancel As String = host.OnUi(Function() form.strCurrentAddress)
+                ProgramHost.WaitFor(Function() host.OnUi(Function() Not dialog.Modal))
+                dialog = OpenAddressDialog()
+                ChangeAddress(dialog, "11")
+                Assert.Equal("11", afterCancel)
             Finally
                 CloseAddressDialog(dialog)
             End Try
