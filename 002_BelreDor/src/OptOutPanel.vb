@@ -103,7 +103,7 @@ Public Class OptOutPanel
                 ' reads as 0. Enter with a value outside 0 to 2.0 sends nothing.
                 dTemp = Val(txtAI_DeadBand.Text)
                 If dTemp >= 0 And dTemp <= 2.0 Then
-                    strSend = CStr(dTemp)
+                    strSend = dTemp.ToString(System.Globalization.CultureInfo.InvariantCulture)
                     ComPorts.SendComandToTxQueue("ai,b," & strSend)
                     Return
                 End If
