@@ -146,7 +146,7 @@ Public Class LTCalibration
             Cmds.Add("mw," & CStr(59 - 2 * k) & "," & FValue(k))
         Next
         For k As Integer = 0 To 10
-            PFS(k) = Format(Val(txtPFS(k).Text) / 100, "#0.0####")
+            PFS(k) = (Val(txtPFS(k).Text) / 100).ToString("#0.0####", System.Globalization.CultureInfo.InvariantCulture)
             Cmds.Add("mw," & CStr(60 - 2 * k) & "," & PFS(k))
         Next
         Cmds.Add("write,9,0")

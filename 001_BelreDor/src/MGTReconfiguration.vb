@@ -602,7 +602,7 @@ Public Class MGTReconfiguration
         ElseIf intEE_Upload = 2 Then
             ' FluidSTDdensityArray is indexed like the combo items. "#0.#####0" writes 1 to 6
             ' decimals, so 1.0 goes out as 1.0.
-            SendComandToTxQueue("mw,75," & Format(FluidSTDdensityArray(cmbFluid.SelectedIndex), "#0.#####0"))
+            SendComandToTxQueue("mw,75," & FluidSTDdensityArray(cmbFluid.SelectedIndex).ToString("#0.#####0", System.Globalization.CultureInfo.InvariantCulture))
             ProgressBar1.PerformStep()
             intEE_Upload = 3
             Timer2.Start()

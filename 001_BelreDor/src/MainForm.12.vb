@@ -181,7 +181,7 @@ Partial Public Class MainForm
                 ' Accepts 0 to 100 inclusive. For example, "45.5" sends "vp,45.5". Out-of-range
                 ' values send nothing.
                 If (txtval >= 0 And txtval <= 100) Then
-                    txt = CType(txtval, String)
+                    txt = txtval.ToString(System.Globalization.CultureInfo.InvariantCulture)
                     ComPorts.SendComandToTxQueue("vp," & txt)
                 Else
                 End If

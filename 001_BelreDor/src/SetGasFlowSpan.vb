@@ -193,7 +193,7 @@ Public Class SetGasFlowSpan
 
             Dim flowVal As Double = 1
             For i As Integer = 0 To 10
-                GasTablePfs(i) = Format(flowVal, "#0.0##")
+                GasTablePfs(i) = flowVal.ToString("#0.0##", System.Globalization.CultureInfo.InvariantCulture)
                 flowVal = flowVal - 0.1
             Next
             ' Repeated subtraction of 0.1 drifts slightly, so the zero point is set explicitly.

@@ -72,7 +72,7 @@ Partial Public Class Total2Panel
     Private Sub ExececuteMethodButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExececuteMethodButton.Click
         Dim NewMode As String
         If LimitsChanged() Then
-            Dim HiLimit = Format(Val(txtAlarmHFL.Text), "#0.0#")
+            Dim HiLimit = Val(txtAlarmHFL.Text).ToString("#0.0#", System.Globalization.CultureInfo.InvariantCulture)
             Dim LoLimit = txtAlarmLFL.Text
             If CheckLimits(HiLimit) Then
                 ComPorts.SendComandToTxQueue("t,2,c," & HiLimit & "," & LoLimit)

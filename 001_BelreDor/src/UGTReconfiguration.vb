@@ -717,7 +717,7 @@ Public Class UGTReconfiguration
             ' Density, and the K-factor in state 6, are taken by combo index. For User Defined
             ' this is index 26, which btnApply overwrote with the entered values. The format keeps
             ' up to 7 decimals.
-            SendComandToTxQueue("mw,304," & Format(KF_STDdensity(cmbFluid.SelectedIndex), "#0.#####0"))
+            SendComandToTxQueue("mw,304," & KF_STDdensity(cmbFluid.SelectedIndex).ToString("#0.#####0", System.Globalization.CultureInfo.InvariantCulture))
             ProgressBar1.PerformStep()
             intEE_Upload = 3
             Timer2.Start()
@@ -753,7 +753,7 @@ Public Class UGTReconfiguration
             Timer2.Start()
 
         ElseIf intEE_Upload = 6 Then  ' Upload UG KFactor
-            SendComandToTxQueue("mw,310," & CStr(KF(cmbFluid.SelectedIndex)))
+            SendComandToTxQueue("mw,310," & KF(cmbFluid.SelectedIndex).ToString(System.Globalization.CultureInfo.InvariantCulture))
             ProgressBar1.PerformStep()
             intEE_Upload = 7
             Timer2.Start()
