@@ -360,7 +360,7 @@ Partial Public Class FindDirectoriesPanel
             allGiDevices(MainForm.CurDevInd).UDUnitTimeBase = Time
             allGiDevices(MainForm.CurDevInd).UDUnitUseDensity = useDens
             ' Example: factor "2.5", Minute, density unchecked sends "u,USER,2.5,1,0".
-            SendComandToTxQueue("u,USER," & txtUDUfactor.Text & "," & Time & "," & useDens)
+            SendComandToTxQueue("u,USER," & Val(txtUDUfactor.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & Time & "," & useDens)
             ' When SetUpCompleted is true, selecting "USER" also raises the mass units handler,
             ' which compares it with the stored MassFlowUnits.
             cmbMassUnits.SelectedItem = "USER"

@@ -53,8 +53,8 @@ Public Class GD_Panel
         'Check if Pressure alarm limits changed
         If LimitsChanged() Then
             'Check Limits values
-            HiLimit = txtAlarmHPL.Text
-            LowLimit = txtAlarmLPL.Text
+            HiLimit = Val(txtAlarmHPL.Text).ToString(System.Globalization.CultureInfo.InvariantCulture)
+            LowLimit = Val(txtAlarmLPL.Text).ToString(System.Globalization.CultureInfo.InvariantCulture)
             ' A failed check returns here, so the mode, delays and latch are not sent either, even
             ' if they changed. Valid limits go out as a single command, high limit first.
             If CheckLimits(HiLimit, LowLimit) = True Then

@@ -163,7 +163,7 @@ Partial Public Class LCD_Panel
 
         If Val(txtDeadBand.Text) <> Val(ComPorts.allGiDevices(MainForm.CurDevInd).OLED_MF_DeadBand) Then
             If Val(txtDeadBand.Text) >= 0 And Val(txtDeadBand.Text) <= 100 Then
-                ComPorts.SendComandToTxQueue("l,e," & txtDeadBand.Text)
+                ComPorts.SendComandToTxQueue("l,e," & Val(txtDeadBand.Text).ToString(System.Globalization.CultureInfo.InvariantCulture))
                 CountCharToSend += 1
             Else
                 MessageBox.Show("Flow Dead Band must be within the range of [0-100] %FS!" & vbCrLf & "Please correct settings and try again!")

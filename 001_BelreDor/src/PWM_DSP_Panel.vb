@@ -68,8 +68,8 @@ Partial Public Class PWM_DSP_Panel
 
     If NLES_ValuesD_Changed() Then
       If CheckLimits(Val(txtD0.Text), Val(txtD1.Text)) Then
-        strValue = txtD0.Text
-        strValue2 = txtD1.Text
+        strValue = Val(txtD0.Text).ToString(System.Globalization.CultureInfo.InvariantCulture)
+        strValue2 = Val(txtD1.Text).ToString(System.Globalization.CultureInfo.InvariantCulture)
         CountCharToSend += 1
         SendComandToTxQueue("sc,d," & strValue & "," & strValue2)
       End If
@@ -82,13 +82,13 @@ Partial Public Class PWM_DSP_Panel
     End If
 
     If CDbl(NumericUpDown1.Value) <> Val(allGiDevices(MainForm.CurDevInd).PWM_FlowDamping) Then
-      strValue = NumericUpDown1.Value
+      strValue = NumericUpDown1.Value.ToString(System.Globalization.CultureInfo.InvariantCulture)
       SendComandToTxQueue("sc,r," & strValue)
       CountCharToSend += 1
     End If
 
     If CDbl(NumericUpDown2.Value) <> Val(allGiDevices(MainForm.CurDevInd).TempDamping) Then
-      strValue = NumericUpDown2.Value
+      strValue = NumericUpDown2.Value.ToString(System.Globalization.CultureInfo.InvariantCulture)
       SendComandToTxQueue("sc,t," & strValue)
       CountCharToSend += 1
     End If

@@ -83,7 +83,7 @@ Partial Public Class PulseOutput
 
         If Val(txtStartFlow.Text) <> Val(ComPorts.allGiDevices(MainForm.CurDevInd).POStartFlow) Then
             If Val(txtStartFlow.Text) >= 0 And Val(txtStartFlow.Text) <= 100 Then
-                ComPorts.SendComandToTxQueue("p,f," & txtStartFlow.Text)
+                ComPorts.SendComandToTxQueue("p,f," & Val(txtStartFlow.Text).ToString(System.Globalization.CultureInfo.InvariantCulture))
                 CountCharToSend += 1
             Else
                 MessageBox.Show("Pulse Output Start @ Flow Value is out of range [0-100 %FS]: " & txtStartFlow.Text & vbCrLf & "Please correct settings and try again!")
@@ -92,7 +92,7 @@ Partial Public Class PulseOutput
 
         If Val(txtAlarmHFL.Text) <> Val(ComPorts.allGiDevices(MainForm.CurDevInd).POUnitPerPulse) Then
             If Val(txtAlarmHFL.Text) > 0 Then
-                ComPorts.SendComandToTxQueue("p,u," & txtAlarmHFL.Text)
+                ComPorts.SendComandToTxQueue("p,u," & Val(txtAlarmHFL.Text).ToString(System.Globalization.CultureInfo.InvariantCulture))
                 CountCharToSend += 1
             Else
                 MessageBox.Show("Pulse Output Unit per Pulse Value must be more than 0: " & txtAlarmHFL.Text & vbCrLf & "Please correct settings and try again!")
@@ -101,7 +101,7 @@ Partial Public Class PulseOutput
 
         If Val(txtAlarmLFL.Text) <> Val(ComPorts.allGiDevices(MainForm.CurDevInd).POActiveTime) Then
             If Val(txtAlarmLFL.Text) >= 1 And Val(txtAlarmLFL.Text) <= 10000 Then
-                ComPorts.SendComandToTxQueue("p,t," & txtAlarmLFL.Text)
+                ComPorts.SendComandToTxQueue("p,t," & Val(txtAlarmLFL.Text).ToString(System.Globalization.CultureInfo.InvariantCulture))
                 CountCharToSend += 1
             Else
                 MessageBox.Show("Pulse Output Active Time Value is out of range [1-10000 mSec]: " & txtAlarmLFL.Text & vbCrLf & "Please correct settings and try again!")

@@ -122,8 +122,8 @@ Public Class TempAlarmPanel
         ' Limits are checked only when they differ from the stored device values. An invalid pair
         ' aborts the whole click, so the mode, delay and latch changes are not sent either.
         If LimitsChanged() Then
-            Dim highLimit = Me.txtAlarmHTL.Text
-            Dim lowLimit = Me.txtAlarmLTL.Text
+            Dim highLimit = Val(Me.txtAlarmHTL.Text).ToString(System.Globalization.CultureInfo.InvariantCulture)
+            Dim lowLimit = Val(Me.txtAlarmLTL.Text).ToString(System.Globalization.CultureInfo.InvariantCulture)
             If CheckLimits(highLimit, lowLimit) Then
                 SendComandToTxQueue("ta,c," & highLimit & "," & lowLimit)
             Else
