@@ -173,7 +173,12 @@ Partial Public Class ComPorts
                                 If PresAlarmPanelIsVisible = False Then
                                     ' This field goes to PresAlarmPanel's NumLCD_BL. The "b" field
                                     ' goes to LCD_Panel's control of the same name.
-                                    PresAlarmPanel.GetInstance().NumLCD_BL.Value = CInt(Val(Tmp))
+                                    Try
+                                        PresAlarmPanel.GetInstance().NumLCD_BL.Value = CInt(Val(Tmp))
+                                    Catch ex As Exception
+                                        MessageBox.Show("The reported value is outside of the permissible range " & ex.Message & vbNewLine & _
+                                                        "Please correct settings and try again!")
+                                    End Try
                                 End If
                             End If
                             k = k + 1

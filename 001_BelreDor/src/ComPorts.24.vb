@@ -254,8 +254,8 @@ Partial Public Class ComPorts
 						argument = Mid(Reply, delimPos + 1)
 						If Len(argument) > 0 Then
 							' Parity must be 0, 1 or 2. "And" evaluates both sides, so CInt runs
-							' twice, and a non-numeric argument throws.
-							If CInt(argument) >= 0 And CInt(argument) < 3 Then
+							' twice; a non-numeric argument is refused before it.
+							If IsNumeric(argument) AndAlso (CInt(argument) >= 0 And CInt(argument) < 3) Then
 								allGiDevices(My.Forms.MainForm.CurDevInd).ModBusParity = CStr(CInt(argument))
 								If myCommandInfo.NumOfArg = 1 Then
 									If Not panelClosed Then
@@ -297,7 +297,7 @@ Partial Public Class ComPorts
 						If Len(argument) > 0 Then
 							' Stop bits must be 1 or 2. Note that 1 selects RadioButton5 and 2
 							' selects RadioButton4.
-							If CInt(argument) >= 1 And CInt(argument) < 3 Then
+							If IsNumeric(argument) AndAlso (CInt(argument) >= 1 And CInt(argument) < 3) Then
 								allGiDevices(My.Forms.MainForm.CurDevInd).ModBusStopBits = CStr(CInt(argument))
 								If myCommandInfo.NumOfArg = 1 Then
 									If Not panelClosed Then
@@ -336,7 +336,7 @@ Partial Public Class ComPorts
 						argument = Mid(Reply, delimPos + 1)
 						If Len(argument) > 0 Then
 							' The accepted range 1..247 is the Modbus slave address range.
-							If CInt(argument) >= 1 And CInt(argument) < 248 Then
+							If IsNumeric(argument) AndAlso (CInt(argument) >= 1 And CInt(argument) < 248) Then
 								allGiDevices(My.Forms.MainForm.CurDevInd).ModBusSlaveAddress = CStr(CInt(argument))
 								If myCommandInfo.NumOfArg = 1 Then
 									' Setting NumericUpDown.Value outside its Minimum..Maximum
