@@ -308,10 +308,10 @@ Partial Public Class ComPorts
                         ' The reply must match exactly, so trailing spaces or line endings send it
                         ' to the error branch.
                         If Reply = "FA:D" Then
-                            FlowAlarmPanel.GetInstance.lblAlarmStatus.Text = "D"
+                            If Not ShortReply Then FlowAlarmPanel.GetInstance.lblAlarmStatus.Text = "D"
                             AlarmMode = "D"
                         ElseIf Reply = "FA:E" Then
-                            FlowAlarmPanel.GetInstance.lblAlarmStatus.Text = "E"
+                            If Not ShortReply Then FlowAlarmPanel.GetInstance.lblAlarmStatus.Text = "E"
                             AlarmMode = "E"
                         Else
                             AlarmMode = "D"

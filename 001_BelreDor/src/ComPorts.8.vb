@@ -310,11 +310,11 @@ Partial Public Class ComPorts
                         ' The whole reply must match exactly. "TA:E:Fault", or a reply still
                         ' carrying a line terminator, falls to the error branch below.
                         If Reply = "TA:D" Then         ' TAD Response
-                            TempAlarmPanel.GetInstance().lblTempAlarmStatus.Text = "D"
+                            If Not isTaPanelPaused Then TempAlarmPanel.GetInstance().lblTempAlarmStatus.Text = "D"
                             ReplyRemainder = "D"
 
                         ElseIf Reply = "TA:E" Then
-                            TempAlarmPanel.GetInstance().lblTempAlarmStatus.Text = "E"
+                            If Not isTaPanelPaused Then TempAlarmPanel.GetInstance().lblTempAlarmStatus.Text = "E"
                             ReplyRemainder = "E"
 
                         Else
