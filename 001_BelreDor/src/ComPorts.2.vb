@@ -196,8 +196,8 @@ Partial Public Class ComPorts
         ProcessRxMessage = False
         If MainForm.RS232 = False Then
             ' In bus mode the reply must start with "!" and contain a comma, and the payload is
-            ' everything after the first comma. An empty reply throws here, because index 0 does
-            ' not exist.
+            ' everything after the first comma. An empty reply is refused, as it has no index 0.
+            If Len(ReplyString) = 0 Then Exit Function
             Rcode = ReplyString(0)
             If Rcode = "!"c Then
                 PromptPtrNext = InStr(ReplyString, delimiter)
