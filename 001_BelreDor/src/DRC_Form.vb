@@ -68,6 +68,9 @@ Partial Public Class DRC_Form
 
         '----table ---------------------------
 
+        For i = TableLayoutPanel1.Controls.Count - 1 To 0 Step -1
+            TableLayoutPanel1.Controls(i).Dispose()
+        Next
         TableLayoutPanel1.Controls.Clear()
 
         '--------------------------
