@@ -1,7 +1,7 @@
 ''' <summary>
-''' Holds only the controls that Process_CS_Message and Process_FD_Message (ComPorts.14.vb) fill.
-''' No tree node opens this panel and neither reply is dispatched, so it has no behaviour of its
-''' own.
+''' Holds only the controls that Process_CS_Message and Process_FD_Message
+''' (ComPorts.CalibrationReplies.vb) fill. No tree node opens this panel and neither reply is
+''' dispatched, so it has no behaviour of its own.
 ''' </summary>
 Partial Public Class CalibrationPanel
     Public Shared panelInstance As CalibrationPanel

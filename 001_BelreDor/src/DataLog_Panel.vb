@@ -1,6 +1,6 @@
 ''' <summary>
-''' Holds only the controls that Process_PS_Message (ComPorts.20.vb) fills. No tree node opens
-''' this panel and no "ps" reply is dispatched, so it has no behaviour of its own.
+''' Holds only the controls that Process_PS_Message (ComPorts.ProcessInfoReplies.vb) fills. No tree
+''' node opens this panel and no "ps" reply is dispatched, so it has no behaviour of its own.
 ''' </summary>
 Partial Public Class DataLog_Panel
     Public Shared panelInstance As DataLog_Panel

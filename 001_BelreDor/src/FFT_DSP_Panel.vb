@@ -1,6 +1,6 @@
 ''' <summary>
-''' Holds only the controls that Process_FT_Message (ComPorts.13.vb) fills. No tree node opens
-''' this panel and no "ft" reply is dispatched, so it has no behaviour of its own.
+''' Holds only the controls that Process_FT_Message (ComPorts.SignalProcessingReplies.vb) fills. No
+''' tree node opens this panel and no "ft" reply is dispatched, so it has no behaviour of its own.
 ''' </summary>
 Partial Public Class FFT_DSP_Panel
     Public Shared panelInstance As FFT_DSP_Panel

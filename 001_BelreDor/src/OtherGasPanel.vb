@@ -1,6 +1,6 @@
 ''' <summary>
-''' Holds only the controls that Process_OG_Message (ComPorts.15.vb) fills. No tree node opens
-''' this panel and no "og" reply is dispatched, so it has no behaviour of its own.
+''' Holds only the controls that Process_OG_Message (ComPorts.KFactorOtherGas.vb) fills. No tree
+''' node opens this panel and no "og" reply is dispatched, so it has no behaviour of its own.
 ''' </summary>
 Partial Public Class OtherGasPanel
     Public Shared panelInstance As OtherGasPanel

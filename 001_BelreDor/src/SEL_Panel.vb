@@ -1,6 +1,6 @@
 ''' <summary>
-''' Holds only the controls that Process_SL_Message (ComPorts.18.vb) fills. No tree node opens
-''' this panel and no "sl" reply is dispatched, so it has no behaviour of its own.
+''' Holds only the controls that Process_SL_Message (ComPorts.EventLogReplies.vb) fills. No tree
+''' node opens this panel and no "sl" reply is dispatched, so it has no behaviour of its own.
 ''' </summary>
 Partial Public Class SEL_Panel
     Public Shared panelInstance As SEL_Panel
