@@ -14,7 +14,7 @@ Partial Public Class ComPorts
 	''' </summary>
 	Friend Function Process_CM_Message(ByVal Reply As String) As Boolean
 		Dim statusText As String
-		Dim rc As Integer, delimPos As Integer
+		Dim delimPos As Integer
 		Dim panelClosed As Boolean
 		Dim delimiter As String
 		Dim result As Boolean = False
@@ -22,7 +22,6 @@ Partial Public Class ComPorts
 		panelClosed = False
 		statusText = "CM: No Data"
 		Dim argument As String
-		Dim expected As Integer = 1
 		' Checked once per reply. When no panel instance exists, every panel write below is
 		' skipped, but the device data is still stored.
 		panelClosed = OptOutPanel.panelInstance Is Nothing
@@ -159,8 +158,7 @@ Partial Public Class ComPorts
 			Console.WriteLine("Delimiter for 'CM' command ':' is missing")
 			Return result
 		End If
-		rc = expected
-		If rc = expected Then result = True
+		result = True
 		Return result
 	End Function
 
@@ -173,14 +171,13 @@ Partial Public Class ComPorts
 	Friend Function Process_MB_Message(ByVal Reply As String) As Boolean
 		Dim index As Integer
 		Dim cmdText As String
-		Dim rc As Integer, delimPos As Integer
+		Dim delimPos As Integer
 		Dim panelClosed As Boolean
 		Dim delimiter As String
 		Dim result As Boolean = False
 		delimiter = ":"
 		panelClosed = False
 		Dim argument As String
-		Dim expected As Integer = 1
 		' Checked once per reply. Panel controls are updated only while an instance exists.
 		panelClosed = Oil_Panel.panelInstance Is Nothing
 		Dim baudText As String
@@ -449,8 +446,7 @@ Partial Public Class ComPorts
 					Return result
 				End If
 		End Select
-		rc = expected
-		If rc = expected Then result = True
+		result = True
 		Return result
 	End Function
 
