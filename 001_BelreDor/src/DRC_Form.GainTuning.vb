@@ -96,8 +96,8 @@ Partial Public Class DRC_Form
             End If
             strNewK0 = "0.9975"
         End If
-        ' Above 5, a zero result comes only from a G1 of zero, and Val also returns 0 for text that does
-        ' not start with a number. In the buckets above 5, a fixed 0.125 is used instead.
+        ' Above 5, a zero result comes only from a G1 of zero, and Val also returns 0 for text that
+        ' does not start with a number. In the buckets above 5, a fixed 0.125 is used instead.
         If dbNewGain = 0 Then
             dbNewGain = 0.125
         End If
