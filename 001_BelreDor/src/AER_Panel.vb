@@ -29,7 +29,7 @@ Public Class AER_Panel
         Return panelInstance
     End Function
 
-    Private Sub FindDirectories_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub AER_Panel_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The controls are built while layout is suspended, so the table is laid out once at
         ' ResumeLayout.
         Me.SuspendLayout()

@@ -135,7 +135,7 @@ Public Class BusSettingsDialog
         Me.DialogResult = DialogResult.OK
     End Sub
 
-    ''' <summary>Brings MainForm's table, device flags, device combo and status bar up to date, as Form1_Load does.</summary>
+    ''' <summary>Brings MainForm's table, device flags, device combo and status bar up to date, as MainForm_Load does.</summary>
     Private Sub UpdateMainForm()
         Dim index As Integer = 0
 

@@ -28,7 +28,7 @@ Public Class DT_Panel
         Timer1.Stop()
     End Sub
 
-    Private Sub FindDirectories_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+    Private Sub DT_Panel_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
 
 
         Dim CurrentDateTime As DateTime = DateTime.Today

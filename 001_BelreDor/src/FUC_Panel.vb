@@ -21,7 +21,7 @@ Public Class FUC_Panel
         ' Add any initialization after the InitializeComponent() call.
     End Sub
 
-    Private Sub FindDirectories_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub FUC_Panel_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         Me.SuspendLayout()
         Me.GroupBox2.Name = "Status LED & Maintenance Timer"
         ' Hidden at load whatever the designer says, so the precision options never show on this

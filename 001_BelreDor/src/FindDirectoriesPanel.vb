@@ -38,7 +38,7 @@ Partial Public Class FindDirectoriesPanel
                                             "Ethylene", "Fluorine", "Hydrogen", "Hydrogen Chloride", "Methane", "Nitrous Oxide", "Neon", _
                                             "Nitric Oxide", "Phosphine", "Propane", "Propylene", "Sulfur Dioxide", "Xenon"}
 
-    Private Sub FindDirectories_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FindDirectoriesPanel_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Re-layout the task panel. It can happen that the controls added by the user
         'are not placed correctly because the DescriptionTextBox is anchored to all 
         'corners, which makes it affect the layout of all the other child controls.

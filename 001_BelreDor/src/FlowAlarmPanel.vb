@@ -30,7 +30,7 @@ Public Class FlowAlarmPanel
     ''' <summary>
     ''' SetUpCompleted turns True only after the device query is queued.
     ''' </summary>
-    Private Sub FindDirectories_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+    Private Sub FlowAlarmPanel_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
 
         Me.SuspendLayout()
 

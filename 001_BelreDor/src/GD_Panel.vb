@@ -23,7 +23,7 @@ Public Class GD_Panel
         ' Add any initialization after the InitializeComponent() call.
 
     End Sub
-    Private Sub FindDirectories_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub GD_Panel_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.SuspendLayout()
         Me.GroupBox2.Text = "Pressure Alarm"
 

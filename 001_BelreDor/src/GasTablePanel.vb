@@ -30,7 +30,7 @@ Public Class GasTablePanel
         InitializeComponent()
     End Sub
 
-    Private Sub FindDirectories_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub GasTablePanel_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Me.SuspendLayout()
 

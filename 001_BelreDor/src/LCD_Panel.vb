@@ -27,7 +27,7 @@ Partial Public Class LCD_Panel
         Return panelInstance
     End Function
 
-    Private Sub FindDirectories_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub LCD_Panel_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.SuspendLayout()
         Me.GroupBox2.Text = "OLED & PI Settings"
         Me.ExececuteMethodButton.Visible = True

@@ -9,7 +9,7 @@ Partial Public Class MainForm
     ''' AccessFormMarshal then invokes "AccessForm" (MainForm.vb), passing along "method" (method to be invoked) and "param"
     ''' (parameters passed to "AccessForm"
     ''' </summary>
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         'Stop the formload timer
         FormLoadTimer.Stop()

@@ -16,7 +16,7 @@ Partial Public Class NG_Panel
         Return panelInstance
     End Function
 
-    Private Sub FindDirectories_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub NG_Panel_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.SuspendLayout()
         Me.GroupBox2.Text = "STP and NTP Conditions"
         Me.ExececuteMethodButton.Visible = True

@@ -20,7 +20,7 @@ Public Class OptOutPanel
         Return panelInstance
     End Function
 
-    Private Sub FindDirectories_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
+    Private Sub OptOutPanel_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
         Me.SuspendLayout()
 
         GroupBox2.Text = "Analog Output mode and SSR Assignment"

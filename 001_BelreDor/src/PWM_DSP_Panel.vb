@@ -25,7 +25,7 @@ Partial Public Class PWM_DSP_Panel
   ''' Read queries are queued after layout resumes, and SetUpCompleted is set only after they are
   ''' queued.
   ''' </summary>
-  Private Sub FindDirectories_Load(sender As Object, e As EventArgs) Handles Me.Load
+  Private Sub PWM_DSP_Panel_Load(sender As Object, e As EventArgs) Handles Me.Load
     Me.SuspendLayout()
     GroupBox2.Text = "Signal Conditioner DSP Parameters"
     InitializeUserControls()

@@ -22,7 +22,7 @@ Public Class PresAlarmPanel : Inherits TaskPanelBase
         InitializeComponent()
 
     End Sub
-    Private Sub FindDirectories_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    Private Sub PresAlarmPanel_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Me.SuspendLayout()
         Me.GroupBox2.Text = "OLED Screen Saver Settings"
         Me.ExececuteMethodButton.Visible = True

@@ -16,7 +16,7 @@ Partial Public Class PulseOutput
         Return panelInstance
     End Function
 
-    Private Sub FindDirectories_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub PulseOutput_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.SuspendLayout()
         Me.GroupBox2.Text = "Pulse Output"
         Me.ExececuteMethodButton.Visible = True

@@ -28,7 +28,7 @@ Public Class SEM_Panel
     ''' The controls must exist before UpdateParameters queues its reads. SetUpCompleted is only set
     ''' once the reads are queued.
     ''' </summary>
-    Private Sub FindDirectories_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub SEM_Panel_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.SuspendLayout()
         GroupBox2.Text = "Diagnostic Events Registers"
         InitializeUserControls()

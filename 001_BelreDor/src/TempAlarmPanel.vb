@@ -29,7 +29,7 @@ Public Class TempAlarmPanel
 
         ' Add any initialization after the InitializeComponent() call.
     End Sub
-    Private Sub FindDirectories_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub TempAlarmPanel_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.SuspendLayout()
         GroupBox2.Text = "Temperature Alarm"
         ExececuteMethodButton.Visible = True

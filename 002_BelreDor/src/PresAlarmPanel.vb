@@ -43,7 +43,7 @@ Public Class PresAlarmPanel
     'variable to ensure that set up completes before any events get fired.
     Friend SetUpCompleted As Boolean = False
 
-    Private Sub FindDirectories_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    Private Sub PresAlarmPanel_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Me.SuspendLayout()
 
         GroupBox2.Text = "Valve Control Mode"

@@ -11,7 +11,7 @@ Public Class StartTests
         Dim form = host.Form
         Assert.True(host.OnUi(Function() form.Visible))
         Assert.True(host.OnUi(Function() form.FormLoaded))
-        ' Form1_Load reached its end: the tool tip is set and the motor status grid is built.
+        ' MainForm_Load reached its end: the tool tip is set and the motor status grid is built.
         Assert.NotNull(host.OnUi(Function() form.lblValue(12)))
         ' The status line names the saved port and its state, or the program says that no port was found.
         Dim status As String = host.OnUi(Function() form.ToolStripStatusLabel4.Text & form.rtbStatus.Text)
