@@ -238,6 +238,7 @@ Partial Public Class ComPorts
                     If Tmp = "LS" Then
                         Tmp = Mid(Reply, pos + 1)
                         If Len(Tmp) > 0 Then
+                            If Not IsNumeric("&H" & Tmp) Then Return Process_L_Message
                             ' Saved as the raw hex text received, without the "&H" prefix.
                             allGiDevices(MainForm.CurDevInd).LCD_Mask = Tmp
                             If LCD_PanelIsVisible = False Then

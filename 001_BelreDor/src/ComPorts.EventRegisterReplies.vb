@@ -43,9 +43,9 @@ Partial Public Class ComPorts
                     Temp = Mid(Reply, TempInt + 1)
                     If Len(Temp) > 0 Then
 
-                        ' The raw reply text is stored before it is parsed as hex. If CInt throws
-                        ' on non-hex text, the register has already been updated but the labels
-                        ' have not.
+                        ' Text that is not hex returns False before anything is stored. Otherwise
+                        ' the raw reply text is stored, then parsed as hex.
+                        If Not IsNumeric("&H" & Temp) Then Return rtnStatus
                         allPiDevices(MainForm.CurDevInd).AlarmEventReg = Temp
 
                         ' The text is parsed as hex. Example: "2005" gives 8197, which has bits 0,
@@ -90,6 +90,7 @@ Partial Public Class ComPorts
                         If myCommandInfo.NumOfArg = 1 Then
                             If Len(Temp) > 0 Then
 
+                                If Not IsNumeric("&H" & Temp) Then Return rtnStatus
                                 allGiDevices(MainForm.CurDevInd).AlarmEventsMaskRegister = Temp
 
                                 Cmd = "&H" & Temp
@@ -125,6 +126,7 @@ Partial Public Class ComPorts
                         If myCommandInfo.NumOfArg = 1 Then
                             If Len(Temp) > 0 Then
 
+                                If Not IsNumeric("&H" & Temp) Then Return rtnStatus
                                 allGiDevices(MainForm.CurDevInd).AlarmEventsLatchRegister = Temp
 
                                 Cmd = "&H" & Temp
@@ -233,6 +235,7 @@ Partial Public Class ComPorts
                     Temp = Mid(Reply, TempInt + 1)
                     If Len(Temp) > 0 Then
 
+                        If Not IsNumeric("&H" & Temp) Then Return rtnStatus
                         allPiDevices(MainForm.CurDevInd).DiagnosticEventReg = Temp
 
                         Cmd = "&H" & Temp
@@ -272,6 +275,7 @@ Partial Public Class ComPorts
                         If myCommandInfo.NumOfArg = 1 Then
                             If Len(Temp) > 0 Then
 
+                                If Not IsNumeric("&H" & Temp) Then Return rtnStatus
                                 allGiDevices(MainForm.CurDevInd).DiagEventsMaskRegister = Temp
 
                                 Cmd = "&H" & Temp
@@ -307,6 +311,7 @@ Partial Public Class ComPorts
                         If myCommandInfo.NumOfArg = 1 Then
                             If Len(Temp) > 0 Then
 
+                                If Not IsNumeric("&H" & Temp) Then Return rtnStatus
                                 allGiDevices(MainForm.CurDevInd).DiagEventsLatchRegister = Temp
 
                                 Cmd = "&H" & Temp
