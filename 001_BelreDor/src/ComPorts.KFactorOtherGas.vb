@@ -83,7 +83,6 @@ Partial Public Class ComPorts
                                         If Val(TempStr) > 0 Then
                                             allGiDevices(My.Forms.MainForm.CurDevInd).KFUserDefindVal = TempStr
                                             If allGiDevices(My.Forms.MainForm.CurDevInd).KfactorMode = "I" Then
-                                                If CInt(DataStr) > 0 And CInt(DataStr) < 27 Then allGiDevices(My.Forms.MainForm.CurDevInd).KFInternalIndex = DataStr
                                                 ' The status text shows the stored index, e.g.
                                                 ' "KF:I,5".
                                                 StatusText = "KF:I," & allGiDevices(My.Forms.MainForm.CurDevInd).KFInternalIndex
@@ -93,7 +92,6 @@ Partial Public Class ComPorts
                                                 ' "KF:U,1.2346".
                                                 StatusText = "KF:U," & Format(Val(allGiDevices(My.Forms.MainForm.CurDevInd).KFUserDefindVal), "#0.0###")
                                             Else
-                                                allGiDevices(My.Forms.MainForm.CurDevInd).KFUserDefindVal = TempStr
                                                 StatusText = "KF:D,1.000"
                                             End If
                                             My.Forms.MainForm.ToolStripStatusLabel14.Text = StatusText
