@@ -292,7 +292,7 @@ Partial Public Class ComPorts
             Case "p", "P"
 
                 ' A TC,P reply has three comma-separated fields, and the third is everything after
-                ' the second comma. Example: "TCP:1,2,3" counts three fields when NumOfArg = 1.
+                ' the second comma. Example: "TCP:1,2,3" counts three fields.
                 value = 3
                 index = InStr(Reply, Delimiter)
                 '*** Find First Delimiter
@@ -329,24 +329,21 @@ Partial Public Class ComPorts
                                             i = i + 1     ' Increment valid data field counter
                                             data = Mid(NewData, index + 1)
                                             If Len(data) > 0 Then
-                                                ' The third field is counted, and True returned,
-                                                ' only inside this NumOfArg = 1 test. With any other
-                                                ' argument count i stops at 2, the final check
-                                                ' against value = 3 fails, and a well-formed TC,P
-                                                ' reply returns False.
+                                                ' The third field is counted whatever NumOfArg is,
+                                                ' as the first two are.
                                                 If myCommandInfo.NumOfArg = 1 Then
                                                     If found = False Then
                                                     Else
                                                     End If
+                                                End If
 
-                                                    '*** This counts as the third data field
-                                                    i = i + 1     ' Increment valid data field counter
+                                                '*** This counts as the third data field
+                                                i = i + 1     ' Increment valid data field counter
 
-                                                    '*** Is this the last Data field?
-                                                    If i = value Then
-                                                        flag = True ' This is last FIELD!
-                                                        Return flag
-                                                    End If
+                                                '*** Is this the last Data field?
+                                                If i = value Then
+                                                    flag = True ' This is last FIELD!
+                                                    Return flag
                                                 End If
                                             Else
                                                 System.Console.WriteLine("Data Field missing after second ',' delimiter for TC,P command")
@@ -418,22 +415,21 @@ Partial Public Class ComPorts
                                             i = i + 1     ' Increment valid data field counter
                                             data = Mid(NewData, index + 1)
                                             If Len(data) > 0 Then
-                                                ' As with TC,P, the third count and the True return
-                                                ' depend on NumOfArg = 1. Otherwise i ends at 2 and
-                                                ' the function returns False.
+                                                ' As with TC,P, the third field is counted whatever
+                                                ' NumOfArg is.
                                                 If myCommandInfo.NumOfArg = 1 Then
                                                     If found = False Then
                                                     Else
                                                     End If
+                                                End If
 
-                                                    '*** This counts as the third data field
-                                                    i = i + 1     ' Increment valid data field counter
+                                                '*** This counts as the third data field
+                                                i = i + 1     ' Increment valid data field counter
 
-                                                    '*** Is this the last Data field?
-                                                    If i = value Then
-                                                        flag = True ' This is last FIELD!
-                                                        Return flag
-                                                    End If
+                                                '*** Is this the last Data field?
+                                                If i = value Then
+                                                    flag = True ' This is last FIELD!
+                                                    Return flag
                                                 End If
                                             Else
                                                 System.Console.WriteLine("Data Field missing after second ',' delimiter for TC,Q command")
