@@ -254,6 +254,7 @@ Partial Public Class ComPorts
                                 ' stored as is. A negative value is ignored without an error.
                                 If Val(CurString) >= 0 Then
                                     allGiDevices(MainForm.CurDevInd).FlowAlarmDelay = CurString
+                                    CmdRes = True
                                 End If
                             Else
                                 Console.WriteLine("Argument#1 is missing")
@@ -285,6 +286,7 @@ Partial Public Class ComPorts
                                 ' ignored and non-numeric text is stored.
                                 If Val(CurString) >= 0 Then
                                     allGiDevices(MainForm.CurDevInd).FlowAlarmPoverUpDelay = CurString
+                                    CmdRes = True
                                 End If
                             Else
                                 Console.WriteLine("Argument#1 is missing")
@@ -371,6 +373,7 @@ Partial Public Class ComPorts
                                 End If
                             End If
                         End If
+                        CmdRes = True
                     Else
                         Console.WriteLine("Alarm Mode command is Empty")
                         Return CmdRes
@@ -468,6 +471,7 @@ Partial Public Class ComPorts
                                         End If
                                     End If
                                 End If
+                                CmdRes = True
                             Else
                                 Console.WriteLine("Wrong Reply Parameter for A,R")
                                 Return CmdRes
@@ -505,6 +509,7 @@ Partial Public Class ComPorts
                                 If Not ShortReply Then
                                     FlowAlarmPanel.GetInstance.CheckBox3.Checked = allGiDevices(MainForm.CurDevInd).FlowAlarmLatch
                                 End If
+                                CmdRes = True
                             Else
                                 Console.WriteLine("Argument#1 is missing")
                                 Return CmdRes

@@ -209,6 +209,7 @@ Partial Public Class ComPorts
                             Else
                                 allGiDevices(MainForm.CurDevInd).PresAlarmLatch = False
                             End If
+                            Process_PA_Message = True
 
                         Else
                             Console.WriteLine("Argument#1 is missing")
@@ -241,6 +242,7 @@ Partial Public Class ComPorts
                             ' unchanged.
                             If Val(RawData) >= 0 Then
                                 allGiDevices(MainForm.CurDevInd).PresAlarmDelay = RawData
+                                Process_PA_Message = True
                             End If
 
                         Else
@@ -331,6 +333,7 @@ Partial Public Class ComPorts
 
                             End If
                         End If
+                        Process_PA_Message = True
 
                     Else
                         Console.WriteLine("Argument#1 is missing")
@@ -427,6 +430,7 @@ Partial Public Class ComPorts
                                     End If
                                 End If
                             End If
+                            Process_PA_Message = True
                         Else
                             Console.WriteLine("Argument#1 is missing")
                             Exit Function
@@ -457,6 +461,7 @@ Partial Public Class ComPorts
                         If Len(RawData) > 0 Then
                             If Val(RawData) >= 0 Then
                                 allGiDevices(MainForm.CurDevInd).PresAlarmPowerUpDelay = RawData
+                                Process_PA_Message = True
                             End If
 
                         Else
