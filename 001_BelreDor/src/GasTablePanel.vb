@@ -252,9 +252,15 @@ Public Class GasTablePanel
 
         Timer1.Interval = 1000
 
-        ' The g command is queued when the device's current index is not yet known or differs
-        ' from the entered one. The read-back timer starts either way. Empty or non-numeric
-        ' entry text makes CInt throw.
+        ' The entry is held to the Enter key's rules first: a whole number in 0-128, or 200 up to
+        ' the last mixture. The g command is then queued when the device's current index is not
+        ' yet known or differs from the entered one, and the read-back timer starts either way.
+        Dim NewIndex As String = txtNewGasIndex.Text
+        If Not IsNumeric(NewIndex) OrElse InStr(NewIndex, ".") > 0 OrElse Not ((CInt(NewIndex) >= 0 And CInt(NewIndex) <= 128) Or _
+            (CInt(NewIndex) >= 200 And CInt(NewIndex) < 200 + Val(allGiDevices(MainForm.CurDevInd).NumUserDefMixtures))) Then
+            MessageBox.Show("Selected Gas Index is out of range: " & NewIndex & vbCrLf & "Make correction and try again! Click [OK] to continue.")
+            Exit Sub
+        End If
         If Len(allGiDevices(MainForm.CurDevInd).ActiveGasTable) = 0 OrElse Not CInt(txtNewGasIndex.Text) = CInt(allGiDevices(MainForm.CurDevInd).ActiveGasTable) Then
             SendComandToTxQueue("g," & txtNewGasIndex.Text)
         End If

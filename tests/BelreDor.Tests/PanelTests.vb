@@ -91,6 +91,13 @@ Public Class PanelTests
             ProgramHost.WaitFor(Function() Not host.OnUi(Function() panel.Timer1.Enabled))
             WaitIdle(host)
             Assert.Equal("3", host.OnUi(Function() panel.lbGasStdDensity.Text))
+            ' An index out of range, executed without Enter, is refused.
+            mark = SimLogMark()
+            host.OnUi(Sub() panel.txtNewGasIndex.Text = "150")
+            host.Post(Sub() panel.ExececuteMethodButton.PerformClick())
+            Assert.Contains("out of range", AnswerMessageBox(host, "OK"))
+            WaitIdle(host)
+            Assert.DoesNotContain("!11,g,150", SimLogSince(mark))
         Finally
             CloseSettings(host, dialog)
         End Try
