@@ -114,7 +114,8 @@ Public Class MGTReconfiguration
     End Sub
 
     Private Sub MGTReconfiguration_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' Sends the same exit commands as btnCancel.
+        ' Sends the same exit commands as btnCancel, after the last table write.
+        Timer2.Stop()
         ReadyToReadEE = False
         SendComandToTxQueue("write,9,0")
         SendComandToTxQueue("mr,1")
@@ -128,15 +129,14 @@ Public Class MGTReconfiguration
         PGT_Loaded = False : PGT_Stage2 = False
         btnRescale.Enabled = False : btnUpload.Enabled = False
         GroupBox2.Enabled = False : PGTLoadActive = False
-        cmbFluid.Enabled = True
+        cmbFluid.Enabled = True : btnCancel.Enabled = True
         txtFSRange.Enabled = True
         txtRescaledBy.Enabled = True
         intEE_Upload = 0 : lblStatus.Text = ""
         txtRescaledBy.Text = "" : MGT_SAVE_INPROCESS = False
-        FluidIndexHold = 0
-        ' Items are added only once. Reserved5 is selected while FluidIndexHold starts at 0, so
-        ' choosing Nitrogen first returns early in cmbFluid_SelectionChangeCommitted without
-        ' recomputing the limits.
+        FluidIndexHold = -1
+        ' Items are added only once. FluidIndexHold starts at -1, so the first fluid chosen, even
+        ' the one the combo still shows, recomputes the limits and the factors used.
         If cmbFluid.Items.Count = 0 Then
             cmbFluid.Items.AddRange(New String() {"Nitrogen", "Air", "Oxygen", "Argon", "Helium", "CO2", _
             "Reserved1", "Reserved2", "Reserved3", "Reserved4", "Reserved5"})
@@ -569,6 +569,7 @@ Public Class MGTReconfiguration
         lblStatus.Text = "Uploading new Main Gas Table in to the instrument. Standby..."
         ' Sent before any table write. The finishing step and every exit path send write,9,0.
         SendComandToTxQueue("write,9,19840208")
+        btnCancel.Enabled = False
         ProgressBar1.Visible = True
         ProgressBar1.Minimum = 1
         ' 40 is the start value of 1 plus 7 detail writes and 32 table writes, one PerformStep

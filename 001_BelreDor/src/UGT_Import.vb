@@ -117,6 +117,10 @@ Public Class UGT_Import
             UGT_ID_Field(i) = ""
         Next i
         IDConfErrorCounter = 0
+        ' What an earlier file loaded is no longer whole: Upload and Print wait for this one.
+        Array_Loaded = False
+        Button1.Enabled = False
+        Button4.Enabled = False
 
         valueCounter = 0
         iDCounter = 0
@@ -176,7 +180,7 @@ Public Class UGT_Import
                             Case 0
                                 mystr = "Product:" & Chr(vbKeyTab) & UGT_ID_Field(iDCounter) & Chr(vbKeyReturn) & Chr(vbKeyLineFeed)
                                 ' The product must be exactly "ZFM". Otherwise the sub exits
-                                ' before Array_Loaded and the Upload and Print buttons are set,
+                                ' with Array_Loaded and the Upload and Print buttons still off,
                                 ' and Finally still closes the stream.
                                 If UGT_ID_Field(iDCounter) <> "ZFM" Then
                                     style = MsgBoxStyle.Information Or MsgBoxStyle.DefaultButton2      'Cancel is the initial answer

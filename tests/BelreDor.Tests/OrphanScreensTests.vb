@@ -140,6 +140,9 @@ Public Class OrphanScreensTests
         Dim dialog = host.WaitForForm(Of BelreDor.MGTReconfiguration)()
         ' mr,2 and mr,20 (queued by the handler) and the header the screen reads (71-78) fill it.
         ProgramHost.WaitFor(Function() host.OnUi(Function() dialog.lblModel.Text = "ZFM-100-N2-SLPM" AndAlso dialog.lblNomFSR.Text = "100.0" AndAlso dialog.labels(7).Text = "0" AndAlso dialog.GroupBox2.Enabled))
+        ' Nitrogen, chosen first, takes its own limits: 25 to 100 sl/min.
+        Choose(dialog.cmbFluid, 0)
+        Assert.Equal(100.0, Val(host.OnUi(Function() dialog.lblMaxPosible.Text)))
         ' Air on the simulator's 100 sl/min nitrogen range: 24.92 to 99.68 sl/min.
         Choose(dialog.cmbFluid, 1)
         host.OnUi(Sub()
@@ -158,7 +161,9 @@ Public Class OrphanScreensTests
         Dim fullScaleCount As String = host.OnUi(Function() dialog.MgtCFValue(0))
         ' Half of Air's range lies between the table's points 0.533 (25600) and 0.467 (22400).
         Assert.InRange(CInt(fullScaleCount), 22400, 25600)
-        host.Post(Sub() dialog.btnUpload.PerformClick())
+        ' Cancel is off while the table is written.
+        host.OnUi(Sub() dialog.btnUpload.PerformClick())
+        Assert.False(host.OnUi(Function() dialog.btnCancel.Enabled))
         Assert.Contains("Saved", AnswerMessageBox(host, "OK", 30000))
         Release(dialog)
         ProgramHost.WaitFor(Function() SimLog(mark).Contains("!11,mw,80,0.000"))
@@ -293,6 +298,7 @@ Public Class OrphanScreensTests
     Public Sub UserGasTableImportWritesAFileTheExportScreenSaved()
         Dim form = host.Form
         Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "belredor-ugt-" & Guid.NewGuid().ToString("N") & ".ugt")
+        Dim other As String = file.Replace(".ugt", "-other.ugt")
         host.OnUi(Sub() BelreDor.ComPorts.allGiDevices(form.CurDevInd).ActiveGasTable = "")
         SimControl("11 gastable U")
         Dim userTable As Func(Of Boolean) = Function() host.OnUi(Function() BelreDor.ComPorts.allGiDevices(form.CurDevInd).ActiveGasTable = "U" AndAlso BelreDor.ComPorts.TxQueueTailIndex = 0)
@@ -316,6 +322,15 @@ Public Class OrphanScreensTests
             host.Post(Sub() import.Button3.PerformClick())
             AcceptFileDialog(host, file)
             ProgramHost.WaitFor(Function() host.OnUi(Function() import.Button1.Enabled))
+            ' A file for another product, opened next, leaves nothing to upload.
+            IO.File.WriteAllLines(other, lines.Select(Function(l) l.Replace("Product:ZFM", "Product:XFM")))
+            host.Post(Sub() import.Button3.PerformClick())
+            AcceptFileDialog(host, other)
+            Assert.Contains("not compatible", AnswerMessageBox(host, "OK"))
+            Assert.False(host.OnUi(Function() import.Button1.Enabled))
+            host.Post(Sub() import.Button3.PerformClick())
+            AcceptFileDialog(host, file)
+            ProgramHost.WaitFor(Function() host.OnUi(Function() import.Button1.Enabled))
             Dim mark As Integer = SimLog().Length
             host.Post(Sub() import.Button1.PerformClick())
             Assert.Contains("Up Loaded to the EEPROM", AnswerMessageBox(host, "OK", 30000))
@@ -326,6 +341,7 @@ Public Class OrphanScreensTests
         Finally
             SimControl("11 gastable -")
             If IO.File.Exists(file) Then IO.File.Delete(file)
+            If IO.File.Exists(other) Then IO.File.Delete(other)
         End Try
     End Sub
 End Class
